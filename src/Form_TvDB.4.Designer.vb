@@ -1,0 +1,55 @@
+Partial Class Form_TvDB
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents PB_Youtube_1 As System.Windows.Forms.PictureBox
+    Friend WithEvents PB_Rotate_Videos As System.Windows.Forms.PictureBox
+    Friend WithEvents PB_Youtube_4 As System.Windows.Forms.PictureBox
+    Friend WithEvents PB_Youtube_3 As System.Windows.Forms.PictureBox
+    Friend WithEvents PB_Youtube_2 As System.Windows.Forms.PictureBox
+    Friend WithEvents ListView_VGallery_TVSeries As System.Windows.Forms.ListView
+    Friend WithEvents ColumnHeader_Video_TV As System.Windows.Forms.ColumnHeader
+    Friend WithEvents PB_Youtube_6 As System.Windows.Forms.PictureBox
+    Friend WithEvents PB_Youtube_5 As System.Windows.Forms.PictureBox
+    Friend WithEvents Label_VideoGallery_Indexed As System.Windows.Forms.Label
+    Friend WithEvents Label_Line_VideoGallery2 As System.Windows.Forms.Label
+    Friend WithEvents PB_Series_Overview As System.Windows.Forms.PictureBox
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents PB_Filter_Clear As System.Windows.Forms.PictureBox
+    Friend WithEvents PB_Video_Search As System.Windows.Forms.PictureBox
+    Friend WithEvents TB_Video_Search As System.Windows.Forms.TextBox
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents TabPage_Bloopers As System.Windows.Forms.TabPage
+    Friend WithEvents PB_Bloopers_Search As System.Windows.Forms.PictureBox
+    Friend WithEvents TB_Bloopers_Search As System.Windows.Forms.TextBox
+    Friend WithEvents Label15 As System.Windows.Forms.Label
+    Friend WithEvents ListView_Bloopers As System.Windows.Forms.ListView
+    Friend WithEvents ColumnHeader_Bloopers As System.Windows.Forms.ColumnHeader
+    Friend WithEvents PB_Bloopers_1 As System.Windows.Forms.PictureBox
+    Friend WithEvents Label_Line_Bloopers As System.Windows.Forms.Label
+    Friend WithEvents Label_Bloopers_Indexed As System.Windows.Forms.Label
+    Friend WithEvents Label_Bloopers_Disclaimer As System.Windows.Forms.Label
+    Friend WithEvents PB_Rotate_Bloopers As System.Windows.Forms.PictureBox
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+    Friend WithEvents PB_Bloopers_6 As System.Windows.Forms.PictureBox
+    Friend WithEvents PB_Bloopers_5 As System.Windows.Forms.PictureBox
+    Friend WithEvents PB_Bloopers_4 As System.Windows.Forms.PictureBox
+    Friend WithEvents PB_Bloopers_3 As System.Windows.Forms.PictureBox
+    Friend WithEvents PB_Bloopers_2 As System.Windows.Forms.PictureBox
+    Friend WithEvents PB_Youtube_9 As System.Windows.Forms.PictureBox
+    Friend WithEvents PB_Youtube_8 As System.Windows.Forms.PictureBox
+    Friend WithEvents PB_Youtube_7 As System.Windows.Forms.PictureBox
+    Friend WithEvents WebBrowser_Bloopers As System.Windows.Forms.WebBrowser
+    Friend WithEvents PB_Search_Highlight As PictureBox
+    Friend WithEvents TreeView_TV As TreeView
+    Friend WithEvents PBAR_Tree As ProgressBar
+    Friend WithEvents PB_DWL_Banners As PictureBox
+    Friend WithEvents PB_Blank_Actor As PictureBox
+    Friend WithEvents PB_DWL_Screens As PictureBox
+    Friend WithEvents Button_AddSeries As Button
+    Friend WithEvents FolderBrowserDialog_TV As FolderBrowserDialog
+    Friend WithEvents PB_ScanDir As PictureBox
+    Friend WithEvents Label_ScanDir As Label
+    Friend WithEvents Label_About As Label
+    Friend WithEvents GroupBox_Wait As GroupBox
+    Friend WithEvents Label17 As Label
+End Class
