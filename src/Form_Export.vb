@@ -223,7 +223,7 @@ Public Class Form_Export
                     If my_Format = "txt" Then
                         ' Right-aligns the episode number in 3 columns: "7" becomes "  7". Longer
                         ' numbers keep only the last 3 digits: "1234" becomes "234".
-                        myOutput &= c_Space & c_Space & Right("   " & Read_DSItem(Data_XML.RS_SearchResult(myIndex)("EpisodeNumber"), ""), 3) & " - " & Read_DSItem(Data_XML.RS_SearchResult(myIndex)("EpisodeName"), "") & vbCrLf
+                        myOutput &= c_Space & c_Space & Strings.Right("   " & Read_DSItem(Data_XML.RS_SearchResult(myIndex)("EpisodeNumber"), ""), 3) & " - " & Read_DSItem(Data_XML.RS_SearchResult(myIndex)("EpisodeName"), "") & vbCrLf
                         If myOverview = "" Then
                             myOutput &= vbCrLf
                         Else

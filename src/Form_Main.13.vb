@@ -48,7 +48,7 @@ Partial Public Class Form_Main
                 ElseIf PRV_Posters_CPage < 1 Then
                     PRV_Posters_CPage = 1
                 End If
-                Label_Posters_Page.Text = "Page [" & Right("0" & CStr(PRV_Posters_CPage), 2) & "] / [" & Right("0" & CStr(PRV_Posters_TPage), 2) & "]"
+                Label_Posters_Page.Text = "Page [" & Strings.Right("0" & CStr(PRV_Posters_CPage), 2) & "] / [" & Strings.Right("0" & CStr(PRV_Posters_TPage), 2) & "]"
 
                 '*** Calculate First Element/Last Element
                 Dim _Last_El As Integer = PRV_Posters_CPage * 6
@@ -138,7 +138,7 @@ Partial Public Class Form_Main
                 TSM_Set_Wallpaper_Crop.Visible = False
                 TSS_CMS_Images.Visible = False
                 DAT_ImageMenu_Picture = True
-                Call ShowFull_Image(sender.tag, my_ImgName, True, False, DAT_ImageMenu_Picture)
+                Call ShowOriginal_Image(sender.tag, my_ImgName, True)
             ElseIf e.Button = MouseButtons.Right Then
                 ' The right-click menu acts on the clicked picture box, so it is kept here for the
                 ' menu handlers.
@@ -216,7 +216,7 @@ Partial Public Class Form_Main
                 ElseIf PRV_Fanart_CPage < 1 Then
                     PRV_Fanart_CPage = 1
                 End If
-                Label_Fanart_Page.Text = "Page [" & Right("0" & CStr(PRV_Fanart_CPage), 2) & "] / [" & Right("0" & CStr(PRV_Fanart_TPage), 2) & "]"
+                Label_Fanart_Page.Text = "Page [" & Strings.Right("0" & CStr(PRV_Fanart_CPage), 2) & "] / [" & Strings.Right("0" & CStr(PRV_Fanart_TPage), 2) & "]"
 
                 '*** Calculate First Element/Last Element
                 Dim _Last_El As Integer = PRV_Fanart_CPage * 6
@@ -320,7 +320,7 @@ Partial Public Class Form_Main
                 TSM_Set_Wallpaper_Crop.Visible = True
                 TSS_CMS_Images.Visible = True
                 DAT_ImageMenu_Picture = True
-                Call ShowFull_Image(sender.tag, my_ImgName, True, False, DAT_ImageMenu_Picture)
+                Call ShowOriginal_Image(sender.tag, my_ImgName, True)
             ElseIf e.Button = MouseButtons.Right Then
                 DAT_ImageMenu_Picture = sender
                 TSM_Copy_ImgTmb.Visible = True

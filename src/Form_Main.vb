@@ -160,6 +160,8 @@ Partial Public Class Form_Main
     Private PRV_IMDB_LPage As Integer = 0
     Private PRV_IMDB_TPage As Integer = 0 ' handle temp pages for adding series
     Private PRV_IMDB_NewID As String = "" ' new epID for easy multiseries adding
+    Private PRV_IMDB_Loading As Boolean
+    Private PRV_IMDB_Stop As Boolean
 
     Private PRV_Posters_ID As String = ""
     Private PRV_Posters_CPage As Integer = 0
@@ -174,7 +176,7 @@ Partial Public Class Form_Main
     ''' <summary>
     ''' This starts as Nothing, so a read before any image is cached must check for Nothing.
     ''' </summary>
-    Private DAT_ImageMenu_Picture As Image = Nothing    ' Cache variable for the image on the ImageMenu
+    Public DAT_ImageMenu_Picture As Object = Nothing    ' Cache variable for the image on the ImageMenu
 
     Private PRV_AlreadySearched As Boolean = False
 

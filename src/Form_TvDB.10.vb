@@ -20,13 +20,13 @@ Partial Public Class Form_TvDB
     '* PB_RND_IMG_Click
     '* show a full size picture
     '*
-    Private Sub PB_RND_IMG_Click(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub PB_RND_IMG_Click(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PB_RND_IMG_1.Click, PB_RND_IMG_2.Click, PB_RND_IMG_3.Click, PB_RND_IMG_4.Click
         Try
             'check if there is an image
             If sender.tag <> "" Then
                 'diplay image
                 If e.Button = Windows.Forms.MouseButtons.Left Then
-                    ShowFull_Image(CStr(sender.Tag), CStr(sender.tag))
+                    ShowOriginal_Image(CStr(sender.Tag), CStr(sender.tag), False)
                     'show context menu
                 ElseIf e.Button = Windows.Forms.MouseButtons.Right Then
                     ' Kept so the image menu handlers act on the clicked picture, whose Tag holds
@@ -548,7 +548,7 @@ Partial Public Class Form_TvDB
     '* PB_SearchBanner_Click
     '* show right click context menu
     '*
-    Private Sub PB_SearchBanner_Click(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub PB_SearchBanner_Click(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PB_SearchBanner.Click
         Try
             ' Without an image or path any button shows the no-image menu; with one only the right
             ' button acts.

@@ -112,7 +112,7 @@ Partial Public Class Form_TvDB
             fileName = DAT_Path & "BackupDB\" & "dbSeries_BK_" & Temp_String & ".zip"
             ' Only the .xml files under TVDB_PATH are archived. Two backups in the same second get
             ' the same name.
-            CreateZIP(fileName, TVDB_PATH, "*.xml", "")
+            ZIP_Create_Archive(fileName, TVDB_PATH, "*.xml", "")
             Update_Status("")
         Catch ex As Exception
             Update_LOG("ERROR [Backup_Database] [" & ex.Message & "]", True)

@@ -664,7 +664,7 @@ Partial Public Class Form_TvDB
             ' The archive and the series XML inside it are looked up as "<language>.zip" and
             ' "<language>.xml". WORK_Language must therefore name the language of the download
             ' that succeeded; for "de" these are "de.zip" and "de.xml".
-            If ExtractArchive(DAT_PathTemp & _
+            If ZIP_Extract_Archive(DAT_PathTemp & _
                               WORK_Folder & WORK_Language & ".zip", _
                               DAT_PathTemp & WORK_Folder) = False Then
                 Throw New Exception("cannot decompress series data [" & _

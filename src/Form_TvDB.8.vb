@@ -138,11 +138,11 @@ Partial Public Class Form_TvDB
         End Try
     End Sub
 
-    Private Sub PB_Cast_Actor_Click(ByVal sender As Object, ByVal e As MouseEventArgs)
+    Private Sub PB_Cast_Actor_Click(ByVal sender As Object, ByVal e As MouseEventArgs) Handles PB_Cast_Actor.Click
         Try
 
             If e.Button = Windows.Forms.MouseButtons.Left Then
-                ShowFull_Image(PB_Cast_Actor.Tag(), PRV_Selected_Actor)
+                ShowOriginal_Image(PB_Cast_Actor.Tag(), PRV_Selected_Actor, False)
             Else
                 ' The clicked box is stored so the shared menu's items know which image to act on.
                 DAT_ImageMenu_Picture = PB_Cast_Actor
@@ -157,10 +157,10 @@ Partial Public Class Form_TvDB
         End Try
     End Sub
 
-    Private Sub PB_Series_Banner_Click(ByVal sender As Object, ByVal e As MouseEventArgs)
+    Private Sub PB_Series_Banner_Click(ByVal sender As Object, ByVal e As MouseEventArgs) Handles PB_Series_Banner.Click
         Try
             If e.Button = Windows.Forms.MouseButtons.Left Then
-                ShowFull_Image(PB_Series_Banner.Tag(), TB_Series_Name.Text)
+                ShowOriginal_Image(PB_Series_Banner.Tag(), TB_Series_Name.Text, False)
             Else
                 ' Right-click offers the image menu only when an image and its full-size path
                 ' exist. Otherwise the no-image menu is shown.
@@ -179,10 +179,10 @@ Partial Public Class Form_TvDB
         End Try
     End Sub
 
-    Private Sub PB_Series_Season_Click(ByVal sender As Object, ByVal e As MouseEventArgs)
+    Private Sub PB_Series_Season_Click(ByVal sender As Object, ByVal e As MouseEventArgs) Handles PB_Series_Season.Click
         Try
             If e.Button = Windows.Forms.MouseButtons.Left Then
-                ShowFull_Image(PB_Series_Season.Tag(), TB_Series_Name.Text)
+                ShowOriginal_Image(PB_Series_Season.Tag(), TB_Series_Name.Text, False)
             Else
                 If PB_Series_Season.Image Is Nothing = False And PB_Series_Season.Tag <> "" Then
                     DAT_ImageMenu_Picture = PB_Series_Season
@@ -198,10 +198,10 @@ Partial Public Class Form_TvDB
         End Try
     End Sub
 
-    Private Sub PB_Series_Screen_Click(ByVal sender As Object, ByVal e As MouseEventArgs)
+    Private Sub PB_Series_Screen_Click(ByVal sender As Object, ByVal e As MouseEventArgs) Handles PB_Series_Screen.Click
         Try
             If e.Button = Windows.Forms.MouseButtons.Left Then
-                ShowFull_Image(PB_Series_Screen.Tag(), TB_Series_Ep_Title.Text)
+                ShowOriginal_Image(PB_Series_Screen.Tag(), TB_Series_Ep_Title.Text, False)
             Else
                 If PB_Series_Screen.Image Is Nothing = False And PB_Series_Screen.Tag <> "" Then
                     DAT_ImageMenu_Picture = PB_Series_Screen
@@ -439,14 +439,14 @@ Partial Public Class Form_TvDB
 
     End Sub
 
-    Private Sub PB_Posters_Click(ByVal sender As Object, ByVal e As MouseEventArgs)
+    Private Sub PB_Posters_Click(ByVal sender As Object, ByVal e As MouseEventArgs) Handles PB_Posters_1.Click, PB_Posters_2.Click, PB_Posters_3.Click, PB_Posters_4.Click, PB_Posters_5.Click, PB_Posters_6.Click
         Try
 
             If e.Button = Windows.Forms.MouseButtons.Left Then
                 ' The Tag doubles as the file path and the viewer title. An empty Tag means no
                 ' poster, so a left click does nothing.
                 If sender.tag <> "" Then
-                    ShowFull_Image(sender.Tag(), sender.tag)
+                    ShowOriginal_Image(sender.Tag(), sender.tag, False)
                 End If
             ElseIf e.Button = Windows.Forms.MouseButtons.Right Then
                 ' sender is the poster box that was clicked, so all six boxes share this handler.

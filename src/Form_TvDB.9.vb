@@ -89,11 +89,11 @@ Partial Public Class Form_TvDB
         Show_Fanart(PRV_Fanart_ID)
     End Sub
 
-    Private Sub PB_Fanart_Click(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub PB_Fanart_Click(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PB_Fanart_1.Click, PB_Fanart_2.Click, PB_Fanart_3.Click, PB_Fanart_4.Click, PB_Fanart_5.Click, PB_Fanart_6.Click
         Try
             If e.Button = Windows.Forms.MouseButtons.Left Then
                 ' Only boxes that carry a tag open the full image.
-                If sender.tag <> "" Then ShowFull_Image(sender.Tag, sender.tag)
+                If sender.tag <> "" Then ShowOriginal_Image(sender.Tag, sender.tag, False)
             ElseIf e.Button = Windows.Forms.MouseButtons.Right Then
                 ' Remembers which box was right-clicked, for the context menu items to act on.
                 DAT_ImageMenu_Picture = sender

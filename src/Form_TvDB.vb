@@ -5,6 +5,10 @@ Partial Public Class Form_TvDB
 
     Private PRV_DB_Saving As Boolean
     Private FILTER_Text As String
+    Private PRV_DB_Key As String
+    Private PRV_Fanart_ID As String
+    Private PRV_Fanart_CPage As Integer
+    Private PRV_Fanart_TPage As Integer
 
     Sub show_LoadingMsg()
 

@@ -48,6 +48,7 @@ Module Module_TvDB
     Public TVDB_GetSeries As String = "/api/" & PRG_APIKEY & "/series/<seriesid>/all/<language>.zip"  'FreeTvDB Get all series*
     Public TVDB_Images As String = "/banners/"                          'FreeTvDB Images Mirror stripped URL
     Public TVDB_Video As String = "http://www.tvcatalog-host.example/data/freetvdb-data.zip" 'Stable Video
+    Public TVDB_Bloopers As String = "http://www.tvcatalog-host.example/data/bloopers.txt" 'Bloopers list
     Public TVDB_YoutubeVideo As String = "http://i2.ytimg.com/vi/<youtubeid>/default.jpg"
     '
     '   YouTube Browser

@@ -1,0 +1,118 @@
+Imports System.Reflection
+Imports System.Threading
+
+'   Runs the program's windows on one UI thread, as the program does, and answers its message boxes
+Public Module TestHost
+
+    Private my_UIThread As Thread
+    Private my_UIForm As Form
+    Private my_Timer As Windows.Forms.Timer
+
+    Public MsgBox_Texts As New List(Of String)                  'texts of the message boxes shown
+    Public MsgBox_Answers As New Queue(Of DialogResult)         'answers to give (else Yes / OK)
+    Public Dialog_Handler As Func(Of Form, Boolean)             'answers other modal windows
+
+    Public ReadOnly StandIn_Port As String = If(Environment.GetEnvironmentVariable("STANDIN_PORT"), "8642")
+
+    '   the data folder the program derives from its executable
+    Public Function Data_Path() As String
+        Return Path.GetDirectoryName(Application.ExecutablePath) & "/"
+    End Function
+
+    Private Sub Start_UI()
+        If my_UIThread IsNot Nothing Then Return
+        Dim my_Ready As New ManualResetEvent(False)
+        my_UIThread = New Thread(Sub()
+                                     my_UIForm = New Form
+                                     Dim my_Handle = my_UIForm.Handle
+                                     my_Timer = New Windows.Forms.Timer With {.Interval = 100}
+                                     AddHandler my_Timer.Tick, AddressOf Answer_Dialogs
+                                     my_Timer.Start()
+                                     my_Ready.Set()
+                                     Application.Run()
+                                 End Sub)
+        my_UIThread.SetApartmentState(ApartmentState.STA)
+        my_UIThread.IsBackground = True
+        my_UIThread.Start()
+        my_Ready.WaitOne()
+    End Sub
+
+    '   runs the action on the UI thread and waits for it
+    Public Sub UI(ByVal my_Action As Action)
+        Start_UI()
+        Dim my_Error As Exception = Nothing
+        my_UIForm.Invoke(New Action(Sub()
+                                        Try
+                                            my_Action()
+                                        Catch ex As Exception
+                                            my_Error = ex
+                                        End Try
+                                    End Sub))
+        If my_Error IsNot Nothing Then Throw New Exception(my_Error.ToString, my_Error)
+    End Sub
+
+    Public Function UI(Of T)(ByVal my_Func As Func(Of T)) As T
+        Dim my_Result As T
+        UI(Sub() my_Result = my_Func())
+        Return my_Result
+    End Function
+
+    '   lets the UI thread run until the condition holds
+    Public Function Wait_For(ByVal my_Condition As Func(Of Boolean), Optional ByVal my_Seconds As Integer = 30) As Boolean
+        Dim my_End As Date = Now.AddSeconds(my_Seconds)
+        Do While Now < my_End
+            If UI(my_Condition) Then Return True
+            Thread.Sleep(100)
+        Loop
+        Return False
+    End Function
+
+    Private Sub Answer_Dialogs(ByVal sender As Object, ByVal e As EventArgs)
+        For Each my_Form As Form In Application.OpenForms.Cast(Of Form).ToList
+            If my_Form.GetType.Name = "MessageBoxForm" Then
+                If Not my_Form.Visible Then Continue For
+                Dim my_Text = my_Form.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(my_Form)
+                Dim my_Buttons As MessageBoxButtons = my_Form.GetType.GetField("msgbox_buttons", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(my_Form)
+                MsgBox_Texts.Add(my_Text)
+                If MsgBox_Answers.Count > 0 Then
+                    my_Form.DialogResult = MsgBox_Answers.Dequeue
+                ElseIf my_Buttons = MessageBoxButtons.YesNo Or my_Buttons = MessageBoxButtons.YesNoCancel Then
+                    my_Form.DialogResult = DialogResult.Yes
+                Else
+                    my_Form.DialogResult = DialogResult.OK
+                End If
+            ElseIf my_Form.Modal AndAlso Dialog_Handler IsNot Nothing Then
+                If Dialog_Handler(my_Form) Then Dialog_Handler = Nothing
+            End If
+        Next
+    End Sub
+
+    '   the main window, through the program's own default instance
+    Public Function Main_Window() As Free_TvDB.Form_Main
+        Return Free_TvDB.My.MyProject.Forms.Form_Main
+    End Function
+
+    '   a clean data folder whose settings point the program at the stand-in
+    Public Sub Reset_Data(Optional ByVal my_Settings As String = "")
+        UI(Sub()
+               If Free_TvDB.My.MyProject.Forms.m_Form_Main IsNot Nothing Then
+                   Main_Window.Close()
+                   Free_TvDB.My.MyProject.Forms.Form_Main = Nothing
+               End If
+           End Sub)
+        For Each my_Dir In {"DB_Data", "BackupDB", "tempData"}
+            If Directory.Exists(Data_Path() & my_Dir) Then Directory.Delete(Data_Path() & my_Dir, True)
+        Next
+        File.WriteAllText(Data_Path() & "Config.ini", "proxy=Y" & vbLf & "proxyAddress=127.0.0.1" & vbLf & "proxyPort=" & StandIn_Port & vbLf _
+                          & "seriesLanguage=en" & vbLf & my_Settings)
+        MsgBox_Texts.Clear() : MsgBox_Answers.Clear() : Dialog_Handler = Nothing
+    End Sub
+
+    '   starts the main window as the program does
+    Public Function Start_Main() As Free_TvDB.Form_Main
+        UI(Sub() Main_Window.Show())
+        Wait_For(Function() Not Free_TvDB.PRG_Loading)
+        Return UI(Function() Main_Window())
+    End Function
+
+End Module
