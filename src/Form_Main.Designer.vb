@@ -671,6 +671,7 @@ Partial Class Form_Main
                     Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.ListView_SearchSeries.BackColor = System.Drawing.Color.White
         Me.ListView_SearchSeries.Columns.AddRange(New System.Windows.Forms.ColumnHeader() {Me.ColumnHeader_ID, Me.ColumnHeader_Language, Me.ColumnHeader_Series, Me.ColumnHeader_Aired})
+        Me.ListView_SearchSeries.CheckBoxes = True
         Me.ListView_SearchSeries.FullRowSelect = True
         Me.ListView_SearchSeries.Location = New System.Drawing.Point(2, 25)
         Me.ListView_SearchSeries.Name = "ListView_SearchSeries"

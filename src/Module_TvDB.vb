@@ -319,7 +319,9 @@ Module Module_TvDB
                 myEncoderParameters.Param(0) = New System.Drawing.Imaging.EncoderParameter(System.Drawing.Imaging.Encoder.Quality, 85L)    '85% jpeg
                 ' The thumbnail is written next to the source with a "tmb_" prefix, and the source
                 ' file is left untouched.
-                my_IMG2.Save(Path.GetDirectoryName(my_ImageFile) + "\tmb_" & Path.GetFileName(my_ImageFile), myJgpEncoder, myEncoderParameters)
+                Using my_Stream As New FileStream(Path.GetDirectoryName(my_ImageFile) + "\tmb_" & Path.GetFileName(my_ImageFile), FileMode.Create)
+                    my_IMG2.Save(my_Stream, myJgpEncoder, myEncoderParameters)
+                End Using
                 '   release resources
                 my_IMG.Dispose()
                 my_IMG2.Dispose()

@@ -87,16 +87,16 @@ Public Module TestHost
         Next
     End Sub
 
-    '   the main window, through the program's own default instance
+    '   the main window, through the program's own default instance (default instances are kept per thread)
     Public Function Main_Window() As Free_TvDB.Form_Main
-        Return Free_TvDB.My.MyProject.Forms.Form_Main
+        Return UI(Function() Free_TvDB.My.MyProject.Forms.Form_Main)
     End Function
 
     '   a clean data folder whose settings point the program at the stand-in
     Public Sub Reset_Data(Optional ByVal my_Settings As String = "")
         UI(Sub()
                If Free_TvDB.My.MyProject.Forms.m_Form_Main IsNot Nothing Then
-                   Main_Window.Close()
+                   Free_TvDB.My.MyProject.Forms.m_Form_Main.Close()
                    Free_TvDB.My.MyProject.Forms.Form_Main = Nothing
                End If
            End Sub)
@@ -110,9 +110,38 @@ Public Module TestHost
 
     '   starts the main window as the program does
     Public Function Start_Main() As Free_TvDB.Form_Main
-        UI(Sub() Main_Window.Show())
-        Wait_For(Function() Not Free_TvDB.PRG_Loading)
-        Return UI(Function() Main_Window())
+        ' the program's own Load handler runs first, then this one
+        Dim my_Loaded As Boolean = False
+        UI(Sub()
+               AddHandler Free_TvDB.My.MyProject.Forms.Form_Main.Load, Sub() my_Loaded = True
+               Free_TvDB.My.MyProject.Forms.Form_Main.Show()
+           End Sub)
+        Wait_For(Function() my_Loaded, 120)
+        Return Main_Window()
     End Function
+
+    '   raises a control's event as the user's action does: Click, MouseClick, MouseUp, KeyUp, ...
+    Public Sub Raise(ByVal my_Control As Object, ByVal my_Event As String, Optional ByVal my_Button As MouseButtons = MouseButtons.Left, Optional ByVal my_Key As Keys = Keys.None)
+        Dim my_Method = my_Control.GetType.GetMethods(BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).First(Function(m) m.Name = "On" & my_Event And m.GetParameters.Length = 1)
+        Dim my_Type = my_Method.GetParameters(0).ParameterType
+        Dim my_Args As EventArgs = EventArgs.Empty
+        If my_Type Is GetType(MouseEventArgs) Or (my_Event = "Click" And TypeOf my_Control Is Control) Then my_Args = New MouseEventArgs(my_Button, 1, 5, 5, 0)
+        If my_Type Is GetType(KeyEventArgs) Then my_Args = New KeyEventArgs(my_Key)
+        UI(Sub() my_Method.Invoke(my_Control, {my_Args}))
+    End Sub
+
+    '   searches the stand-in and adds the series with this id (English row), as the user does
+    Public Sub Add_Series(ByVal my_Search As String, ByVal my_ID As String, Optional ByVal my_Category As String = "TV Series")
+        Dim my_Main = Main_Window()
+        UI(Sub() my_Main.TB_SearchSeries.Text = my_Search)
+        Raise(my_Main.Button_GetData, "Click")
+        UI(Sub()
+               For Each my_Item As ListViewItem In my_Main.ListView_SearchSeries.Items
+                   my_Item.Checked = (my_Item.Text = my_ID And my_Item.SubItems(1).Tag = "en")
+               Next
+               my_Main.CB_Category.Text = my_Category
+           End Sub)
+        Raise(my_Main.Button_AddSeries, "Click")
+    End Sub
 
 End Module

@@ -17,7 +17,7 @@ STANDIN=$!
 for i in $(seq 1 50); do (echo > /dev/tcp/127.0.0.1/$PORT) 2>/dev/null && break; sleep 0.2; done
 rm -f "$OUT/results.xml"
 STANDIN_PORT=$PORT MONO_IOMAP=all timeout 3000 xvfb-run -a -s "-screen 0 1280x1024x24" \
-    mono "$OUT/xunit.console.exe" "$OUT/FreeTvDB.Tests.dll" -noappdomain -parallel none -xml "$OUT/results.xml" "$@"
+    mono --debug "$OUT/xunit.console.exe" "$OUT/FreeTvDB.Tests.dll" -noappdomain -parallel none -xml "$OUT/results.xml" "$@"
 RC=$?
 kill $STANDIN 2>/dev/null
 PASSED=$(grep -o '<assembly [^>]*' "$OUT/results.xml" 2>/dev/null | grep -o ' passed="[0-9]*"' | grep -o '[0-9]*')
