@@ -117,7 +117,7 @@ Partial Public Class Form_Main
         End Try
     End Sub
 
-    Private Sub PB_Images_Click(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub PB_Images_Click(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PB_Posters_1.Click, PB_Posters_2.Click, PB_Posters_3.Click, PB_Posters_4.Click, PB_Posters_5.Click, PB_Posters_6.Click
         Try
             If e.Button = System.Windows.Forms.MouseButtons.Left And sender.tag <> "" Then
                 Dim my_ImgName As String = ""
@@ -302,7 +302,7 @@ Partial Public Class Form_Main
         End If
     End Sub
 
-    Private Sub PB_Fanart_Click(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub PB_Fanart_Click(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PB_Fanart_1.Click, PB_Fanart_2.Click, PB_Fanart_3.Click, PB_Fanart_4.Click, PB_Fanart_5.Click, PB_Fanart_6.Click
         Try
             If e.Button = System.Windows.Forms.MouseButtons.Left And sender.tag <> "" Then
                 Dim my_ImgName As String = ""
@@ -333,6 +333,12 @@ Partial Public Class Form_Main
         End Try
     End Sub
 
+    Private Sub PB_RND_IMG_Click(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PB_RND_IMG_1.Click, PB_RND_IMG_2.Click, PB_RND_IMG_3.Click, PB_RND_IMG_4.Click
+        ' The random pictures are fan art: a box with an image opens the same full view and menu,
+        ' with the wallpaper items.
+        If sender.tag <> "" Then PB_Fanart_Click(sender, e)
+    End Sub
+
 #End Region
 
 
@@ -346,6 +352,20 @@ Partial Public Class Form_Main
 
     Private Sub PB_About_Click(sender As Object, e As EventArgs) Handles PB_About.Click, Label_About.Click
         Form_About.Show()
+    End Sub
+
+    Private Sub PB_UpdateAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PB_UpdateAll.Click, Label_UpdateAll.Click
+        ' Refuses to start while the DB is being saved.
+        If Not CheckDBState() Then Exit Sub
+
+        If MessageBox.Show("Updating all the series in the DB may require some time." & vbCrLf & vbCrLf & _
+                        "If you need to update a specific series, select it in the list and right click with the mouse." & vbCrLf & vbCrLf & _
+                        "Do you want to continue and update all the series?", PRG_Name, MessageBoxButtons.YesNo, MessageBoxIcon.Warning) = Windows.Forms.DialogResult.No Then Exit Sub
+
+        ' The refresh runs on the UI thread, so the wait panel is shown only for its duration.
+        Show_Wait_Panel("Updating all series")
+        Refresh_TvDBTree("", True)
+        Show_Wait_Panel("")
     End Sub
 
 
@@ -419,8 +439,8 @@ Partial Public Class Form_Main
             Exit Sub
         End If
 
-        ' Highest valid index into the gallery list. With 12 entries, draws range over 0..11.
-        _MAX_VALUE = PRB_DB_VideoGallery.Count - 1
+        ' Rotate_Fanart_GetRnd draws below this bound. With 12 entries, draws range over 0..11.
+        _MAX_VALUE = PRB_DB_VideoGallery.Count
 
         '*** Get Random Img
         _RND = Rotate_Fanart_GetRnd(_DB_DB, _MAX_VALUE)

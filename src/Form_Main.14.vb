@@ -292,7 +292,7 @@ Partial Public Class Form_Main
             Next
 
             ' Trim drops the trailing newline added after the last episode.
-            If Not CopyToClipboard(Trim(my_ClipboardData), Me, 10) Then
+            If Not CopyToClipboard(my_ClipboardData.Trim, Me, 10) Then
                 my_MsgBox("Cannot copy episodes list to clipboard, please retry.", MessageBoxIcon.Error, False)
             End If
 

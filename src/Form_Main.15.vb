@@ -408,6 +408,8 @@ Partial Public Class Form_Main
 							' All episodes watched (count equals sibling count) leaves the plain
 							' label; 3 of 10 gives "Season 03 (3/10 ep. watched)".
 							Dim my_total As Integer = TreeView_TV.SelectedNode.Parent.Nodes.Count
+							' Counted on the episode nodes, as the tree does: untitled episodes in the list have none.
+							my_WatchedCount = TreeView_TV.SelectedNode.Parent.Nodes.Cast(Of TreeNode).Count(Function(n) n IsNot TreeView_TV.SelectedNode AndAlso n.ImageKey = "Watched") + If(CK_Watched.Checked, 1, 0)
 
 							' update "season xx" text label
 							TreeView_TV.SelectedNode.Parent.Text = "Season " & Strings.Right("0" & PRV_SelectedSeason, 2)

@@ -161,9 +161,9 @@ Partial Public Class Form_Main
                 ' Old archives are removed until fewer than maxBK remain, leaving room for the new
                 ' one. Every file in the folder counts toward the limit, not only backups.
                 Do While tmpFiles.Length >= maxBK
-                    ' The first listed file is deleted. With the zero-padded timestamp names, name
-                    ' order is also age order.
-                    File.Delete(tmpFiles(0))
+                    ' The first file in name order is deleted (the listing itself is not sorted). With
+                    ' the zero-padded timestamp names, name order is also age order.
+                    Array.Sort(tmpFiles) : File.Delete(tmpFiles(0))
                     tmpFiles = Directory.GetFiles(DAT_Path & "BackupDB\")
                     Application.DoEvents()
                 Loop

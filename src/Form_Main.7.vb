@@ -261,7 +261,7 @@ Partial Public Class Form_Main
             If InStr("|" & my_WatchedList & "|", "|" & Read_DSItem(my_DB.RS_SearchResult(0).Item("EpisodeNumber"), "") & "|") > 0 Then CK_Watched.Checked = True
             ' Guest stars are appended after the series actors with a "|" separator, so
             ' Generate_ListViewCast splits them as one list.
-            my_Actors &= "|" & Read_DSItem(my_DB.RS_Data(0).Item("GuestStars"), "")
+            my_Actors &= "|" & Read_DSItem(my_DB.RS_SearchResult(0).Item("GuestStars"), "")
 
             TB_Series_Episode.Text = Read_DSItem(my_DB.RS_SearchResult(0).Item("EpisodeNumber"), "")
             PRV_SelectedEpisode = Read_DSItem(my_DB.RS_SearchResult(0).Item("EpisodeNumber"), "")

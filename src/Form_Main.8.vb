@@ -59,7 +59,8 @@ Partial Public Class Form_Main
                     Show_Wait_Panel("Reading directories")
                     For Each my_Dir In my_Dirs
                         ' A trailing backslash is removed first so that the last path segment is
-                        ' not empty.
+                        ' not empty. Mono lists folders with "/", which counts as "\" here.
+                        my_Dir = my_Dir.Replace("/", "\")
                         If my_Dir.EndsWith("\") Then my_Dir = Strings.Left(my_Dir, my_Dir.Length - 1)
                         If InStr(my_Dir, "\") > 0 Then my_Dir = Mid(my_Dir, InStrRev(my_Dir, "\") + 1)
 
@@ -464,7 +465,6 @@ Partial Public Class Form_Main
             End If
 
             ' --- loop management
-            If my_SW_Found Then Exit For
             my_Prev_Season = i
         Next
 

@@ -104,6 +104,7 @@ Partial Class Form_Main
         Me.Button_Remove_Category = New System.Windows.Forms.Button()
         Me.TB_SearchOverview = New System.Windows.Forms.RichTextBox()
         Me.CB_Category = New System.Windows.Forms.ComboBox()
+        Me.Label1 = New System.Windows.Forms.Label()
         Me.PBAR_SearchBanner = New System.Windows.Forms.ProgressBar()
         Me.PB_SearchBanner = New System.Windows.Forms.PictureBox()
         Me.PB_GetData = New System.Windows.Forms.PictureBox()
@@ -122,7 +123,9 @@ Partial Class Form_Main
         Me.PB_Location_M = New System.Windows.Forms.PictureBox()
         Me.PB_Location = New System.Windows.Forms.PictureBox()
         Me.CB_Series_Location = New System.Windows.Forms.ComboBox()
+        Me.Label8 = New System.Windows.Forms.Label()
         Me.TB_Series_Network = New System.Windows.Forms.TextBox()
+        Me.Label4 = New System.Windows.Forms.Label()
         Me.TB_Series_Status = New System.Windows.Forms.TextBox()
         Me.CK_Watched = New System.Windows.Forms.CheckBox()
         Me.PBAR_Banner = New System.Windows.Forms.ProgressBar()
@@ -143,10 +146,14 @@ Partial Class Form_Main
         Me.Label_EpOverview = New System.Windows.Forms.Label()
         Me.TB_Series_Overview = New System.Windows.Forms.RichTextBox()
         Me.TB_Series_Genre = New System.Windows.Forms.TextBox()
+        Me.Label10 = New System.Windows.Forms.Label()
         Me.TB_Series_PG = New System.Windows.Forms.TextBox()
+        Me.Label9 = New System.Windows.Forms.Label()
         Me.PB_Series_Season = New System.Windows.Forms.PictureBox()
         Me.TB_Series_Director = New System.Windows.Forms.TextBox()
+        Me.Label7 = New System.Windows.Forms.Label()
         Me.TB_Series_Writer = New System.Windows.Forms.TextBox()
+        Me.Label6 = New System.Windows.Forms.Label()
         Me.TB_Series_Episode = New System.Windows.Forms.TextBox()
         Me.TB_Series_Ep_Title = New System.Windows.Forms.TextBox()
         Me.TB_Series_Aired = New System.Windows.Forms.TextBox()
@@ -224,6 +231,7 @@ Partial Class Form_Main
         Me.PB_Youtube_7 = New System.Windows.Forms.PictureBox()
         Me.PB_Video_Search = New System.Windows.Forms.PictureBox()
         Me.TB_Video_Search = New System.Windows.Forms.TextBox()
+        Me.Label11 = New System.Windows.Forms.Label()
         Me.Label_Line_VideoGallery2 = New System.Windows.Forms.Label()
         Me.PB_Youtube_6 = New System.Windows.Forms.PictureBox()
         Me.PB_Youtube_5 = New System.Windows.Forms.PictureBox()
@@ -231,6 +239,7 @@ Partial Class Form_Main
         Me.ListView_VGallery_TVSeries = New System.Windows.Forms.ListView()
         Me.ColumnHeader_Video_TV = CType(New System.Windows.Forms.ColumnHeader(), System.Windows.Forms.ColumnHeader)
         Me.PB_Rotate_Videos = New System.Windows.Forms.PictureBox()
+        Me.Label12 = New System.Windows.Forms.Label()
         Me.PB_Youtube_4 = New System.Windows.Forms.PictureBox()
         Me.PB_Youtube_3 = New System.Windows.Forms.PictureBox()
         Me.PB_Youtube_2 = New System.Windows.Forms.PictureBox()
@@ -250,14 +259,17 @@ Partial Class Form_Main
         Me.Label_Bloopers_Indexed = New System.Windows.Forms.Label()
         Me.Label_Bloopers_Disclaimer = New System.Windows.Forms.Label()
         Me.PB_Rotate_Bloopers = New System.Windows.Forms.PictureBox()
+        Me.Label16 = New System.Windows.Forms.Label()
         Me.PB_Bloopers_Search = New System.Windows.Forms.PictureBox()
         Me.TB_Bloopers_Search = New System.Windows.Forms.TextBox()
+        Me.Label15 = New System.Windows.Forms.Label()
         Me.ListView_Bloopers = New System.Windows.Forms.ListView()
         Me.ColumnHeader_Bloopers = CType(New System.Windows.Forms.ColumnHeader(), System.Windows.Forms.ColumnHeader)
         Me.WebBrowser_Bloopers = New System.Windows.Forms.WebBrowser()
         Me.PB_Search_Highlight = New System.Windows.Forms.PictureBox()
         Me.PB_Filter_Clear = New System.Windows.Forms.PictureBox()
         Me.TB_Filter = New System.Windows.Forms.TextBox()
+        Me.Label14 = New System.Windows.Forms.Label()
         Me.PB_Config = New System.Windows.Forms.PictureBox()
         Me.PictureBox_Star0 = New System.Windows.Forms.PictureBox()
         Me.PictureBox_Star1 = New System.Windows.Forms.PictureBox()
@@ -304,6 +316,7 @@ Partial Class Form_Main
         Me.CMS_Info = New System.Windows.Forms.ContextMenuStrip(Me.components)
         Me.TSM_Info = New System.Windows.Forms.ToolStripMenuItem()
         Me.Label_Data_Line = New System.Windows.Forms.Label()
+        Me.Label5 = New System.Windows.Forms.Label()
         Me.TreeView_TV = New System.Windows.Forms.TreeView()
         Me.PBAR_Tree = New System.Windows.Forms.ProgressBar()
         Me.FolderBrowserDialog_TV = New System.Windows.Forms.FolderBrowserDialog()
@@ -532,6 +545,7 @@ Partial Class Form_Main
         Me.TabPage_AddSeries.Controls.Add(Me.Button_AddSeries)
         Me.TabPage_AddSeries.Controls.Add(Me.TB_SearchOverview)
         Me.TabPage_AddSeries.Controls.Add(Me.CB_Category)
+        Me.TabPage_AddSeries.Controls.Add(Me.Label1)
         Me.TabPage_AddSeries.Controls.Add(Me.PBAR_SearchBanner)
         Me.TabPage_AddSeries.Controls.Add(Me.PB_SearchBanner)
         Me.TabPage_AddSeries.Controls.Add(Me.PB_GetData)
@@ -604,6 +618,21 @@ Partial Class Form_Main
         Me.CB_Category.Name = "CB_Category"
         Me.CB_Category.Size = New System.Drawing.Size(230, 21)
         Me.CB_Category.TabIndex = 83
+        '
+        'Label1
+        '
+        Me.Label1.Anchor = CType(((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left) _
+                    Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Label1.BackColor = System.Drawing.Color.Gainsboro
+        Me.Label1.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
+        Me.Label1.Font = New System.Drawing.Font("Arial", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label1.ForeColor = System.Drawing.Color.Black
+        Me.Label1.Location = New System.Drawing.Point(5, 453)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Size = New System.Drawing.Size(96, 20)
+        Me.Label1.TabIndex = 84
+        Me.Label1.Text = "Category"
+        Me.Label1.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         '
         'PBAR_SearchBanner
         '
@@ -710,7 +739,9 @@ Partial Class Form_Main
         Me.TabPage_Series.Controls.Add(Me.PB_Location_M)
         Me.TabPage_Series.Controls.Add(Me.PB_Location)
         Me.TabPage_Series.Controls.Add(Me.CB_Series_Location)
+        Me.TabPage_Series.Controls.Add(Me.Label8)
         Me.TabPage_Series.Controls.Add(Me.TB_Series_Network)
+        Me.TabPage_Series.Controls.Add(Me.Label4)
         Me.TabPage_Series.Controls.Add(Me.CK_Watched)
         Me.TabPage_Series.Controls.Add(Me.PBAR_Banner)
         Me.TabPage_Series.Controls.Add(Me.PBAR_Screen)
@@ -730,10 +761,14 @@ Partial Class Form_Main
         Me.TabPage_Series.Controls.Add(Me.Label_EpOverview)
         Me.TabPage_Series.Controls.Add(Me.TB_Series_Overview)
         Me.TabPage_Series.Controls.Add(Me.TB_Series_Genre)
+        Me.TabPage_Series.Controls.Add(Me.Label10)
         Me.TabPage_Series.Controls.Add(Me.TB_Series_PG)
+        Me.TabPage_Series.Controls.Add(Me.Label9)
         Me.TabPage_Series.Controls.Add(Me.PB_Series_Season)
         Me.TabPage_Series.Controls.Add(Me.TB_Series_Director)
+        Me.TabPage_Series.Controls.Add(Me.Label7)
         Me.TabPage_Series.Controls.Add(Me.TB_Series_Writer)
+        Me.TabPage_Series.Controls.Add(Me.Label6)
         Me.TabPage_Series.Controls.Add(Me.TB_Series_Episode)
         Me.TabPage_Series.Controls.Add(Me.TB_Series_Ep_Title)
         Me.TabPage_Series.Controls.Add(Me.TB_Series_Aired)
@@ -832,6 +867,19 @@ Partial Class Form_Main
         Me.CB_Series_Location.Size = New System.Drawing.Size(191, 21)
         Me.CB_Series_Location.TabIndex = 87
         '
+        'Label8
+        '
+        Me.Label8.BackColor = System.Drawing.Color.Gainsboro
+        Me.Label8.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
+        Me.Label8.Font = New System.Drawing.Font("Arial", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label8.ForeColor = System.Drawing.Color.Black
+        Me.Label8.Location = New System.Drawing.Point(279, 266)
+        Me.Label8.Name = "Label8"
+        Me.Label8.Size = New System.Drawing.Size(62, 20)
+        Me.Label8.TabIndex = 86
+        Me.Label8.Text = "Location"
+        Me.Label8.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
         'TB_Series_Network
         '
         Me.TB_Series_Network.BackColor = System.Drawing.Color.White
@@ -841,6 +889,19 @@ Partial Class Form_Main
         Me.TB_Series_Network.ReadOnly = True
         Me.TB_Series_Network.Size = New System.Drawing.Size(204, 20)
         Me.TB_Series_Network.TabIndex = 84
+        '
+        'Label4
+        '
+        Me.Label4.BackColor = System.Drawing.Color.Gainsboro
+        Me.Label4.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
+        Me.Label4.Font = New System.Drawing.Font("Arial", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label4.ForeColor = System.Drawing.Color.Black
+        Me.Label4.Location = New System.Drawing.Point(113, 291)
+        Me.Label4.Name = "Label4"
+        Me.Label4.Size = New System.Drawing.Size(56, 20)
+        Me.Label4.TabIndex = 83
+        Me.Label4.Text = "Network"
+        Me.Label4.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         '
         'CK_Watched
         '
@@ -1021,6 +1082,19 @@ Partial Class Form_Main
         Me.TB_Series_Genre.Size = New System.Drawing.Size(387, 20)
         Me.TB_Series_Genre.TabIndex = 36
         '
+        'Label10
+        '
+        Me.Label10.BackColor = System.Drawing.Color.Gainsboro
+        Me.Label10.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
+        Me.Label10.Font = New System.Drawing.Font("Arial", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label10.ForeColor = System.Drawing.Color.Black
+        Me.Label10.Location = New System.Drawing.Point(113, 240)
+        Me.Label10.Name = "Label10"
+        Me.Label10.Size = New System.Drawing.Size(56, 20)
+        Me.Label10.TabIndex = 37
+        Me.Label10.Text = "Genre"
+        Me.Label10.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
         'TB_Series_PG
         '
         Me.TB_Series_PG.BackColor = System.Drawing.Color.White
@@ -1030,6 +1104,19 @@ Partial Class Form_Main
         Me.TB_Series_PG.ReadOnly = True
         Me.TB_Series_PG.Size = New System.Drawing.Size(94, 20)
         Me.TB_Series_PG.TabIndex = 34
+        '
+        'Label9
+        '
+        Me.Label9.BackColor = System.Drawing.Color.Gainsboro
+        Me.Label9.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
+        Me.Label9.Font = New System.Drawing.Font("Arial", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label9.ForeColor = System.Drawing.Color.Black
+        Me.Label9.Location = New System.Drawing.Point(113, 266)
+        Me.Label9.Name = "Label9"
+        Me.Label9.Size = New System.Drawing.Size(56, 20)
+        Me.Label9.TabIndex = 35
+        Me.Label9.Text = "PG"
+        Me.Label9.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         '
         'PB_Series_Season
         '
@@ -1054,6 +1141,19 @@ Partial Class Form_Main
         Me.TB_Series_Director.Size = New System.Drawing.Size(387, 20)
         Me.TB_Series_Director.TabIndex = 28
         '
+        'Label7
+        '
+        Me.Label7.BackColor = System.Drawing.Color.Gainsboro
+        Me.Label7.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
+        Me.Label7.Font = New System.Drawing.Font("Arial", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label7.ForeColor = System.Drawing.Color.Black
+        Me.Label7.Location = New System.Drawing.Point(113, 188)
+        Me.Label7.Name = "Label7"
+        Me.Label7.Size = New System.Drawing.Size(56, 20)
+        Me.Label7.TabIndex = 29
+        Me.Label7.Text = "Director"
+        Me.Label7.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
         'TB_Series_Writer
         '
         Me.TB_Series_Writer.BackColor = System.Drawing.Color.White
@@ -1063,6 +1163,19 @@ Partial Class Form_Main
         Me.TB_Series_Writer.ReadOnly = True
         Me.TB_Series_Writer.Size = New System.Drawing.Size(387, 20)
         Me.TB_Series_Writer.TabIndex = 26
+        '
+        'Label6
+        '
+        Me.Label6.BackColor = System.Drawing.Color.Gainsboro
+        Me.Label6.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
+        Me.Label6.Font = New System.Drawing.Font("Arial", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label6.ForeColor = System.Drawing.Color.Black
+        Me.Label6.Location = New System.Drawing.Point(113, 214)
+        Me.Label6.Name = "Label6"
+        Me.Label6.Size = New System.Drawing.Size(56, 20)
+        Me.Label6.TabIndex = 27
+        Me.Label6.Text = "Writer"
+        Me.Label6.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         '
         'TB_Series_Episode
         '
@@ -1971,12 +2084,14 @@ Partial Class Form_Main
         Me.TabPage_VideoGallery.Controls.Add(Me.PB_Youtube_7)
         Me.TabPage_VideoGallery.Controls.Add(Me.PB_Video_Search)
         Me.TabPage_VideoGallery.Controls.Add(Me.TB_Video_Search)
+        Me.TabPage_VideoGallery.Controls.Add(Me.Label11)
         Me.TabPage_VideoGallery.Controls.Add(Me.Label_Line_VideoGallery2)
         Me.TabPage_VideoGallery.Controls.Add(Me.PB_Youtube_6)
         Me.TabPage_VideoGallery.Controls.Add(Me.PB_Youtube_5)
         Me.TabPage_VideoGallery.Controls.Add(Me.Label_VideoGallery_Indexed)
         Me.TabPage_VideoGallery.Controls.Add(Me.ListView_VGallery_TVSeries)
         Me.TabPage_VideoGallery.Controls.Add(Me.PB_Rotate_Videos)
+        Me.TabPage_VideoGallery.Controls.Add(Me.Label12)
         Me.TabPage_VideoGallery.Controls.Add(Me.PB_Youtube_4)
         Me.TabPage_VideoGallery.Controls.Add(Me.PB_Youtube_3)
         Me.TabPage_VideoGallery.Controls.Add(Me.PB_Youtube_2)
@@ -2050,6 +2165,19 @@ Partial Class Form_Main
         Me.TB_Video_Search.Name = "TB_Video_Search"
         Me.TB_Video_Search.Size = New System.Drawing.Size(176, 20)
         Me.TB_Video_Search.TabIndex = 86
+        '
+        'Label11
+        '
+        Me.Label11.BackColor = System.Drawing.Color.Gainsboro
+        Me.Label11.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
+        Me.Label11.Font = New System.Drawing.Font("Arial", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label11.ForeColor = System.Drawing.Color.Black
+        Me.Label11.Location = New System.Drawing.Point(3, 2)
+        Me.Label11.Name = "Label11"
+        Me.Label11.Size = New System.Drawing.Size(59, 20)
+        Me.Label11.TabIndex = 85
+        Me.Label11.Text = "Search"
+        Me.Label11.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
         'Label_Line_VideoGallery2
         '
@@ -2133,6 +2261,16 @@ Partial Class Form_Main
         Me.PB_Rotate_Videos.SizeMode = System.Windows.Forms.PictureBoxSizeMode.AutoSize
         Me.PB_Rotate_Videos.TabIndex = 78
         Me.PB_Rotate_Videos.TabStop = False
+        '
+        'Label12
+        '
+        Me.Label12.BackColor = System.Drawing.Color.Transparent
+        Me.Label12.Location = New System.Drawing.Point(274, 202)
+        Me.Label12.Name = "Label12"
+        Me.Label12.Size = New System.Drawing.Size(286, 16)
+        Me.Label12.TabIndex = 55
+        Me.Label12.Text = "Random videos"
+        Me.Label12.TextAlign = System.Drawing.ContentAlignment.TopCenter
         '
         'PB_Youtube_4
         '
@@ -2242,8 +2380,10 @@ Partial Class Form_Main
         Me.TabPage_Bloopers.Controls.Add(Me.Label_Bloopers_Indexed)
         Me.TabPage_Bloopers.Controls.Add(Me.Label_Bloopers_Disclaimer)
         Me.TabPage_Bloopers.Controls.Add(Me.PB_Rotate_Bloopers)
+        Me.TabPage_Bloopers.Controls.Add(Me.Label16)
         Me.TabPage_Bloopers.Controls.Add(Me.PB_Bloopers_Search)
         Me.TabPage_Bloopers.Controls.Add(Me.TB_Bloopers_Search)
+        Me.TabPage_Bloopers.Controls.Add(Me.Label15)
         Me.TabPage_Bloopers.Controls.Add(Me.ListView_Bloopers)
         Me.TabPage_Bloopers.Controls.Add(Me.WebBrowser_Bloopers)
         Me.TabPage_Bloopers.Location = New System.Drawing.Point(4, 22)
@@ -2376,6 +2516,16 @@ Partial Class Form_Main
         Me.PB_Rotate_Bloopers.TabIndex = 93
         Me.PB_Rotate_Bloopers.TabStop = False
         '
+        'Label16
+        '
+        Me.Label16.BackColor = System.Drawing.Color.Transparent
+        Me.Label16.Location = New System.Drawing.Point(456, 5)
+        Me.Label16.Name = "Label16"
+        Me.Label16.Size = New System.Drawing.Size(87, 16)
+        Me.Label16.TabIndex = 92
+        Me.Label16.Text = "Random videos"
+        Me.Label16.TextAlign = System.Drawing.ContentAlignment.TopCenter
+        '
         'PB_Bloopers_Search
         '
         Me.PB_Bloopers_Search.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
@@ -2396,6 +2546,19 @@ Partial Class Form_Main
         Me.TB_Bloopers_Search.Name = "TB_Bloopers_Search"
         Me.TB_Bloopers_Search.Size = New System.Drawing.Size(299, 20)
         Me.TB_Bloopers_Search.TabIndex = 90
+        '
+        'Label15
+        '
+        Me.Label15.BackColor = System.Drawing.Color.Gainsboro
+        Me.Label15.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
+        Me.Label15.Font = New System.Drawing.Font("Arial", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label15.ForeColor = System.Drawing.Color.Black
+        Me.Label15.Location = New System.Drawing.Point(36, 258)
+        Me.Label15.Name = "Label15"
+        Me.Label15.Size = New System.Drawing.Size(59, 20)
+        Me.Label15.TabIndex = 89
+        Me.Label15.Text = "Search"
+        Me.Label15.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
         'ListView_Bloopers
         '
@@ -2463,6 +2626,19 @@ Partial Class Form_Main
         Me.TB_Filter.Name = "TB_Filter"
         Me.TB_Filter.Size = New System.Drawing.Size(190, 20)
         Me.TB_Filter.TabIndex = 32
+        '
+        'Label14
+        '
+        Me.Label14.BackColor = System.Drawing.Color.Gainsboro
+        Me.Label14.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
+        Me.Label14.Font = New System.Drawing.Font("Arial", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label14.ForeColor = System.Drawing.Color.Black
+        Me.Label14.Location = New System.Drawing.Point(4, 73)
+        Me.Label14.Name = "Label14"
+        Me.Label14.Size = New System.Drawing.Size(91, 20)
+        Me.Label14.TabIndex = 84
+        Me.Label14.Text = "Find a series"
+        Me.Label14.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
         'PB_Config
         '
@@ -2855,6 +3031,18 @@ Partial Class Form_Main
         Me.Label_Data_Line.Size = New System.Drawing.Size(280, 5)
         Me.Label_Data_Line.TabIndex = 82
         '
+        'Label5
+        '
+        Me.Label5.AutoSize = True
+        Me.Label5.BackColor = System.Drawing.Color.Transparent
+        Me.Label5.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label5.ForeColor = System.Drawing.Color.Black
+        Me.Label5.Location = New System.Drawing.Point(49, 50)
+        Me.Label5.Name = "Label5"
+        Me.Label5.Size = New System.Drawing.Size(283, 13)
+        Me.Label5.TabIndex = 81
+        Me.Label5.Text = "Data downloaded from thetvdb.com (an open tv database)"
+        '
         'TreeView_TV
         '
         Me.TreeView_TV.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
@@ -3063,9 +3251,11 @@ Partial Class Form_Main
         Me.Controls.Add(Me.PB_Search_Highlight)
         Me.Controls.Add(Me.TreeView_TV)
         Me.Controls.Add(Me.Label_Data_Line)
+        Me.Controls.Add(Me.Label5)
         Me.Controls.Add(Me.PB_Filter_Clear)
         Me.Controls.Add(Me.Label_CompactDB)
         Me.Controls.Add(Me.TB_Filter)
+        Me.Controls.Add(Me.Label14)
         Me.Controls.Add(Me.PB_CompactDB)
         Me.Controls.Add(Me.PB_Rotate_Fanart)
         Me.Controls.Add(Me.PB_RND_IMG_4)

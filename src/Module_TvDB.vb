@@ -359,6 +359,9 @@ Module Module_TvDB
                     .Location = New Point(0, 0)
                     .Cursor = Cursors.Hand
                     .Image = Read_Image(my_ImageFile, True)
+                    ' Mono sizes an AutoSize box only once it has a parent, so the size is taken
+                    ' from the image here, as .NET's AutoSize does.
+                    .Size = .Image.Size
                     .Tag = my_ImageFile
                     ' The size is read after the image is assigned in AutoSize mode and before any
                     ' scaling, so the title shows the original pixel size.

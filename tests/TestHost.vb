@@ -106,6 +106,8 @@ Public Module TestHost
         File.WriteAllText(Data_Path() & "Config.ini", "proxy=Y" & vbLf & "proxyAddress=127.0.0.1" & vbLf & "proxyPort=" & StandIn_Port & vbLf _
                           & "seriesLanguage=en" & vbLf & my_Settings)
         MsgBox_Texts.Clear() : MsgBox_Answers.Clear() : Dialog_Handler = Nothing
+        ' the state a new start of the program has
+        Free_TvDB.PRG_OFFLINE_Mode = False : Free_TvDB.GLB_Timer_CK_count = 0 : Free_TvDB.GLB_Timer_CK_onlyStats = False
     End Sub
 
     '   starts the main window as the program does
