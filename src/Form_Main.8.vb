@@ -465,13 +465,15 @@ Partial Public Class Form_Main
             End If
 
             ' --- loop management
+            If my_SW_Found Then Exit For
             my_Prev_Season = i
         Next
 
         ' if there are seasons in the database that are not in the xml series data, remove them
         my_PrevWatched = 0
         ' Rows for this id whose season is not in my_HT are deleted.
-        If PRV_DB_Series.RS_Search("id='" & my_ID & "'") Then
+        ' After one season was found the loop ended early and my_HT is incomplete, so none is deleted.
+        If Not my_SW_Found AndAlso PRV_DB_Series.RS_Search("id='" & my_ID & "'") Then
             For my_PrevWatched = 0 To PRV_DB_Series.RS_SearchResult.Length - 1
                 my_DB_Season = Read_DSItem(PRV_DB_Series.RS_SearchResult(my_PrevWatched).Item("season"), "")
                 If Not my_HT.ContainsKey(my_DB_Season) Then PRV_DB_Series.RS_Delete("id='" & my_ID & "' and season='" & my_DB_Season & "'")

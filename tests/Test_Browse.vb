@@ -4,10 +4,22 @@ Imports Free_TvDB
 
 '   one started window with "Harbor Lights" (70001) added, shared by the browsing tests
 Public Class Browse_Fixture
+    Implements IDisposable
+
     Public Sub New()
         Reset_Data()
         Start_Main()
         Add_Series("harbor", "70001")
+    End Sub
+
+    '   closes the window, so that none of its timers is still talking to the stand-in when the runner ends
+    Public Sub Dispose() Implements IDisposable.Dispose
+        UI(Sub()
+               If Free_TvDB.My.MyProject.Forms.m_Form_Main IsNot Nothing Then
+                   Free_TvDB.My.MyProject.Forms.m_Form_Main.Close()
+                   Free_TvDB.My.MyProject.Forms.Form_Main = Nothing
+               End If
+           End Sub)
     End Sub
 End Class
 
