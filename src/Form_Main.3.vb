@@ -28,6 +28,8 @@ Partial Public Class Form_Main
             ' without saving the tree state or the window settings below.
             If MessageBox.Show("The software is initializing the database, are you sure you want to exit? This may cause some errors.", PRG_Name, MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation) = 7 Then
                 e.Cancel = True
+            Else
+                PRG_Exit = True                 'the loading ends the program when it returns
             End If
             Exit Sub
         End If
@@ -135,6 +137,7 @@ Partial Public Class Form_Main
             Config_Save("formY", CStr(Location.Y), "", False, False)
 
         End If
+        PRG_Exit = True                         'long loops still running stop
 
     End Sub
 

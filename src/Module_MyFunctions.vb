@@ -21,8 +21,7 @@ Module Module_MyFunctions
     Public PRG_Loading As Boolean = False               'start-up in progress
     Public PRG_Busy As Boolean = False                  'ui busy (fanart rotation skipped)
     ''' <summary>
-    ''' Polled by the long loops and at the end of the start-up. No routine sets it: the MD5 check
-    ''' of the executable only logs.
+    ''' Polled by the long loops and at the end of the start-up; set when the main window closes.
     ''' </summary>
     Public PRG_Exit As Boolean = False                  'request to quit
     Public PRG_OFFLINE_Mode As Boolean = False          'offline state, set through Offline_Mode

@@ -107,13 +107,14 @@ Public Module TestHost
                           & "seriesLanguage=en" & vbLf & my_Settings)
         MsgBox_Texts.Clear() : MsgBox_Answers.Clear() : Dialog_Handler = Nothing
         ' the state a new start of the program has
-        Free_TvDB.PRG_OFFLINE_Mode = False : Free_TvDB.GLB_Timer_CK_count = 0 : Free_TvDB.GLB_Timer_CK_onlyStats = False
+        Free_TvDB.PRG_OFFLINE_Mode = False : Free_TvDB.PRG_Exit = False : Free_TvDB.GLB_Timer_CK_count = 0 : Free_TvDB.GLB_Timer_CK_onlyStats = False
     End Sub
 
     '   starts the main window as the program does
     Public Function Start_Main() As Free_TvDB.Form_Main
         ' the program's own Load handler runs first, then this one
         Dim my_Loaded As Boolean = False
+        Free_TvDB.PRG_Exit = False                                  'as a new start of the program has it
         UI(Sub()
                AddHandler Free_TvDB.My.MyProject.Forms.Form_Main.Load, Sub() my_Loaded = True
                Free_TvDB.My.MyProject.Forms.Form_Main.Show()

@@ -20,6 +20,7 @@ Public Class Test_Start
         Assert.Contains("formX=12", my_Config)
         Assert.Contains("formY=34", my_Config)
         Assert.Contains("formW=", my_Config)
+        Assert.True(PRG_Exit)
     End Sub
 
 End Class
