@@ -6,7 +6,6 @@ Partial Public Class Form_TvDB
    Private Sub Form_TVShowDB_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
       Dim StartOK As Boolean = True
       Init_PRG_Data(Application.ExecutablePath)
-      DAT_PathTemp = DAT_Path & "tempData\"
 
       PRV_DB_VideoHT = New Hashtable
       Me.Text = PRG_Name

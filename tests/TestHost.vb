@@ -94,12 +94,7 @@ Public Module TestHost
 
     '   a clean data folder whose settings point the program at the stand-in
     Public Sub Reset_Data(Optional ByVal my_Settings As String = "")
-        UI(Sub()
-               If Free_TvDB.My.MyProject.Forms.m_Form_Main IsNot Nothing Then
-                   Free_TvDB.My.MyProject.Forms.m_Form_Main.Close()
-                   Free_TvDB.My.MyProject.Forms.Form_Main = Nothing
-               End If
-           End Sub)
+        Close_Main()
         For Each my_Dir In {"DB_Data", "BackupDB", "tempData"}
             If Directory.Exists(Data_Path() & my_Dir) Then Directory.Delete(Data_Path() & my_Dir, True)
         Next
@@ -108,6 +103,16 @@ Public Module TestHost
         MsgBox_Texts.Clear() : MsgBox_Answers.Clear() : Dialog_Handler = Nothing
         ' the state a new start of the program has
         Free_TvDB.PRG_OFFLINE_Mode = False : Free_TvDB.PRG_Exit = False : Free_TvDB.GLB_Timer_CK_count = 0 : Free_TvDB.GLB_Timer_CK_onlyStats = False
+    End Sub
+
+    '   closes the main window (its data stays); the next start makes a new one
+    Public Sub Close_Main()
+        UI(Sub()
+               If Free_TvDB.My.MyProject.Forms.m_Form_Main IsNot Nothing Then
+                   Free_TvDB.My.MyProject.Forms.m_Form_Main.Close()
+                   Free_TvDB.My.MyProject.Forms.Form_Main = Nothing
+               End If
+           End Sub)
     End Sub
 
     '   starts the main window as the program does
@@ -121,6 +126,12 @@ Public Module TestHost
            End Sub)
         Wait_For(Function() my_Loaded, 120)
         Return Main_Window()
+    End Function
+
+    '   a clean data folder and the main window started on it, as a new run of the program
+    Public Function Fresh_Start(Optional ByVal my_Settings As String = "") As Free_TvDB.Form_Main
+        Reset_Data(my_Settings)
+        Return Start_Main()
     End Function
 
     '   raises a control's event as the user's action does: Click, MouseClick, MouseUp, KeyUp, ...
@@ -146,5 +157,56 @@ Public Module TestHost
            End Sub)
         Raise(my_Main.Button_AddSeries, "Click")
     End Sub
+
+    '   a right click on a tree node: the tree raises NodeMouseClick, which aims the series / season menus at it
+    Public Sub Right_Click_Node(ByVal my_Main As Free_TvDB.Form_Main, ByVal my_Node As TreeNode)
+        Dim my_Method = GetType(TreeView).GetMethod("OnNodeMouseClick", BindingFlags.NonPublic Or BindingFlags.Instance)
+        UI(Sub() my_Method.Invoke(my_Main.TreeView_TV, {New TreeNodeMouseClickEventArgs(my_Node, MouseButtons.Right, 1, 5, 5)}))
+    End Sub
+
+    '   the value of a key in Config.ini (Nothing when the key is not there)
+    Public Function Config_Value(ByVal my_Key As String) As String
+        For Each my_Line In File.ReadAllLines(Data_Path() & "Config.ini")
+            If my_Line.StartsWith(my_Key & "=") Then Return my_Line.Substring(my_Key.Length + 1)
+        Next
+        Return Nothing
+    End Function
+
+    '   the size of a log in the data folder (0 when there is none yet): where to read it from later
+    Public Function Log_Size(ByVal my_File As String) As Long
+        If Not File.Exists(Data_Path() & my_File) Then Return 0
+        Return New FileInfo(Data_Path() & my_File).Length
+    End Function
+
+    '   a log (the stand-in's, written by another process, or the program's) from a position on
+    Public Function Read_Log(ByVal my_File As String, ByVal my_From As Long) As String
+        If Not File.Exists(Data_Path() & my_File) Then Return ""
+        Using my_Stream As New FileStream(Data_Path() & my_File, FileMode.Open, FileAccess.Read, FileShare.ReadWrite Or FileShare.Delete)
+            my_Stream.Position = Math.Min(my_From, my_Stream.Length)
+            Using my_Reader As New StreamReader(my_Stream)
+                Return my_Reader.ReadToEnd
+            End Using
+        End Using
+    End Function
+
+    '   waits until the log holds the text (the stand-in writes a line after its answer), then my_Settle ms more for lines that must not come
+    Public Function Wait_Log(ByVal my_File As String, ByVal my_From As Long, ByVal my_Text As String, Optional ByVal my_Settle As Integer = 0) As String
+        Dim my_End As Date = Now.AddSeconds(20)
+        Do Until Read_Log(my_File, my_From).Contains(my_Text) Or Now > my_End
+            Thread.Sleep(100)
+        Loop
+        Thread.Sleep(my_Settle)
+        Return Read_Log(my_File, my_From)
+    End Function
+
+    '   the whole request log of the stand-in (it is still being written)
+    Public Function StandIn_Log() As String
+        Return Read_Log("standin.log", 0)
+    End Function
+
+    '   the whole log of the program, FreeTvDB.log ("" when there is none yet)
+    Public Function Program_Log() As String
+        Return Read_Log("FreeTvDB.log", 0)
+    End Function
 
 End Module

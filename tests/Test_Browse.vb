@@ -1,4 +1,3 @@
-Imports System.Reflection
 Imports System.Text.RegularExpressions
 Imports Free_TvDB
 
@@ -7,19 +6,13 @@ Public Class Browse_Fixture
     Implements IDisposable
 
     Public Sub New()
-        Reset_Data()
-        Start_Main()
+        Fresh_Start()
         Add_Series("harbor", "70001")
     End Sub
 
     '   closes the window, so that none of its timers is still talking to the stand-in when the runner ends
     Public Sub Dispose() Implements IDisposable.Dispose
-        UI(Sub()
-               If Free_TvDB.My.MyProject.Forms.m_Form_Main IsNot Nothing Then
-                   Free_TvDB.My.MyProject.Forms.m_Form_Main.Close()
-                   Free_TvDB.My.MyProject.Forms.Form_Main = Nothing
-               End If
-           End Sub)
+        Close_Main()
     End Sub
 End Class
 
@@ -46,19 +39,9 @@ Public Class Test_Browse
            End Sub)
     End Sub
 
-    '   right-click on a node: the tree raises NodeMouseClick
-    Private Sub Right_Click_Node(ByVal my_Main As Form_Main, ByVal my_Node As TreeNode)
-        Dim my_Method = GetType(TreeView).GetMethod("OnNodeMouseClick", BindingFlags.NonPublic Or BindingFlags.Instance)
-        UI(Sub() my_Method.Invoke(my_Main.TreeView_TV, {New TreeNodeMouseClickEventArgs(my_Node, MouseButtons.Right, 1, 5, 5)}))
-    End Sub
-
     '   requests for the series zip of 70001 in the stand-in's log
     Private Function Zip_Requests() As Integer
-        Dim my_Log As String
-        Using my_Stream As New FileStream(Data_Path() & "standin.log", FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
-            my_Log = New StreamReader(my_Stream).ReadToEnd
-        End Using
-        Return Regex.Matches(my_Log, "/series/70001/all/en\.zip").Count
+        Return Regex.Matches(StandIn_Log(), "/series/70001/all/en\.zip").Count
     End Function
 
     Private Function Ends_With(ByVal my_Path As Object, ByVal my_End As String) As Boolean
@@ -151,10 +134,7 @@ Public Class Test_Browse
     <Fact>
     Public Sub Browse_Refreshes_Series_Data_Older_Than_Seven_Days()
         ' the library rows were last updated long ago, and automatic updating is off
-        UI(Sub()
-               Free_TvDB.My.MyProject.Forms.m_Form_Main.Close()
-               Free_TvDB.My.MyProject.Forms.Form_Main = Nothing
-           End Sub)
+        Close_Main()
         Dim my_DBFile As String = Data_Path() & "DB_Data/TvSeriesDB.xml"
         File.WriteAllText(my_DBFile, Regex.Replace(File.ReadAllText(my_DBFile), "<lastupd>[^<]*</lastupd>", "<lastupd>2000-01-31</lastupd>"))
         Dim my_Config As String = File.ReadAllText(Data_Path() & "Config.ini").TrimEnd(vbLf) & vbLf

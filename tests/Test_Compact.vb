@@ -1,15 +1,7 @@
-Imports System.Reflection
 Imports Free_TvDB
 
 '   compacting the database (K1–K2), opened from the main window (M38)
 Public Class Test_Compact
-
-    '   a fresh start of the program on a clean data folder (a start is a new process: online)
-    Private Function Start_Online() As Form_Main
-        Reset_Data()
-        PRG_OFFLINE_Mode = False
-        Return Start_Main()
-    End Function
 
     Private Function Images() As String
         Return Data_Path() & "DB_Data/images/"
@@ -44,8 +36,7 @@ Public Class Test_Compact
     '   opens the series menu on a tree node (right click) and deletes the series, answering Yes
     Private Sub Delete_Series(ByVal my_Main As Form_Main, ByVal my_ID As String)
         Dim my_Node = Series_Node(my_Main, my_ID)
-        Dim my_Method = GetType(TreeView).GetMethod("OnNodeMouseClick", BindingFlags.NonPublic Or BindingFlags.Instance)
-        UI(Sub() my_Method.Invoke(my_Main.TreeView_TV, {New TreeNodeMouseClickEventArgs(my_Node, MouseButtons.Right, 1, 5, 5)}))
+        Right_Click_Node(my_Main, my_Node)
         Raise(my_Main.TSM_Del_Series, "Click")
     End Sub
 
@@ -55,7 +46,7 @@ Public Class Test_Compact
 
     <Fact>
     Public Sub Compact_Shows_The_Size_And_Removes_The_Pictures_Of_Removed_Series()
-        Dim my_Main = Start_Online()
+        Dim my_Main = Fresh_Start()
         Add_Series("harbor", "70001")
         Add_Series("desert", "70003")
         Browse_Series(my_Main, "70001", "tt7000101")
@@ -104,7 +95,7 @@ Public Class Test_Compact
 
     <Fact>
     Public Sub Compact_Empties_The_Ticked_Picture_Caches()
-        Dim my_Main = Start_Online()
+        Dim my_Main = Fresh_Start()
         Add_Series("harbor", "70001")
         Browse_Series(my_Main, "70001", "")
         Dim my_Kept = {"graphical", "seasons", "fanart"}.ToDictionary(Function(f) f, Function(f) Pictures(f))

@@ -4,23 +4,9 @@ Imports Free_TvDB
 '   exporting the library to a text, CSV or XML file (E1–E3), opened from the main window (M37)
 Public Class Test_Export
 
-    '   a fresh start of the program on a clean data folder (a start is a new process: online)
-    Private Function Start_Online() As Form_Main
-        Reset_Data()
-        PRG_OFFLINE_Mode = False
-        Return Start_Main()
-    End Function
-
     '   the export window the main window opened
     Private Function Export_Window() As Form_Export
         Return UI(Function() Free_TvDB.My.MyProject.Forms.m_Form_Export)
-    End Function
-
-    Private Function Config_Value(ByVal my_Key As String) As String
-        For Each my_Line In File.ReadAllLines(Data_Path() & "Config.ini")
-            If my_Line.StartsWith(my_Key & "=") Then Return my_Line.Substring(my_Key.Length + 1)
-        Next
-        Return Nothing
     End Function
 
     '   answers the Save dialog as the user does: types the file name and presses Save
@@ -53,7 +39,7 @@ Public Class Test_Export
 
     <Fact>
     Public Sub Export_Writes_TXT_CSV_And_XML_And_Remembers_The_Last_Choice()
-        Dim my_Main = Start_Online()
+        Dim my_Main = Fresh_Start()
         Add_Series("harbor", "70001")
         Add_Series("desert", "70003", "Drama")
         ' the library as the tree shows it: category, then the series ids under it
@@ -152,7 +138,7 @@ Public Class Test_Export
 
     <Fact>
     Public Sub Export_Refuses_An_Empty_Library_And_Asks_Before_Overwriting()
-        Dim my_Main = Start_Online()
+        Dim my_Main = Fresh_Start()
         Dim my_File = Data_Path() & "export_test_old.txt"
         File.Delete(my_File)
 

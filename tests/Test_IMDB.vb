@@ -1,4 +1,3 @@
-Imports System.Threading
 Imports Free_TvDB
 
 '   the IMDb pictures tab: the list cache, a page of thumbnails, paging, the stop button
@@ -8,8 +7,7 @@ Public Class Test_IMDB
 
     <Fact>
     Public Sub IMDb_Tab_Caches_The_List_And_Shows_Pages_Of_Thumbnails()
-        Reset_Data()
-        Dim my_Main = Start_Main()
+        Dim my_Main = Fresh_Start()
         Add_Series("harbor", "70001")
         Add_Series("harbor", "70002")
         UI(Sub() my_Main.TreeView_TV.SelectedNode = Nothing)
@@ -81,8 +79,7 @@ Public Class Test_IMDB
 
     <Fact>
     Public Sub IMDb_Stop_Button_Stops_Reading_The_List_And_Showing_Thumbnails()
-        Reset_Data()
-        Dim my_Main = Start_Main()
+        Dim my_Main = Fresh_Start()
         Add_Series("harbor", "70001")
         Add_Series("harbor", "70002")
         UI(Sub() my_Main.TabControl_Tv.SelectedTab = my_Main.TabPage_IMDB_Images)
@@ -141,33 +138,6 @@ Public Class Test_IMDB
 
     Private Function Page_Text(ByVal my_Main As Form_Main) As String
         Return UI(Function() my_Main.Panel_IMDB_Images.Controls.OfType(Of Label).Select(Function(l) l.Text).FirstOrDefault(Function(t) t.StartsWith("Page [")))
-    End Function
-
-    Private Function Log_Size(ByVal my_File As String) As Long
-        If Not File.Exists(Data_Path() & my_File) Then Return 0
-        Return New FileInfo(Data_Path() & my_File).Length
-    End Function
-
-    '   a log (the stand-in's, written by another process, or the program's) from a position on
-    Private Function Read_Log(ByVal my_File As String, ByVal my_From As Long) As String
-        If Not File.Exists(Data_Path() & my_File) Then Return ""
-        Using my_Stream As New FileStream(Data_Path() & my_File, FileMode.Open, FileAccess.Read, FileShare.ReadWrite Or FileShare.Delete)
-            my_Stream.Position = Math.Min(my_From, my_Stream.Length)
-            Using my_Reader As New StreamReader(my_Stream)
-                Return my_Reader.ReadToEnd
-            End Using
-        End Using
-    End Function
-
-    '   waits until the log holds the text (the stand-in writes a line after its answer), then
-    '   my_Settle ms more for lines that must not come
-    Private Function Wait_Log(ByVal my_File As String, ByVal my_From As Long, ByVal my_Text As String, Optional ByVal my_Settle As Integer = 0) As String
-        Dim my_End As Date = Now.AddSeconds(20)
-        Do Until Read_Log(my_File, my_From).Contains(my_Text) Or Now > my_End
-            Thread.Sleep(100)
-        Loop
-        Thread.Sleep(my_Settle)
-        Return Read_Log(my_File, my_From)
     End Function
 
 #End Region

@@ -1,4 +1,3 @@
-Imports System.Reflection
 Imports System.Threading
 Imports Free_TvDB
 
@@ -8,20 +7,9 @@ Public Class Test_Library
 
 #Region "helpers"
 
-    '   a clean data folder and the window started as a new run of the program does
-    Private Function Fresh_Start(Optional ByVal my_Settings As String = "") As Form_Main
-        Reset_Data(my_Settings)
-        ' a new run starts online: the flag is a program global that outlives a closed window
-        PRG_OFFLINE_Mode = False
-        Return Start_Main()
-    End Function
-
     '   closes the window and starts the program again on the same data
     Private Function Restart() As Form_Main
-        UI(Sub()
-               Free_TvDB.My.MyProject.Forms.m_Form_Main.Close()
-               Free_TvDB.My.MyProject.Forms.Form_Main = Nothing
-           End Sub)
+        Close_Main()
         Return Start_Main()
     End Function
 
@@ -44,12 +32,6 @@ Public Class Test_Library
         UI(Sub() my_Main.TreeView_TV.SelectedNode = my_Node)
     End Sub
 
-    '   a right click on a tree node, which aims the series / season menus at it
-    Private Sub Right_Click(ByVal my_Main As Form_Main, ByVal my_Node As TreeNode)
-        Dim my_Method = GetType(TreeView).GetMethod("OnNodeMouseClick", BindingFlags.NonPublic Or BindingFlags.Instance)
-        UI(Sub() my_Method.Invoke(my_Main.TreeView_TV, {New TreeNodeMouseClickEventArgs(my_Node, MouseButtons.Right, 1, 0, 0)}))
-    End Sub
-
     '   the rows of the library file (one per series and season) matching the filter
     Private Function Library_Rows(ByVal my_Filter As String) As DataRow()
         Dim my_DB As New Class_XMLDB(Data_Path() & "DB_Data/TvSeriesDB.xml")
@@ -68,11 +50,6 @@ Public Class Test_Library
         Return UI(Function() my_Items.Cast(Of Object).Select(Function(i) CStr(i)).ToList)
     End Function
 
-    Private Function Log_Text() As String
-        If Not File.Exists(Data_Path() & "FreeTvDB.log") Then Return ""
-        Return File.ReadAllText(Data_Path() & "FreeTvDB.log")
-    End Function
-
 #End Region
 
 #Region "closing the window (M2)"
@@ -80,7 +57,6 @@ Public Class Test_Library
     <Fact>
     Public Sub Close_Asks_While_Loading_Refuses_While_Saving_And_Keeps_The_Tree_State()
         Reset_Data()
-        PRG_OFFLINE_Mode = False
         ' a close asked for as soon as the start lets messages through, answered No
         MsgBox_Answers.Enqueue(DialogResult.No)
         Dim my_Loaded As Boolean = False
@@ -221,7 +197,7 @@ Public Class Test_Library
         Assert.Equal("2|3", Library_Value("70001", "1", "watched"))
 
         ' the whole season 2 from its menu: every episode number of the season (the untitled 4th too)
-        Right_Click(my_Main, Tree_Node(my_Main, 2, "70001\2"))
+        Right_Click_Node(my_Main, Tree_Node(my_Main, 2, "70001\2"))
         Raise(my_Main.TSM_SeasonWatched, "Click")
         Assert.Equal("1|2|3|4", Library_Value("70001", "2", "watched"))
         Assert.Equal("Season 02", UI(Function() Tree_Node(my_Main, 2, "70001\2").Text))
@@ -234,7 +210,7 @@ Public Class Test_Library
         Assert.Equal("2|3|4", Library_Value("70001", "2", "watched"))
         Assert.Equal("Season 02 (2/3 ep. watched)", UI(Function() Tree_Node(my_Main, 2, "70001\2").Text))
 
-        Right_Click(my_Main, Tree_Node(my_Main, 2, "70001\2"))
+        Right_Click_Node(my_Main, Tree_Node(my_Main, 2, "70001\2"))
         Raise(my_Main.TSM_SeasonNotWatched, "Click")
         Assert.Equal("", Library_Value("70001", "2", "watched"))
         Assert.Equal("Season 02 (not watched)", UI(Function() Tree_Node(my_Main, 2, "70001\2").Text))
@@ -242,12 +218,11 @@ Public Class Test_Library
 
         ' season 2's list edited by hand to "2|13": only whole numbers count (13 is not 1 or 3)
         Dim my_File = Data_Path() & "DB_Data/TvSeriesDB.xml"
-        UI(Sub() Free_TvDB.My.MyProject.Forms.m_Form_Main.Close())
+        Close_Main()
         Dim my_Text = File.ReadAllText(my_File)
         Dim my_Pos = my_Text.IndexOf("<season>2</season>")
         Dim my_End = my_Text.IndexOf("</series>", my_Pos)
         File.WriteAllText(my_File, my_Text.Substring(0, my_Pos) & my_Text.Substring(my_Pos, my_End - my_Pos).Replace("<watched></watched>", "<watched>2|13</watched>") & my_Text.Substring(my_End))
-        UI(Sub() Free_TvDB.My.MyProject.Forms.Form_Main = Nothing)
 
         ' after a restart the tree is built from the library file
         my_Main = Start_Main()
@@ -313,7 +288,7 @@ Public Class Test_Library
         Assert.Equal(Color.Gold, UI(Function() Tree_Node(my_Main, 1, "70002").BackColor))
 
         ' season 2, first answered No
-        Right_Click(my_Main, Tree_Node(my_Main, 2, "70001\2"))
+        Right_Click_Node(my_Main, Tree_Node(my_Main, 2, "70001\2"))
         MsgBox_Answers.Enqueue(DialogResult.No)
         Raise(my_Main.TSM_Del_Season, "Click")
         Assert.Contains("Delete [Harbor Lights] season 2 from database?", MsgBox_Texts)
@@ -327,7 +302,7 @@ Public Class Test_Library
         Assert.Equal(Color.White, UI(Function() Tree_Node(my_Main, 1, "70002").BackColor))
 
         ' the whole series: its rows, its node and its emptied category go; its data files stay
-        Right_Click(my_Main, Tree_Node(my_Main, 1, "70001"))
+        Right_Click_Node(my_Main, Tree_Node(my_Main, 1, "70001"))
         Assert.Equal("Delete series [Harbor Lights]", UI(Function() my_Main.TSM_Del_Series.Text))
         Raise(my_Main.TSM_Del_Series, "Click")
         Assert.Contains("Delete [Harbor Lights] from database?", MsgBox_Texts)
@@ -352,7 +327,7 @@ Public Class Test_Library
         UI(Sub() my_Main.CB_Series_Location.Text = "Library")
         Raise(my_Main.PB_Location, "Click")
 
-        Right_Click(my_Main, Tree_Node(my_Main, 1, "70001"))
+        Right_Click_Node(my_Main, Tree_Node(my_Main, 1, "70001"))
         UI(Sub() my_Main.TSCB_Series.SelectedIndex = my_Main.TSCB_Series.Items.IndexOf("Anime"))
         Assert.All(Library_Rows("id='70001'"), Sub(r) Assert.Equal("Anime", r("category").ToString))
         Assert.Equal(2, Library_Rows("id='70001'").Length)
@@ -363,7 +338,7 @@ Public Class Test_Library
         Assert.Equal("Library", Library_Value("70001", "1", "location"))
 
         ' the season menu moves the whole series; the emptied category goes
-        Right_Click(my_Main, Tree_Node(my_Main, 2, "70001\2"))
+        Right_Click_Node(my_Main, Tree_Node(my_Main, 2, "70001\2"))
         UI(Sub() my_Main.TSCB_Season.SelectedIndex = my_Main.TSCB_Season.Items.IndexOf("Drama"))
         Assert.All(Library_Rows("id='70001'"), Sub(r) Assert.Equal("Drama", r("category").ToString))
         Assert.Equal("Drama", UI(Function() Tree_Node(my_Main, 1, "70001").Parent.Name))
@@ -380,13 +355,13 @@ Public Class Test_Library
         Dim my_Main = Fresh_Start("clipboardEpisodesMask=<%series> <%season>x<%episode> <%episodetitle>" & vbLf & "clipboardEpisodesMaskSeparator=_")
         Add_Series("harbor", "70001")
 
-        Right_Click(my_Main, Tree_Node(my_Main, 1, "70001"))
+        Right_Click_Node(my_Main, Tree_Node(my_Main, 1, "70001"))
         Raise(my_Main.TSM_Copy_Episodes_0, "Click")
         Dim my_Lines = UI(Function() Clipboard.GetText()).Split({vbCrLf, vbLf}, StringSplitOptions.None)
         Assert.Equal({"Harbor_Lights_1x01_The_Lamp_Keeper", "Harbor_Lights_1x02_Low_Tide", "Harbor_Lights_1x03_Dark_Night",
                       "Harbor_Lights_2x01_New_Keeper", "Harbor_Lights_2x02_Fog_Bank", "Harbor_Lights_2x03_Signal_Fire", "Harbor_Lights_2x04_"}, my_Lines)
 
-        Right_Click(my_Main, Tree_Node(my_Main, 2, "70001\1"))
+        Right_Click_Node(my_Main, Tree_Node(my_Main, 2, "70001\1"))
         Raise(my_Main.TSM_Copy_Episodes_1, "Click")
         my_Lines = UI(Function() Clipboard.GetText()).Split({vbCrLf, vbLf}, StringSplitOptions.None)
         Assert.Equal({"Harbor_Lights_1x01_The_Lamp_Keeper", "Harbor_Lights_1x02_Low_Tide", "Harbor_Lights_1x03_Dark_Night"}, my_Lines)
@@ -436,7 +411,7 @@ Public Class Test_Library
     Public Sub Episode_Guide_Tab_For_A_Series_And_A_Season_Logs_No_Error()
         Dim my_Main = Fresh_Start()
         Add_Series("harbor", "70001")
-        Dim my_LogStart = Log_Text().Length
+        Dim my_LogStart = Program_Log().Length
 
         Select_Node(my_Main, Tree_Node(my_Main, 1, "70001"))
         UI(Sub() my_Main.TabControl_Tv.SelectedTab = my_Main.TabPage_Episodes)
@@ -444,7 +419,7 @@ Public Class Test_Library
         Select_Node(my_Main, Tree_Node(my_Main, 3, "70001\1\710102"))
         Assert.Same(UI(Function() my_Main.TabPage_Episodes), UI(Function() my_Main.TabControl_Tv.SelectedTab))
 
-        Dim my_Log = Log_Text().Substring(my_LogStart)
+        Dim my_Log = Program_Log().Substring(my_LogStart)
         Assert.DoesNotContain("generate_EpisodesPage", my_Log)
         Assert.DoesNotContain("TabControl_Tv_SelectedIndexChanged", my_Log)
         Assert.DoesNotContain("TreeView_TV_AfterSelect", my_Log)
@@ -499,7 +474,6 @@ Public Class Test_Library
         For my_Day = 1 To 6
             File.WriteAllText(Data_Path() & "BackupDB/dbSeries_BK_2020010" & my_Day & "_120000.zip", "old")
         Next
-        PRG_OFFLINE_Mode = False
         Start_Main()
 
         Dim my_Files = Directory.GetFiles(Data_Path() & "BackupDB").Select(Function(f) Path.GetFileName(f)).OrderBy(Function(f) f).ToList
@@ -518,10 +492,7 @@ Public Class Test_Library
         Assert.Empty(Directory.GetFiles(Data_Path() & "BackupDB"))
 
         ' eight days later a new one is made
-        UI(Sub()
-               Free_TvDB.My.MyProject.Forms.m_Form_Main.Close()
-               Free_TvDB.My.MyProject.Forms.Form_Main = Nothing
-           End Sub)
+        Close_Main()
         Config_Save("backupDBlast", Now.AddDays(-8).ToString("yyyy-MM-dd"), "", False, False)
         Start_Main()
         Assert.Single(Directory.GetFiles(Data_Path() & "BackupDB"))

@@ -3,30 +3,10 @@ Imports Free_TvDB
 '   the Options window (C1–C7) opened from the main window (M36), and its settings at work in the main window
 Public Class Test_Options
 
-    '   a fresh start of the program on a clean data folder (a start is a new process: online)
-    Private Function Start_Online(Optional ByVal my_Settings As String = "") As Form_Main
-        Reset_Data(my_Settings)
-        PRG_OFFLINE_Mode = False
-        Return Start_Main()
-    End Function
-
     '   opens Options from the main window and returns it (its Load has run)
     Private Function Open_Options(ByVal my_Main As Form_Main) As Form_Config
         Raise(my_Main.PB_Config, "Click")
         Return UI(Function() Free_TvDB.My.MyProject.Forms.m_Form_Config)
-    End Function
-
-    Private Function Config_Value(ByVal my_Key As String) As String
-        For Each my_Line In File.ReadAllLines(Data_Path() & "Config.ini")
-            If my_Line.StartsWith(my_Key & "=") Then Return my_Line.Substring(my_Key.Length + 1)
-        Next
-        Return Nothing
-    End Function
-
-    Private Function StandIn_Log() As String
-        Using my_Reader As New StreamReader(New FileStream(Data_Path() & "standin.log", FileMode.Open, FileAccess.Read, FileShare.ReadWrite))
-            Return my_Reader.ReadToEnd
-        End Using
     End Function
 
     Private Function Languages(ByVal my_Config As Form_Config) As String()
@@ -46,9 +26,9 @@ Public Class Test_Options
     <Fact>
     Public Sub Options_Show_The_Language_List_And_Every_Stored_Setting()
         Dim my_Log = StandIn_Log().Length
-        Dim my_Main = Start_Online("clipboardEpisodesMask=<%series>_<%season>x<%episode>" & vbLf & "clipboardEpisodesMaskSeparator=_" & vbLf &
-                                   "backupDB=N" & vbLf & "backupDBweek=Y" & vbLf & "maxBackups=100" & vbLf & "showDBsize=N" & vbLf &
-                                   "randomFanart=N" & vbLf & "autoUpdateSeries=N" & vbLf)
+        Dim my_Main = Fresh_Start("clipboardEpisodesMask=<%series>_<%season>x<%episode>" & vbLf & "clipboardEpisodesMaskSeparator=_" & vbLf &
+                                  "backupDB=N" & vbLf & "backupDBweek=Y" & vbLf & "maxBackups=100" & vbLf & "showDBsize=N" & vbLf &
+                                  "randomFanart=N" & vbLf & "autoUpdateSeries=N" & vbLf)
         File.AppendAllText(Data_Path() & "Config.ini", "autoEnableProxy=Y" & vbLf)
         Dim my_Config = Open_Options(my_Main)
         Assert.True(UI(Function() my_Config.Visible))
@@ -74,7 +54,7 @@ Public Class Test_Options
 
     <Fact>
     Public Sub Options_Save_Writes_Every_Setting_And_The_Main_Window_Follows()
-        Dim my_Main = Start_Online()
+        Dim my_Main = Fresh_Start()
         Add_Series("harbor", "70001")
         ' fan art of the series in the cache, then a new start shows four random ones
         UI(Sub() my_Main.TreeView_TV.SelectedNode = my_Main.TreeView_TV.Nodes(0).Nodes(0))
@@ -154,7 +134,7 @@ Public Class Test_Options
 
     <Fact>
     Public Sub Options_Refuse_To_Save_Without_A_Language_And_Cancel_Keeps_The_Settings()
-        Dim my_Main = Start_Online()
+        Dim my_Main = Fresh_Start()
         Dim my_Before = File.ReadAllText(Data_Path() & "Config.ini")
         Dim my_Config = Open_Options(my_Main)
         ' nothing stored yet: the defaults
@@ -187,7 +167,7 @@ Public Class Test_Options
 
     <Fact>
     Public Sub Options_Proxy_Fields_Proxy_Test_Update_Check_And_Language_Fallback()
-        Dim my_Main = Start_Online()
+        Dim my_Main = Fresh_Start()
         Dim my_Config = Open_Options(my_Main)
 
         ' "Use proxy" locks and unlocks the proxy fields
@@ -235,7 +215,7 @@ Public Class Test_Options
 
     <Fact>
     Public Sub Options_Episode_Mask_Separator_Default_And_Help()
-        Dim my_Main = Start_Online("clipboardEpisodesMask=<%series>" & vbLf)
+        Dim my_Main = Fresh_Start("clipboardEpisodesMask=<%series>" & vbLf)
         Dim my_Config = Open_Options(my_Main)
         Assert.Equal("<%series>", UI(Function() my_Config.CFG_TB_Mask.Text))
         Raise(my_Config.Button_Mask_Default, "Click")

@@ -10,8 +10,7 @@ Public Class Test_Pictures
     '   1x01 of Harbor Lights shown, its posters and fan art downloaded
     Public Class Library
         Public Sub New()
-            Reset_Data()
-            Start_Main()
+            Fresh_Start()
             Add_Series("harbor", "70001")
             Add_Series("harbor", "70002")
             Show_Node("70001\1\710101")
@@ -81,30 +80,13 @@ Public Class Test_Pictures
         Return UI(Function() CStr(my_Control.Tag))
     End Function
 
-    '   the stand-in's log (written by another process while it runs)
-    Private Function StandIn_Log() As String
-        Using my_Reader As New StreamReader(New FileStream(Data_Path() & "standin.log", FileMode.Open, FileAccess.Read, FileShare.ReadWrite))
-            Return my_Reader.ReadToEnd
-        End Using
-    End Function
-
-    Private Function Program_Log() As String
-        If Not File.Exists(Data_Path() & "FreeTvDB.log") Then Return ""
-        Using my_Reader As New StreamReader(New FileStream(Data_Path() & "FreeTvDB.log", FileMode.Open, FileAccess.Read, FileShare.ReadWrite))
-            Return my_Reader.ReadToEnd
-        End Using
-    End Function
-
     Private Function Series_Downloads(ByVal my_ID As String) As Integer
         Return Regex.Matches(StandIn_Log, "GET http://www\.thetvdb\.com/api/[^/]+/series/" & my_ID & "/all/en\.zip -> 200").Count
     End Function
 
     '   closes the main window (its data stays) and starts it again with these extra settings
     Private Function Restart_Main(ByVal my_Settings As String) As Form_Main
-        UI(Sub()
-               Free_TvDB.My.MyProject.Forms.m_Form_Main.Close()
-               Free_TvDB.My.MyProject.Forms.Form_Main = Nothing
-           End Sub)
+        Close_Main()
         Dim my_Config As String = Regex.Replace(File.ReadAllText(Data_Path() & "Config.ini"), "(?m)^randomFanart=.*\r?\n?", "")
         File.WriteAllText(Data_Path() & "Config.ini", my_Config & my_Settings)
         Return Start_Main()

@@ -7,20 +7,12 @@ Public Class Test_Series
     '   one started window for the tests that search (the tests that need a start of their own make it)
     Public Class Started_Window
         Public Sub New()
-            Reset_Data()
-            Start_Main()
+            Fresh_Start()
         End Sub
     End Class
 
     Public Sub New(ByVal my_Window As Started_Window)
     End Sub
-
-    '   the stand-in's request log (it is still being written)
-    Private Function StandIn_Log() As String
-        Using my_Reader As New StreamReader(New FileStream(Data_Path() & "standin.log", FileMode.Open, FileAccess.Read, FileShare.ReadWrite))
-            Return my_Reader.ReadToEnd
-        End Using
-    End Function
 
     '   the result list as "id|language|name"
     Private Function Result_Rows(ByVal my_Main As Form_Main) As String()
@@ -40,8 +32,7 @@ Public Class Test_Series
 
     <Fact>
     Public Sub Search_And_Add_Writes_The_Series_Files_And_The_Tree()
-        Reset_Data()
-        Dim my_Main = Start_Main()
+        Dim my_Main = Fresh_Start()
         Add_Series("harbor", "70001")
         Assert.True(File.Exists(Data_Path() & "DB_Data/seriesData/70001.xml"))
         Assert.True(File.Exists(Data_Path() & "DB_Data/seriesData/70001-banners.xml"))

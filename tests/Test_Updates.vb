@@ -1,4 +1,3 @@
-Imports System.Threading
 Imports Free_TvDB
 
 '   the update timer (update check, statistics, donation check) and the Options' update check and proxy test
@@ -7,8 +6,7 @@ Public Class Test_Updates
     <Fact>
     Public Sub Update_Timer_Checks_The_Version_Then_Sends_Statistics_And_Checks_Donation()
         Reset_Data()
-        ' the timer's state as a new run of the program has it
-        GLB_Timer_CK_count = 0 : GLB_Timer_CK_onlyStats = False
+        ' the donation state as a new run of the program has it
         PRG_Donate = False : PRG_Donate_Last_State = ""
         Dim my_From As Long = Log_Size("standin.log")
         Dim my_LogFrom As Long = Log_Size("FreeTvDB.log")
@@ -46,8 +44,7 @@ Public Class Test_Updates
 
     <Fact>
     Public Sub Options_Test_The_Proxy_And_Check_For_Updates()
-        Reset_Data()
-        Dim my_Main = Start_Main()
+        Dim my_Main = Fresh_Start()
         Raise(my_Main.PB_Config, "Click")
         Dim my_Config As Form_Config = UI(Function() Free_TvDB.My.MyProject.Forms.Form_Config)
         Try
@@ -94,36 +91,5 @@ Public Class Test_Updates
             Raise(my_Config.CFG_PB_Cancel, "Click")
         End Try
     End Sub
-
-#Region "Helpers"
-
-    Private Function Log_Size(ByVal my_File As String) As Long
-        If Not File.Exists(Data_Path() & my_File) Then Return 0
-        Return New FileInfo(Data_Path() & my_File).Length
-    End Function
-
-    '   a log (the stand-in's, written by another process, or the program's) from a position on
-    Private Function Read_Log(ByVal my_File As String, ByVal my_From As Long) As String
-        If Not File.Exists(Data_Path() & my_File) Then Return ""
-        Using my_Stream As New FileStream(Data_Path() & my_File, FileMode.Open, FileAccess.Read, FileShare.ReadWrite Or FileShare.Delete)
-            my_Stream.Position = Math.Min(my_From, my_Stream.Length)
-            Using my_Reader As New StreamReader(my_Stream)
-                Return my_Reader.ReadToEnd
-            End Using
-        End Using
-    End Function
-
-    '   waits until the log holds the text (the stand-in writes a line after its answer), then
-    '   my_Settle ms more for lines that must not come
-    Private Function Wait_Log(ByVal my_File As String, ByVal my_From As Long, ByVal my_Text As String, Optional ByVal my_Settle As Integer = 0) As String
-        Dim my_End As Date = Now.AddSeconds(20)
-        Do Until Read_Log(my_File, my_From).Contains(my_Text) Or Now > my_End
-            Thread.Sleep(100)
-        Loop
-        Thread.Sleep(my_Settle)
-        Return Read_Log(my_File, my_From)
-    End Function
-
-#End Region
 
 End Class

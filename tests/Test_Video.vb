@@ -1,6 +1,5 @@
 Imports System.ComponentModel
 Imports System.Reflection
-Imports System.Threading
 Imports Free_TvDB
 
 '   the online video lists, the opening theme of a series, the YouTube search, the opening-theme and bloopers galleries
@@ -59,8 +58,7 @@ Public Class Test_Video
 
     <Fact>
     Public Sub Opening_Theme_Tab_Shows_The_Indexed_Video_Of_The_Selected_Season()
-        Reset_Data()
-        Dim my_Main = Start_Main()
+        Dim my_Main = Fresh_Start()
         Add_Series("harbor", "70001")
         UI(Sub() my_Main.TreeView_TV.SelectedNode = Nothing)
         UI(Sub() my_Main.TabControl_Tv.SelectedTab = my_Main.TabPage_Video)
@@ -87,8 +85,7 @@ Public Class Test_Video
 
     <Fact>
     Public Sub Series_Without_Opening_Theme_Searches_YouTube_And_Plays_A_Found_Video()
-        Reset_Data()
-        Dim my_Main = Start_Main()
+        Dim my_Main = Fresh_Start()
         Add_Series("harbor", "70002")
         UI(Sub() my_Main.TabControl_Tv.SelectedTab = my_Main.TabPage_Video)
         Dim my_From As Long = Log_Size("standin.log")
@@ -198,8 +195,7 @@ Public Class Test_Video
 
     <Fact>
     Public Sub Bloopers_Show_Six_Videos_Play_One_And_Shuffle()
-        Reset_Data()
-        Dim my_Main = Start_Main()
+        Dim my_Main = Fresh_Start()
         UI(Sub() my_Main.TabControl_Tv.SelectedTab = my_Main.TabPage_Bloopers)
         Dim my_Boxes() As PictureBox = UI(Function() {my_Main.PB_Bloopers_1, my_Main.PB_Bloopers_2, my_Main.PB_Bloopers_3, my_Main.PB_Bloopers_4, my_Main.PB_Bloopers_5, my_Main.PB_Bloopers_6})
         Dim my_Bloopers() As String = VIDEO_Bloopers.Split("|"c).OrderBy(Function(t) t).ToArray
@@ -292,33 +288,6 @@ Public Class Test_Video
                       Next
                       Return Nothing
                   End Function)
-    End Function
-
-    Private Function Log_Size(ByVal my_File As String) As Long
-        If Not File.Exists(Data_Path() & my_File) Then Return 0
-        Return New FileInfo(Data_Path() & my_File).Length
-    End Function
-
-    '   a log (the stand-in's, written by another process, or the program's) from a position on
-    Private Function Read_Log(ByVal my_File As String, ByVal my_From As Long) As String
-        If Not File.Exists(Data_Path() & my_File) Then Return ""
-        Using my_Stream As New FileStream(Data_Path() & my_File, FileMode.Open, FileAccess.Read, FileShare.ReadWrite Or FileShare.Delete)
-            my_Stream.Position = Math.Min(my_From, my_Stream.Length)
-            Using my_Reader As New StreamReader(my_Stream)
-                Return my_Reader.ReadToEnd
-            End Using
-        End Using
-    End Function
-
-    '   waits until the log holds the text (the stand-in writes a line after its answer), then
-    '   my_Settle ms more for lines that must not come
-    Private Function Wait_Log(ByVal my_File As String, ByVal my_From As Long, ByVal my_Text As String, Optional ByVal my_Settle As Integer = 0) As String
-        Dim my_End As Date = Now.AddSeconds(20)
-        Do Until Read_Log(my_File, my_From).Contains(my_Text) Or Now > my_End
-            Thread.Sleep(100)
-        Loop
-        Thread.Sleep(my_Settle)
-        Return Read_Log(my_File, my_From)
     End Function
 
 #End Region

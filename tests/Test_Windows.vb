@@ -4,22 +4,9 @@ Imports Free_TvDB
 '   the small windows of the main window (overview M25, donation M39, about M40) and the older main window Form_TvDB
 Public Class Test_Windows
 
-    '   a fresh start of the program on a clean data folder (a start is a new process: online)
-    Private Function Start_Online() As Form_Main
-        Reset_Data()
-        PRG_OFFLINE_Mode = False
-        Return Start_Main()
-    End Function
-
-    Private Function StandIn_Log() As String
-        Using my_Reader As New StreamReader(New FileStream(Data_Path() & "standin.log", FileMode.Open, FileAccess.Read, FileShare.ReadWrite))
-            Return my_Reader.ReadToEnd
-        End Using
-    End Function
-
     <Fact>
     Public Sub Overview_Shows_The_Series_Overview_And_Its_Season_Poster()
-        Dim my_Main = Start_Online()
+        Dim my_Main = Fresh_Start()
         UI(Sub()
                If Free_TvDB.My.MyProject.Forms.m_Form_Overview IsNot Nothing Then Free_TvDB.My.MyProject.Forms.m_Form_Overview.Close()
            End Sub)
@@ -47,7 +34,7 @@ Public Class Test_Windows
     <Fact>
     Public Sub Donate_Window_Shows_The_Donation_State()
         Dim my_Log = StandIn_Log().Length
-        Dim my_Main = Start_Online()
+        Dim my_Main = Fresh_Start()
         ' the start asked the donation server, which answers "not donated"
         Assert.Contains("GET http://www.tvstats.example/donate.aspx?id=", StandIn_Log().Substring(my_Log))
         Raise(my_Main.Label_Donate, "Click")
@@ -70,7 +57,7 @@ Public Class Test_Windows
 
     <Fact>
     Public Sub About_Window_Shows_Name_And_Version()
-        Dim my_Main = Start_Online()
+        Dim my_Main = Fresh_Start()
         Raise(my_Main.Label_About, "Click")
         Dim my_About = UI(Function() Free_TvDB.My.MyProject.Forms.m_Form_About)
         Assert.True(UI(Function() my_About.Visible))
@@ -83,7 +70,7 @@ Public Class Test_Windows
 
     <Fact>
     Public Sub Older_Main_Window_Form_TvDB_Starts_With_The_Library()
-        Dim my_Main = Start_Online()
+        Dim my_Main = Fresh_Start()
         Add_Series("harbor", "70001")
         UI(Sub() my_Main.Close())
 
@@ -119,7 +106,7 @@ Public Class Test_Windows
         Assert.True(UI(Function() my_TvDB.IsDisposed))
 
         ' the main window starts as before afterwards
-        my_Main = Start_Online()
+        my_Main = Fresh_Start()
         Assert.True(UI(Function() my_Main.Visible And Not my_Main.Label_Offline.Visible))
         Assert.Contains("(0 series", UI(Function() my_Main.Text))
         Assert.Empty(MsgBox_Texts)
