@@ -3,7 +3,7 @@
 # starts the stand-in, and runs the tests under Mono inside xvfb-run. Prints "N passed, N failed".
 set -u
 cd "$(dirname "$0")/.."
-if ! command -v mono >/dev/null || ! command -v xvfb-run >/dev/null || ! command -v xdg-open >/dev/null; then
+if ! command -v mono >/dev/null || ! command -v xvfb-run >/dev/null || ! command -v xauth >/dev/null || ! command -v xdg-open >/dev/null; then
     apt-get update && DEBIAN_FRONTEND=noninteractive apt-get install -y mono-complete xvfb xauth xdg-utils || exit 1
 fi
 dotnet build stubs/StandIn.vbproj -nologo -v q || exit 1
