@@ -371,14 +371,12 @@ Partial Public Class Form_Main
 						Dim my_watched() As String = Split(Read_DSItem(PRV_DB_Series.RS_SearchResult(0)("watched"), ""), "|")
 						Dim my_el As String = ""
 						Dim my_watchedList As String = ""
-						Dim my_WatchedCount As Integer = 0
 
 						For Each my_el In my_watched
 							If my_el <> "" Then
 								' add watched element
 								If PRV_SelectedEpisode <> my_el Then
 									my_watchedList &= my_el & "|"
-									my_WatchedCount += 1
 								End If
 							End If
 						Next
@@ -387,7 +385,6 @@ Partial Public Class Form_Main
 						If CK_Watched.Checked Then
 							' add this episode to the list of watched shows
 							my_watchedList &= PRV_SelectedEpisode & "|"
-							my_WatchedCount += 1
 						End If
 
 						' remove last | char if exists
@@ -409,7 +406,7 @@ Partial Public Class Form_Main
 							' label; 3 of 10 gives "Season 03 (3/10 ep. watched)".
 							Dim my_total As Integer = TreeView_TV.SelectedNode.Parent.Nodes.Count
 							' Counted on the episode nodes, as the tree does: untitled episodes in the list have none.
-							my_WatchedCount = TreeView_TV.SelectedNode.Parent.Nodes.Cast(Of TreeNode).Count(Function(n) n IsNot TreeView_TV.SelectedNode AndAlso n.ImageKey = "Watched") + If(CK_Watched.Checked, 1, 0)
+							Dim my_WatchedCount As Integer = TreeView_TV.SelectedNode.Parent.Nodes.Cast(Of TreeNode).Count(Function(n) n IsNot TreeView_TV.SelectedNode AndAlso n.ImageKey = "Watched") + If(CK_Watched.Checked, 1, 0)
 
 							' update "season xx" text label
 							TreeView_TV.SelectedNode.Parent.Text = "Season " & Strings.Right("0" & PRV_SelectedSeason, 2)

@@ -40,12 +40,7 @@ Public Class Test_Pictures
     End Sub
 
     Private Shared Function Find_Node(ByVal my_Nodes As TreeNodeCollection, ByVal my_Name As String) As TreeNode
-        For Each my_Node As TreeNode In my_Nodes
-            If my_Node.Name = my_Name Then Return my_Node
-            Dim my_Found As TreeNode = Find_Node(my_Node.Nodes, my_Name)
-            If my_Found IsNot Nothing Then Return my_Found
-        Next
-        Return Nothing
+        Return my_Nodes.Find(my_Name, True).FirstOrDefault
     End Function
 
     '   shows a tab of the series view, which loads its pictures: "Posters", "Fanart", "Cast"
