@@ -188,7 +188,7 @@ Public Class Form_Config
         If CFG_CK_RandomFanart.Checked Then
             Config_Save("randomFanart", "Y", "", False, False)
             ' The fanart change is applied right away in the main form, not only on next start.
-            Form_Main.Timer_Fanart_Tick(Nothing, Nothing)
+            Form_Main.Rotate_Fanart_Images(False)
         Else
             Config_Save("randomFanart", "N", "", False, False)
             Form_Main.Rotate_Fanart_Images(True)

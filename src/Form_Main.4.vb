@@ -116,6 +116,7 @@ Partial Public Class Form_Main
                     If formX < 0 Then formX = 0
                     If formY < 0 Then formY = 0
 
+                    Me.StartPosition = FormStartPosition.Manual
                     Me.Location = New Point(formX, formY)
                 End If
             Catch myException As Exception

@@ -14,21 +14,25 @@ Partial Public Class Form_Main
                     If TreeView_TV.Nodes(NX).Nodes(NY).Name = my_NodeName And TreeView_TV.Nodes(NX).Nodes(NY).Tag = my_NodeTAG Then
                         ' The flag is raised before SelectedNode changes, because that assignment
                         ' raises AfterSelect again inside this call. After a download, the handler
-                        ' clears the flag instead of starting another reselect.
+                        ' clears the flag instead of starting another reselect; it is lowered here
+                        ' once the assignment has returned, whether or not that handler downloaded.
                         PRV_Reselecting_Node = True
                         TreeView_TV.SelectedNode = TreeView_TV.Nodes(NX).Nodes(NY)
+                        PRV_Reselecting_Node = False
                         Return True
                     End If
                     For NZ As Integer = 0 To TreeView_TV.Nodes(NX).Nodes(NY).Nodes.Count - 1
                         If TreeView_TV.Nodes(NX).Nodes(NY).Nodes(NZ).Name = my_NodeName And TreeView_TV.Nodes(NX).Nodes(NY).Nodes(NZ).Tag = my_NodeTAG Then
                             PRV_Reselecting_Node = True
                             TreeView_TV.SelectedNode = TreeView_TV.Nodes(NX).Nodes(NY).Nodes(NZ)
+                            PRV_Reselecting_Node = False
                             Return True
                         End If
                         For NL As Integer = 0 To TreeView_TV.Nodes(NX).Nodes(NY).Nodes(NZ).Nodes.Count - 1
                             If TreeView_TV.Nodes(NX).Nodes(NY).Nodes(NZ).Nodes(NL).Name = my_NodeName And TreeView_TV.Nodes(NX).Nodes(NY).Nodes(NZ).Nodes(NL).Tag = my_NodeTAG Then
                                 PRV_Reselecting_Node = True
                                 TreeView_TV.SelectedNode = TreeView_TV.Nodes(NX).Nodes(NY).Nodes(NZ).Nodes(NL)
+                                PRV_Reselecting_Node = False
                                 Return True
                             End If
                         Next

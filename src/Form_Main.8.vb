@@ -54,7 +54,7 @@ Partial Public Class Form_Main
                         my_Dirs(0) = Path.GetFileName(my_Dir)
                     End If
 
-                    If my_MsgBox("Total directories found: " & my_Dirs.Length & vbCrLf & vbCrLf & "Are you sure do you want to continue?", MessageBoxIcon.Information, False) = DialogResult.No Then Exit Sub
+                    If my_MsgBox("Total directories found: " & my_Dirs.Length & vbCrLf & vbCrLf & "Are you sure do you want to continue?", MessageBoxIcon.Information, True) = DialogResult.No Then Exit Sub
 
                     Show_Wait_Panel("Reading directories")
                     For Each my_Dir In my_Dirs

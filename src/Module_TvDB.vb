@@ -358,7 +358,8 @@ Module Module_TvDB
                     .SizeMode = PictureBoxSizeMode.AutoSize
                     .Location = New Point(0, 0)
                     .Cursor = Cursors.Hand
-                    .Image = Read_Image(my_ImageFile, True)
+                    ' Mono's AutoSize box draws a JPEG only from a Bitmap copy of it.
+                    .Image = New Bitmap(Read_Image(my_ImageFile, True))
                     ' Mono sizes an AutoSize box only once it has a parent, so the size is taken
                     ' from the image here, as .NET's AutoSize does.
                     .Size = .Image.Size

@@ -75,7 +75,8 @@ Public Module TestHost
                 Dim my_Buttons As MessageBoxButtons = my_Form.GetType.GetField("msgbox_buttons", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(my_Form)
                 MsgBox_Texts.Add(my_Text)
                 If MsgBox_Answers.Count > 0 Then
-                    my_Form.DialogResult = MsgBox_Answers.Dequeue
+                    ' a box with OK alone can be answered with nothing else
+                    my_Form.DialogResult = If(my_Buttons = MessageBoxButtons.OK, DialogResult.OK, MsgBox_Answers.Dequeue)
                 ElseIf my_Buttons = MessageBoxButtons.YesNo Or my_Buttons = MessageBoxButtons.YesNoCancel Then
                     my_Form.DialogResult = DialogResult.Yes
                 Else

@@ -1,13 +1,14 @@
 Imports System.Text.RegularExpressions
 Imports Free_TvDB
 
-'   one started window with "Harbor Lights" (70001) added, shared by the browsing tests
+'   one started window with "Harbor Lights" (70001) and "Harbor Patrol" (70002) added, shared by the browsing tests
 Public Class Browse_Fixture
     Implements IDisposable
 
     Public Sub New()
         Fresh_Start()
         Add_Series("harbor", "70001")
+        Add_Series("harbor", "70002")
     End Sub
 
     '   closes the window, so that none of its timers is still talking to the stand-in when the runner ends
@@ -153,8 +154,8 @@ Public Class Test_Browse
         Select_Node(my_Main, Tree_Node(my_Main, "70001\1\710102"))
         Assert.True(Wait_For(Function() Zip_Requests() = my_Before + 1, 5))
         Dim my_Today As String = Now.ToString("yyyy-MM-dd")
-        Assert.DoesNotContain("2000-01-31", File.ReadAllText(my_DBFile))
         Assert.Equal(2, Regex.Matches(File.ReadAllText(my_DBFile), "<lastupd>" & my_Today & "</lastupd>").Count)
+        Assert.Contains("<lastupd>2000-01-31</lastupd>", File.ReadAllText(my_DBFile))
         ' the clicked episode is found again in the rebuilt tree and shown
         Assert.Equal("70001\1\710102", UI(Function() my_Main.TreeView_TV.SelectedNode.Name))
         Assert.Equal("Low Tide", UI(Function() my_Main.TB_Series_Ep_Title.Text))
@@ -162,6 +163,12 @@ Public Class Test_Browse
         ' now up to date: no further download
         Select_Node(my_Main, Tree_Node(my_Main, "70001\2\710201"))
         Assert.Equal(my_Before + 1, Zip_Requests())
+        ' the other series, refreshed in turn: its clicked episode is shown again too
+        Select_Node(my_Main, Tree_Node(my_Main, "70002\1\720101"))
+        Assert.DoesNotContain("2000-01-31", File.ReadAllText(my_DBFile))
+        Assert.Same(Tree_Node(my_Main, "70002\1\720101"), UI(Function() my_Main.TreeView_TV.SelectedNode))
+        Assert.Equal("First Watch", UI(Function() my_Main.TB_Series_Ep_Title.Text))
+        Assert.Equal("Info updated: " & my_Today, UI(Function() my_Main.Label_UpdateDate.Text))
     End Sub
 
     <Fact>

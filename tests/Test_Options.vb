@@ -121,6 +121,7 @@ Public Class Test_Options
                my_Config.CFG_TB_Proxy_Password.Text = ""
                my_Config.CFG_CK_showDBsize.Checked = True
                my_Config.CFG_CK_Backup_Week.Checked = True
+               my_Config.CFG_CK_RandomFanart.Checked = True
            End Sub)
         Raise(my_Config.CFG_Label_Save, "Click")
         Assert.True(UI(Function() my_Config.IsDisposed))
@@ -130,6 +131,10 @@ Public Class Test_Options
         Assert.Equal("Y", Config_Value("backupDBweek"))
         Assert.Equal("Y", Config_Value("showDBsize"))
         Assert.Contains("(1 series / DB size [", UI(Function() my_Main.Text))
+        ' random fan art on again: shown at once
+        Assert.Equal("Y", Config_Value("randomFanart"))
+        Assert.True(UI(Function() {my_Main.PB_RND_IMG_1, my_Main.PB_RND_IMG_2, my_Main.PB_RND_IMG_3, my_Main.PB_RND_IMG_4}.All(Function(p) p.Visible And p.Image IsNot Nothing)))
+        Assert.True(UI(Function() my_Main.Timer_Fanart.Enabled))
     End Sub
 
     <Fact>
@@ -185,6 +190,10 @@ Public Class Test_Options
         Raise(my_Config.Button_VerifyProxy, "Click")
         Assert.Equal("Proxy test failed!", MsgBox_Texts.Last)
         Assert.True(UI(Function() my_Config.Button_VerifyProxy.Enabled And my_Config.Button_VerifyProxy.Text = "Verify proxy settings"))
+        ' the update check through it cannot be done
+        MsgBox_Texts.Clear()
+        Raise(my_Config.Button_CFG_CK_Updates, "Click")
+        Assert.Equal({"Cannot check for software updates, verify the log."}, MsgBox_Texts)
         ' Cancel does not undo what the test saved
         Raise(my_Config.CFG_PB_Cancel, "Click")
         Assert.Equal("1", Config_Value("proxyPort"))
@@ -210,6 +219,15 @@ Public Class Test_Options
         Assert.Contains("/data/version.txt", StandIn_Log().Substring(my_Log))
         Assert.Equal({"You are using the latest version of Free TvDB (v0.9.0)."}, MsgBox_Texts)
         Assert.True(UI(Function() my_Config.Button_CFG_CK_Updates.Enabled And my_Config.Button_CFG_CK_Updates.Text = "Check now"))
+        ' an older installed version is told of the newer one
+        PRG_Version = "0.8.3"
+        MsgBox_Texts.Clear()
+        Try
+            Raise(my_Config.Button_CFG_CK_Updates, "Click")
+            Assert.Equal({"A new version of Free TvDB is available: v0.9.0" & vbNewLine & vbNewLine & "You are using v0.8.3."}, MsgBox_Texts)
+        Finally
+            PRG_Version = "0.9.0"
+        End Try
         Raise(my_Config.CFG_PB_Cancel, "Click")
     End Sub
 

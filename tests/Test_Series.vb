@@ -92,15 +92,21 @@ Public Class Test_Series
                    my_Main.FolderBrowserDialog_TV.SelectedPath = my_Root
                End Sub)
             Dim my_Dialog As String = ""
-            ' the folder dialog: the folder is already chosen, the user presses OK
+            ' the folder dialog (each time): the folder is already chosen, the user presses OK
             Dialog_Handler = Function(my_Form)
                                  my_Dialog = my_Form.GetType.FullName
                                  my_Form.DialogResult = DialogResult.OK
-                                 Return True
+                                 Return False
                              End Function
             Dim my_Mark As Integer = StandIn_Log().Length
+            ' No to the count: nothing is searched
+            MsgBox_Answers.Enqueue(DialogResult.No)
             Raise(my_Main.PB_ScanDir, "Click")
             Assert.NotEqual("", my_Dialog)
+            Assert.Empty(Result_Rows(my_Main))
+            Assert.DoesNotContain("GetSeries.php", StandIn_Log().Substring(my_Mark))
+            MsgBox_Texts.Clear()
+            Raise(my_Main.PB_ScanDir, "Click")
             Assert.Equal("Total directories found: 4" & vbCrLf & vbCrLf & "Are you sure do you want to continue?", Box_Texts.Single)
             Assert.Equal({"70001|en|Harbor Lights", "70003|en|Desert Line"}, Result_Rows(my_Main).OrderBy(Function(r) r).ToArray)
             Assert.True(UI(Function() my_Main.TabControl_Tv.SelectedTab Is my_Main.TabPage_AddSeries))

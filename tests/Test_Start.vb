@@ -4,7 +4,7 @@ Imports Free_TvDB
 Public Class Test_Start
 
     <Fact>
-    Public Sub Start_Offline_Opens_An_Empty_Library_And_Close_Saves_The_Window()
+    Public Sub Start_Offline_Opens_An_Empty_Library_And_Close_Saves_The_Window_For_The_Next_Start()
         ' a proxy port where nothing listens: no server can be reached
         Reset_Data()
         File.WriteAllText(Data_Path() & "Config.ini", "proxy=Y" & vbLf & "proxyAddress=127.0.0.1" & vbLf & "proxyPort=1" & vbLf & "seriesLanguage=en" & vbLf)
@@ -21,6 +21,10 @@ Public Class Test_Start
         Assert.Contains("formY=34", my_Config)
         Assert.Contains("formW=", my_Config)
         Assert.True(PRG_Exit)
+        ' the next start puts the window back there
+        my_Main = Start_Main()
+        Assert.Equal(New Point(12, 34), UI(Function() my_Main.Location))
+        Close_Main()
     End Sub
 
 End Class
