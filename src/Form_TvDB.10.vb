@@ -519,7 +519,7 @@ Partial Public Class Form_TvDB
             If DAT_ImageMenu_Picture Is Nothing = False Then
                 If DAT_ImageMenu_Picture.tag <> "" Then
                     ' Loads the full image from the path in Tag rather than the picture shown.
-                    CopyToClipboard(Image.FromFile(CStr(DAT_ImageMenu_Picture.tag)), Me, 10)
+                    CopyToClipboard(Read_Image(CStr(DAT_ImageMenu_Picture.tag), True), Me, 10)
                 End If
             End If
         Catch ex As Exception

@@ -139,14 +139,13 @@ Partial Public Class Form_TvDB
             Dim Line_Bloopers As String
 
             Update_Status("Downloading video list - please wait")
-            Download = WEB_Download(TVDB_Video, "", False, Nothing, False, True)
-            If Download IsNot Nothing Then
-                ' The old file is replaced only when the download returned data. After a failure,
-                ' the previous local list is still read below.
-                If File.Exists(PRV_DBFile_Video) Then File.Delete(PRV_DBFile_Video)
-                fileWriter = New BinaryWriter(File.Create(PRV_DBFile_Video))
-                fileWriter.Write(Download)
-                fileWriter.Close()
+            ' TVDB_Video is a zip: its Video.txt becomes the local list.
+            Dim tmpVideoFILES As String = get_Temp_Dir()
+            Download = WEB_Download(TVDB_Video, tmpVideoFILES, True, Nothing, False, True)
+            If Download IsNot Nothing AndAlso ZIP_Extract_Archive(tmpVideoFILES & "freetvdb-data.zip", tmpVideoFILES) AndAlso File.Exists(tmpVideoFILES & "Video.txt") Then
+                ' The old file is replaced only when the zip held the list. After a failure, the
+                ' previous local list is still read below.
+                File.Copy(tmpVideoFILES & "Video.txt", PRV_DBFile_Video, True)
             Else
                 D_error = True
             End If

@@ -3161,7 +3161,6 @@ Partial Class Form_TvDB
         '
         'Form_TvDB
         '
-        Me.AutoScaleBaseSize = New System.Drawing.Size(5, 13)
         Me.BackColor = System.Drawing.Color.LightSteelBlue
         Me.ClientSize = New System.Drawing.Size(922, 650)
         Me.Controls.Add(Me.WebBrowser_Stats)

@@ -95,9 +95,7 @@ Partial Public Class Form_TvDB
 
             If File.Exists(my_ImagePath_Loc) = True Then
                 Try
-                    ' Image.FromFile keeps the file open for as long as the Image is alive, so
-                    ' this file cannot be replaced while it is shown.
-                    my_PictureBox.Image = Image.FromFile(my_ImagePath_Loc)
+                    my_PictureBox.Image = Read_Image(my_ImagePath_Loc, True)
                     ' Tag keeps the full-size path even when a thumbnail is shown. The click
                     ' handlers and image menus read it, and "" means no image.
                     my_PictureBox.Tag = my_ImagePath & my_FileName

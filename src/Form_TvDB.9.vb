@@ -237,8 +237,7 @@ Partial Public Class Form_TvDB
                 End If
             End If
 
-            ' Image.FromFile keeps the file open while the image is in use.
-            my_PictureBox.Image = Image.FromFile(TVDB_PATH_Images_Youtube & my_YoutubeID & ".jpg")
+            my_PictureBox.Image = Read_Image(TVDB_PATH_Images_Youtube & my_YoutubeID & ".jpg", True)
             my_PictureBox.Tag = my_YoutubeID
 
         Catch ex As Exception
@@ -286,7 +285,7 @@ Partial Public Class Form_TvDB
                     ' replaces it.
                     PB_RND_IMG_4.Image = PB_DWL_Fanart.Image
                     Application.DoEvents()
-                    PB_RND_IMG_4.Image = Image.FromFile(RandomALST.Item(3))
+                    PB_RND_IMG_4.Image = Read_Image(RandomALST.Item(3), True)
                     PB_RND_IMG_4.Tag = RandomALST.Item(3)
                     PB_RND_IMG_4.Visible = True
                 Else
@@ -297,7 +296,7 @@ Partial Public Class Form_TvDB
                 If RandomALST.Count > 2 Then
                     PB_RND_IMG_3.Image = PB_DWL_Fanart.Image
                     Application.DoEvents()
-                    PB_RND_IMG_3.Image = Image.FromFile(RandomALST.Item(2))
+                    PB_RND_IMG_3.Image = Read_Image(RandomALST.Item(2), True)
                     PB_RND_IMG_3.Tag = RandomALST.Item(2)
                     PB_RND_IMG_3.Visible = True
                     Application.DoEvents()
@@ -309,7 +308,7 @@ Partial Public Class Form_TvDB
                 If RandomALST.Count > 1 Then
                     PB_RND_IMG_2.Image = PB_DWL_Fanart.Image
                     Application.DoEvents()
-                    PB_RND_IMG_2.Image = Image.FromFile(RandomALST.Item(1))
+                    PB_RND_IMG_2.Image = Read_Image(RandomALST.Item(1), True)
                     PB_RND_IMG_2.Tag = RandomALST.Item(1)
                     PB_RND_IMG_2.Visible = True
                     Application.DoEvents()
@@ -320,7 +319,7 @@ Partial Public Class Form_TvDB
                 End If
                 PB_RND_IMG_1.Image = PB_DWL_Fanart.Image
                 Application.DoEvents()
-                PB_RND_IMG_1.Image = Image.FromFile(RandomALST.Item(0))
+                PB_RND_IMG_1.Image = Read_Image(RandomALST.Item(0), True)
                 PB_RND_IMG_1.Tag = RandomALST.Item(0)
                 PB_RND_IMG_1.Visible = True
             Else

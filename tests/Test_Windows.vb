@@ -77,6 +77,7 @@ Public Class Test_Windows
         ' nothing in the program opens it: only this test does
         Dim my_Log = StandIn_Log().Length
         Dim my_TvDB As Form_TvDB = Nothing
+        MsgBox_Texts.Clear()
         UI(Sub()
                my_TvDB = New Form_TvDB
                my_TvDB.Show()
@@ -100,6 +101,13 @@ Public Class Test_Windows
             Assert.Contains("GET http://www.tvcatalog-host.example/data/version.txt ", StandIn_Log().Substring(my_Log))
             Assert.False(PRG_Loading)
             Assert.Equal("en", TVDB_Language)
+            Assert.Empty(MsgBox_Texts)
+            ' an episode selected: a left click on its series banner opens the full view
+            UI(Sub() my_TvDB.TreeView_TV.SelectedNode = my_TvDB.TreeView_TV.Nodes.Find("70001\1\710101", True)(0))
+            Raise(my_TvDB.PB_Series_Banner, "Click")
+            Dim my_View As Form = UI(Function() Application.OpenForms.Cast(Of Form).Single(Function(f) f.FormBorderStyle = FormBorderStyle.FixedToolWindow))
+            Assert.Equal("32x24 - Harbor Lights", UI(Function() my_View.Text))
+            UI(Sub() my_View.Dispose())
         Finally
             UI(Sub() my_TvDB.Close())
         End Try
