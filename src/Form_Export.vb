@@ -136,7 +136,8 @@ Public Class Form_Export
                 myFileWriter.WriteLine("</" & "tvdbdata" & ">")
             End If
 
-            MessageBox.Show("Database exported!", PRG_Name, MessageBoxButtons.OK, MessageBoxIcon.Information)
+            ' After the failure sentinel the user has already been told of the error.
+            If myCustomTitle <> "?" Then MessageBox.Show("Database exported!", PRG_Name, MessageBoxButtons.OK, MessageBoxIcon.Information)
 
         Catch ex As Exception
             Update_LOG("ERROR [Button_Export_Click] [" & ex.Message & "]", True, "", False)
@@ -252,7 +253,7 @@ Public Class Form_Export
                 If my_Format = "txt" Then
                     myOutput &= c_Space & c_Space & "No episodes availables" & vbCrLf
                 ElseIf my_Format = "csv" Then
-                    myOutput = Parse_ExportCSV(my_Category) & "," & Parse_ExportCSV(mySeriesName) & ",""-"",""-"",""No episodes availables""" & vbCrLf
+                    myOutput = Parse_ExportCSV(my_Category) & "," & Parse_ExportCSV(mySeriesName) & ",""-"",""-"",""No episodes availables"",""""" & vbCrLf
                 ElseIf my_Format = "xml" Then
                     myOutput &= "<" & "data" & ">" & vbCrLf & _
                                 "  <" & "category" & ">" & Parse_DBDataOUT(my_Category) & "<" & "/category" & ">" & vbCrLf & _

@@ -97,7 +97,8 @@ Partial Public Class Form_Main
                     ' do nothing
                 Else
                     While Panel_Cast.Controls.Count
-                        Panel_Cast.Controls.Remove(Panel_Cast.Controls(0))
+                        ' Dispose also takes the box out of the panel.
+                        Panel_Cast.Controls(0).Dispose()
                         Application.DoEvents()
                     End While
 
@@ -287,6 +288,7 @@ Partial Public Class Form_Main
 
                     If DT_1.Length = 1 Then
                         WebBrowser_Video.DocumentText = "<body style='margin: 0px 0px 0px 0px; background-color:#000000;'><br><br><br><p style='font-size:18px; color:#ffffff; font-family:Arial; text-align:center;'>Select a series!</p></body>"
+                        PRG_Busy = False
                         Exit Sub
                     End If
 
@@ -347,7 +349,7 @@ Partial Public Class Form_Main
 
                         ' The series name is sent as Base64 of its UTF-8 bytes, so "Lost" becomes
                         ' "TG9zdA==".
-                        WebBrowser_Stats.Navigate("http://www.tvstats.example/suggestvideo.aspx?id=" & Tag_Series & "&series=" & Convert.ToBase64String(System.Text.Encoding.UTF8.GetBytes(V_Series)))
+                        WebBrowser_Stats.Navigate("http://www.tvstats.example/suggestvideo.aspx?id=" & Tag_Series & "&series=" & Uri.EscapeDataString(Convert.ToBase64String(System.Text.Encoding.UTF8.GetBytes(V_Series))))
 
                         WebBrowser_Video.DocumentText = "<body style='margin: 0px 0px 0px 0px;' bgcolor='#D5E8F6'><div style='text-align:center; font-size:16px; font-family:Arial;' align='center'><br><br><br>The opening theme for this series is not present in the database.<br><br>The series ID has been recorded.<br>We'll try to find it on YouTube.<br><br>If available, it will be added within one/two weeks.<br><br><br>Now Free TvDB will try to find automatically the opening theme on YouTube.</div></body>"
 

@@ -58,7 +58,7 @@ Partial Public Class Form_Main
         If TVDB_YouTube_Parser.YT_Initialized = False Then
 
             TVDB_YouTube_Parser.YT_queryurl = _
-                "http://www.youtube.com/results?search_query=%SEARCH%&page=%PAGE%#"
+                "http://www.youtube.com/results?search_query=%SEARCH%%PAGE%#"
             TVDB_YouTube_Parser.YT_startdata = _
                 "<ol id=""search-results"""
             TVDB_YouTube_Parser.YT_enddata = _
@@ -73,7 +73,8 @@ Partial Public Class Form_Main
         End If
 
         Try
-            Panel_YouTube_Opening_Video.Controls.Clear()
+            ' Disposing each old thumbnail also takes it out of the panel.
+            While Panel_YouTube_Opening_Video.Controls.Count > 0 : Panel_YouTube_Opening_Video.Controls(0).Dispose() : End While
             Panel_YouTube_Opening.Visible = True
             PB_Close_YT_Video.Visible = False
 
@@ -403,6 +404,8 @@ Partial Public Class Form_Main
         my_ToolTip.UseFading = True
         my_ToolTip.ReshowDelay = 1
         my_ToolTip.SetToolTip(my_Object, my_Msg)
+        ' The ToolTip goes with its control.
+        AddHandler CType(my_Object, Control).Disposed, Sub() my_ToolTip.Dispose()
     End Sub
 
 #End Region

@@ -137,6 +137,7 @@ Partial Public Class Form_Main
                     If PRV_IMDB_Stop Or PRG_Exit Then
                         Label_IMDB_Images.Visible = False
                         Show_Wait_Panel("")
+                        PRG_Busy = False
                         PRV_IMDB_Loading = False
                         PRV_IMDB_Stop = False
                         Button_IMDB_Stop.Visible = False
@@ -154,6 +155,7 @@ Partial Public Class Form_Main
                         If intPage = 1 Then
                             Label_IMDB_Images.Visible = False
                             Show_Wait_Panel("")
+                            PRG_Busy = False
                             PRV_IMDB_Loading = False
                             PRV_IMDB_Stop = False
                             Button_IMDB_Stop.Visible = False
@@ -164,7 +166,8 @@ Partial Public Class Form_Main
                     End If
 
                     ' Only the part from THUMB_LIST up to the first closing div is searched for
-                    ' image sources.
+                    ' image sources. A page without it has no images.
+                    If InStr(Webpage.ToUpper, "THUMB_LIST") = 0 Then Exit While
                     myIMG = Mid(Webpage, InStr(Webpage.ToUpper, "THUMB_LIST"))
                     myIMG = Strings.Left(myIMG, InStr(myIMG.ToUpper, "</DIV>"))
 
@@ -190,7 +193,9 @@ Partial Public Class Form_Main
                     End While
 
                     ' The first paragraph after THUMB_LIST is expected to hold the paging links.
+                    ' Without one there is no further page.
                     myNextLink = Mid(Webpage, InStr(Webpage.ToUpper, "THUMB_LIST"))
+                    If InStr(myNextLink.ToUpper, "<P>") = 0 Then Exit While
                     myNextLink = Mid(myNextLink, InStr(myNextLink.ToUpper, "<P>"))
                     myNextLink = Strings.Left(myNextLink, InStr(myNextLink.ToUpper, "</P>"))
 
@@ -380,6 +385,8 @@ Partial Public Class Form_Main
 
             Show_Wait_Panel("")
             PRG_Busy = False
+            Label_IMDB_Images.Visible = False
+            Button_IMDB_Stop.Visible = False
             PRV_IMDB_Loading = False
             PRV_IMDB_Stop = False
         End Try

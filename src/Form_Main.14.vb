@@ -48,9 +48,9 @@ Partial Public Class Form_Main
         If PRG_OFFLINE_Mode Then Return True
 
         Try
+            my_PictureBox.Visible = True
             If Not IO.File.Exists(TVDB_PATH_Images_Youtube & my_YoutubeID & ".jpg") Or my_ForceDownload Then
                 Dim my_Data() As Byte = WEB_Download(TVDB_YoutubeVideo.Replace("<youtubeid>", my_YoutubeID), "", False, Nothing, False, True, False, False, False, True)
-                my_PictureBox.Visible = True
                 If my_Data IsNot Nothing Then
                     Dim my_Writer As New BinaryWriter(File.Create(TVDB_PATH_Images_Youtube & my_YoutubeID & ".jpg"))
                     my_Writer.Write(my_Data)
@@ -488,7 +488,7 @@ Partial Public Class Form_Main
         my_dbEpisode.RS_Search("SeasonNumber='" & PRV_TreeSeasonID & "'")
         For my_Index = 0 To my_dbEpisode.RS_SearchResult.Length - 1
             my_CurrentEP = Read_DSItem(my_dbEpisode.RS_SearchResult(my_Index).Item("EpisodeNumber"), "")
-            If PRV_TreeSeasonID = "" Then Continue For
+            If my_CurrentEP = "" Then Continue For
             ' The watched value is the season's episode numbers joined by "|", e.g. episodes 1, 2,
             ' 3 -> "1|2|3". The line after this loop drops the trailing "|".
             my_Watched &= my_CurrentEP & "|"

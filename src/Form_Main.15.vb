@@ -32,7 +32,7 @@ Partial Public Class Form_Main
 	Private Sub TSCB_Season_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TSCB_Season.SelectedIndexChanged
 		Try
 			' Same flow as the series handler, using the season text as the new entry.
-			If TSCB_Season.SelectedIndex > 0 And PRV_TreeSeriesID <> "" And TSCB_Series.Text <> "" Then
+			If TSCB_Season.SelectedIndex > 0 And PRV_TreeSeriesID <> "" And TSCB_Season.Text <> "" Then
 				Show_Wait_Panel("Updating DB...")
 				Dim selText As String = TSCB_Season.Text
 				CMS_Season.Visible = False

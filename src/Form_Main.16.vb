@@ -18,7 +18,7 @@ Partial Public Class Form_Main
             End If
             ' This must come after remove_Highlight, because remove_Highlight resets FILTER_Last
             ' to "".
-            FILTER_Last = TB_Filter.Text
+            FILTER_Last = Trim(TB_Filter.Text)
             search_Series()
         End If
 
@@ -482,7 +482,7 @@ Partial Public Class Form_Main
 
         For Each t_ACT In my_VideoArray
             t_Count += 1
-            Update_Status("checking [" & t_Count & "][" & my_VideoArray.Count - 1 & "]", False)
+            Update_Status("checking [" & t_Count & "][" & my_VideoArray.Count & "]", False)
 
             ' Only videos whose image cannot be shown get written out.
             If Show_Youtube_Image(my_PictureBox, t_ACT, True) = False Then

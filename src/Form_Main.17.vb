@@ -50,7 +50,10 @@ Partial Public Class Form_Main
                 ' This decode is only a check. A full image that fails to load is deleted, so the
                 ' step below downloads it again.
                 If File.Exists(my_ImagePath & my_Temp_FileImage) = True Then
-                    my_imageBitmap = New Bitmap(Read_Image(my_ImagePath & my_Temp_FileImage, True))
+                    Using my_CheckImage As Image = Read_Image(my_ImagePath & my_Temp_FileImage, True)
+                        my_imageBitmap = New Bitmap(my_CheckImage)
+                        my_imageBitmap.Dispose()
+                    End Using
                 End If
             Catch ex As Exception
                 Update_LOG("ERROR [Show_Image.imageBitmapCK(" & my_ImagePath & my_Temp_FileImage & ")] [" & ex.Message & "]", False, "", False)
@@ -61,17 +64,19 @@ Partial Public Class Form_Main
                 End Try
             End Try
 
+            Dim FS2 As System.IO.FileStream = Nothing
             Try
                 ' For IMDb images a cached thumbnail whose size differs from the requested thumb
                 ' size is deleted so it gets rebuilt below. The stream is closed before the delete
                 ' because the file stays locked while it is open.
                 If my_isIMDb AndAlso File.Exists(my_Temp_ImagePath) = True Then
-                    Dim FS2 As New System.IO.FileStream(my_Temp_ImagePath, System.IO.FileMode.Open, System.IO.FileAccess.Read)
+                    FS2 = New System.IO.FileStream(my_Temp_ImagePath, System.IO.FileMode.Open, System.IO.FileAccess.Read)
                     my_imageBitmap = New Bitmap(Drawing.Image.FromStream(FS2))
                     Dim DeleteTh_OK As Boolean = False
                     If my_imageBitmap.Width <> my_ThumbWidth Or my_imageBitmap.Height <> my_ThumbHeight Then
                         DeleteTh_OK = True
                     End If
+                    my_imageBitmap.Dispose()
                     my_imageBitmap = Nothing
 
                     FS2.Close()
@@ -81,6 +86,7 @@ Partial Public Class Form_Main
                 End If
             Catch ex As Exception
                 Update_LOG("ERROR [Show_Image.BitmapCK] [" & ex.Message & "]", False, "", False)
+                If FS2 IsNot Nothing Then FS2.Close()
             End Try
 
             ' The full image is fetched only when it is missing. If it exists and only the
@@ -187,7 +193,7 @@ Partial Public Class Form_Main
                     Try
                         File.Delete(my_ImagePath & my_Temp_FileImage)
                     Catch ex_ As Exception
-                        Update_LOG("ERROR [Show_Image.Delete][" & my_Temp_ImagePath & "]: " & ex.Message, False, "", False)
+                        Update_LOG("ERROR [Show_Image.Delete][" & my_Temp_ImagePath & "]: " & ex_.Message, False, "", False)
                     End Try
 
                     my_PictureBox.Image = Nothing

@@ -105,10 +105,10 @@ Partial Public Class Form_Main
                     formX = Convert.ToInt32(Config_Read("formX", "", False))
                     formY = Convert.ToInt32(Config_Read("formY", "", False))
 
-                    ' These clamps use the form's current size, not formW/formH. The saved size is
-                    ' applied only further down, and only outside netbook mode.
-                    If formX > Screen.PrimaryScreen.WorkingArea.Width - Me.Width Then formX = Screen.PrimaryScreen.WorkingArea.Width - Me.Width
-                    If formY > Screen.PrimaryScreen.WorkingArea.Height - Me.Height Then formY = Screen.PrimaryScreen.WorkingArea.Height - Me.Height
+                    ' These clamps use formW/formH, the size applied further down outside netbook
+                    ' mode; netbook mode clamps again for its own size.
+                    If formX > Screen.PrimaryScreen.WorkingArea.Width - formW Then formX = Screen.PrimaryScreen.WorkingArea.Width - formW
+                    If formY > Screen.PrimaryScreen.WorkingArea.Height - formH Then formY = Screen.PrimaryScreen.WorkingArea.Height - formH
 
                     ' The negative clamps run after the right and bottom clamps. So when the form
                     ' is wider than the working area (e.g. 930 on 800), formX first becomes -130

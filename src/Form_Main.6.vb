@@ -336,10 +336,11 @@ Partial Public Class Form_Main
             PRV_TreeRefreshing = False
 
         Catch ex As Exception
-            ' Failures are logged and reported, and the flag and progress bar are reset.
+            ' Failures are logged and reported, and the flag, progress bar, cursor and status are reset.
             Update_LOG("ERROR [RefreshTvDBTree(" & my_AddSeriesID & "," & my_ForceUpdate & ")] [" & ex.Message & "]", False, "", False)
             Module_GA.GA_Report_ERR("RefreshTvDBTree(" & my_AddSeriesID & "," & my_ForceUpdate & ") [" & ex.Message & "]")
             PRV_TreeRefreshing = False : PBAR_Tree.Visible = False
+            Me.Cursor = Cursors.Default : Update_Status("", False)
         End Try
 
     End Sub

@@ -187,7 +187,7 @@ Partial Public Class Form_Main
             TB_SearchOverview.Text = ""
             Application.DoEvents()
 
-            V_DS = WEB_GetDS(TVDB_Mirror & TVDB_QuerySeries.Replace("<search>", my_SeriesName).Replace("<language>", TVDB_Language), False)
+            V_DS = WEB_GetDS(TVDB_Mirror & TVDB_QuerySeries.Replace("<search>", Uri.EscapeDataString(my_SeriesName)).Replace("<language>", TVDB_Language), False)
 
             ' Return codes: "-" means no row with a series id, "" means at least one result, and
             ' "E" means no dataset came back.

@@ -47,6 +47,7 @@ Partial Public Class Form_Main
         If CheckDBState() = False Then Return
 
         Dim my_NewDB As Boolean = False
+        Dim my_AddedCount As Integer = 0
         PRG_Busy = True : Dim my_IsAdded As Boolean = False
         For Each my_Item In my_AddSeries
             ' Skips the unused slot 0.
@@ -61,20 +62,20 @@ Partial Public Class Form_Main
             If my_IsAdded = False Then Continue For
             Delete_Series(my_Item.Series_ID, "", True)
             Refresh_TvDBTree(my_Item.Series_ID, False)
-            Update_Status("Series [" + my_Item.Series_Name + "] has been added to database") : my_NewDB = True
+            Update_Status("Series [" + my_Item.Series_Name + "] has been added to database") : my_NewDB = True : my_AddedCount += 1
         Next : Show_Wait_Panel("Updating database")
 
-        ' The total counts every series requested and is shown only when more than one was
-        ' requested and at least one was added.
-        If my_NewDB And my_AddSeries.Length - 1 > 1 Then Update_Status(CStr(my_AddSeries.Length - 1) + " series added to database")
+        ' The total counts the series added and is shown only when more than one was requested
+        ' and at least one was added.
+        If my_NewDB And my_AddSeries.Length - 1 > 1 Then Update_Status(CStr(my_AddedCount) + " series added to database")
         If my_NewDB = True Then
             PB_SearchBanner.Image = Nothing : TB_SearchSeries.Text = "" : TB_SearchOverview.Text = ""
 
             If TreeView_TV.Nodes.Count = 1 Then
                 Try
                     TreeView_TV.Nodes(0).Expand()
-                    ' With no child nodes, Nodes(0) throws and the empty Catch swallows it.
-                    If TreeView_TV.Nodes(0).Nodes.Count <> 1 Then TreeView_TV.Nodes(0).Nodes(0).Expand()
+                    ' A single series under the single category is expanded too.
+                    If TreeView_TV.Nodes(0).Nodes.Count = 1 Then TreeView_TV.Nodes(0).Nodes(0).Expand()
                 Catch ex As Exception
 
                 End Try
@@ -128,7 +129,7 @@ Partial Public Class Form_Main
             Dim my_Cur As System.Windows.Forms.Cursor = Cursor : Cursor = Cursors.WaitCursor
             Dim my_TEMP_DIR As String = get_Temp_Dir() : Dim my_Lang As String = TVDB_Language : Dim my_Download As Boolean = False
 
-            If my_TEMP_DIR = "" Then my_MsgBox("Cannot create temp directory, verify the log.", MessageBoxIcon.Error, False) : Show_Wait_Panel("") : Return False
+            If my_TEMP_DIR = "" Then my_MsgBox("Cannot create temp directory, verify the log.", MessageBoxIcon.Error, False) : Show_Wait_Panel("") : Cursor = my_Cur : Return False
             If my_Language = "" Then my_Language = TVDB_Language
             ' A language other than the configured one is tried first. On success, my_Lang names
             ' the files unpacked below.

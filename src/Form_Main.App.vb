@@ -21,6 +21,7 @@ Partial Public Class Form_Main
     ''' if a save is already running or if any step fails.
     ''' </summary>
     Public Function DB_SaveXML(Optional ByVal my_OnlyInitialize As Boolean = False) As Boolean
+        Dim my_Writer As StreamWriter = Nothing
         Try
             ' Re-entry guard. The loop below calls Application.DoEvents, so UI events can try to
             ' start a second save while one is still writing.
@@ -34,7 +35,7 @@ Partial Public Class Form_Main
             ' Clears any temporary file left behind by an earlier save that did not finish.
             If File.Exists(my_TEMPDBFile_Series) = True Then File.Delete(my_TEMPDBFile_Series)
 
-            Dim my_Writer As New StreamWriter(my_TEMPDBFile_Series)
+            my_Writer = New StreamWriter(my_TEMPDBFile_Series)
 
             If my_OnlyInitialize = False Then
                 ' The marker row is always written first, just below. Removing it from the
@@ -101,6 +102,12 @@ Partial Public Class Form_Main
         Catch my_Err As Exception
             Update_LOG("ERROR [DB_SaveXML] [" & my_Err.Message & "]", False, "", False)
             GA_Report_ERR("DB_SaveXML [" & my_Err.Message & "]")
+            ' The temporary file is released, so the next save can delete it. An error from Close
+            ' (the same failed write) is dropped.
+            Try
+                If my_Writer IsNot Nothing Then my_Writer.Close()
+            Catch ex As Exception
+            End Try
             my_MsgBox("FATAL ERROR: cannote save DB. Please close and reopen Free TVDB." & vbCrLf & "If the db is corrupted, you can recover a copy from the backup directory." & vbCrLf & vbCrLf & _
                       "Error description: " & my_Err.Message, MessageBoxIcon.Error, False)
             PRV_DB_Saving = False
@@ -126,7 +133,7 @@ Partial Public Class Form_Main
 
                 ' Only a category not already in the file is added to the combo box and triggers a
                 ' refresh.
-                If PRV_DB_Categories.RS_Search("category='" & CB_Category.Text & "'") = False Then
+                If PRV_DB_Categories.RS_Search("category='" & CB_Category.Text.Replace("'", "''") & "'") = False Then
                     CB_Category.Items.Add(CB_Category.Text)
                     my_ToRefresh = True
                 End If

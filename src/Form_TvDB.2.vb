@@ -103,14 +103,13 @@ Partial Public Class Form_TvDB
 
             Dim FrmX As Integer
             Dim FrmY As Integer
-            ' The saved position is clamped against the form's current size, not FrmW/FrmH,
-            ' because the restored size is applied only further down. Negative values become 0, so
-            ' X = -50 gives X = 0.
+            ' The saved position is clamped against the size applied further down, FrmW/FrmH.
+            ' Negative values become 0, so X = -50 gives X = 0.
             If Config_Read("formX", "") <> "" And Config_Read("formY", "") <> "" Then
                FrmX = Convert.ToInt32(Config_Read("formX", ""))
                FrmY = Convert.ToInt32(Config_Read("formY", ""))
-               If FrmX > Screen.PrimaryScreen.WorkingArea.Width - Me.Width Then FrmX = Screen.PrimaryScreen.WorkingArea.Width - Me.Width
-               If FrmY > Screen.PrimaryScreen.WorkingArea.Height - Me.Height Then FrmY = Screen.PrimaryScreen.WorkingArea.Height - Me.Height
+               If FrmX > Screen.PrimaryScreen.WorkingArea.Width - FrmW Then FrmX = Screen.PrimaryScreen.WorkingArea.Width - FrmW
+               If FrmY > Screen.PrimaryScreen.WorkingArea.Height - FrmH Then FrmY = Screen.PrimaryScreen.WorkingArea.Height - FrmH
                If FrmX < 0 Then FrmX = 0
                If FrmY < 0 Then FrmY = 0
                Me.Location = New Point(FrmX, FrmY)

@@ -423,9 +423,10 @@ Partial Public Class Form_TvDB
 
             PRV_TreeRefreshing = False
         Catch ex As Exception
-            ' The cursor is not reset on this path.
             PRV_TreeRefreshing = False
             PBAR_Tree.Visible = False
+            Me.Cursor = Cursors.Default
+            Update_Status("")
             Update_LOG("ERROR [RefreshTvDBTree] [" & ex.Message & "]", True)
         End Try
     End Sub

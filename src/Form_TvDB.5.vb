@@ -112,7 +112,7 @@ Partial Public Class Form_TvDB
                 Me.PRV_DB_Categories = New Class_XMLDB(PRV_DBFile_Categories)
                 PRV_DB_Categories.DB_Open()
                 'If the category is not in the db, then adds it
-                PRV_DB_Categories.RS_Search("category='" & CB_Category.Text & "'")
+                PRV_DB_Categories.RS_Search("category='" & CB_Category.Text.Replace("'", "''") & "'")
                 If PRV_DB_Categories.RS_SearchResult.Length = 0 Then
                     ' The new category goes into the combo, not the db, because the file is
                     ' rebuilt from the combo items below.
@@ -385,7 +385,7 @@ Partial Public Class Form_TvDB
             Else
                 my_db.RS_Search("seriesid='" & my_ID & "'")
             End If
-            If my_db.RS_SearchResult IsNot Nothing Then
+            If my_db.RS_SearchResult IsNot Nothing AndAlso my_db.RS_SearchResult.Length > 0 Then
                 Dim my_i As Integer
                 For my_i = 0 To my_db.RS_SearchResult.Length - 1
                     my_Ep_Img_File = Read_DSItem(my_db.RS_SearchResult(my_i).Item("filename"))

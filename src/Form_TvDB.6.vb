@@ -56,6 +56,7 @@ Partial Public Class Form_TvDB
                             Refresh_TvDBTree(TMP_Serie, False)
                         Else
                             MessageBox.Show("Error, db " & TMP_Serie & ".xml not found!", PRG_Name, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                            Me.Cursor = Cursors.Default
                             Exit Sub
                         End If
                     End If
@@ -110,6 +111,7 @@ Partial Public Class Form_TvDB
                             ' after any update, before its fields are read below.
                             If Not PRV_DB_Series.RS_Search("id='" & TMP_Serie & "' and season='" & TMP_Season & "'") Then
                                 MessageBox.Show("Error accessing db: " & PRV_DB_Series.DB_Error, PRG_Name, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                                Me.Cursor = Cursors.Default
                                 Exit Sub
                             End If
                         End If
@@ -150,7 +152,7 @@ Partial Public Class Form_TvDB
                     ' Guest stars are appended after the series actors with the same "|"
                     ' separator. Empty names from this join are skipped when the cast list is
                     ' built.
-                    TMP_Cast = TMP_Cast & "|" & Read_DSItem(db_series.RS_Data(0)("GuestStars"))
+                    TMP_Cast = TMP_Cast & "|" & Read_DSItem(db_series.RS_SearchResult(0)("GuestStars"))
 
                     TB_Series_Episode.Text = Read_DSItem(db_series.RS_SearchResult(0)("EpisodeNumber"))
                     PRV_SelectedEpisode = Read_DSItem(db_series.RS_SearchResult(0)("EpisodeNumber"))

@@ -102,7 +102,7 @@ Partial Public Class Form_TvDB
             ' Fills the <search> and <language> placeholders of the query template; the results
             ' come back in TVDB_Language.
             Dim DATA_Series As DataSet = WEB_GetDS(TVDB_Mirror & _
-                                                   TVDB_QuerySeries.Replace("<search>", my_SeriesName).Replace("<language>", TVDB_Language), _
+                                                   TVDB_QuerySeries.Replace("<search>", Uri.EscapeDataString(my_SeriesName)).Replace("<language>", TVDB_Language), _
                                                    True)
             Dim DATA_Banner As String = ""
             Dim DATA_SeriesName As String = ""

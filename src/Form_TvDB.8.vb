@@ -107,7 +107,7 @@ Partial Public Class Form_TvDB
                     Try
                         File.Delete(my_ImagePath & my_FileName)
                     Catch ex1 As Exception
-                        Update_LOG("ERROR [Show_Image.Delete][" & my_ImagePath_Loc & "]: " & ex.Message, False)
+                        Update_LOG("ERROR [Show_Image.Delete][" & my_ImagePath_Loc & "]: " & ex1.Message, False)
                     End Try
                     my_PictureBox.Image = Nothing
                     my_PictureBox.Tag = ""
@@ -300,7 +300,8 @@ Partial Public Class Form_TvDB
                 Label_Video_URL.Text = "Youtube URL: ----"
                 Label_Video_URL.Tag = ""
 
-                If TreeView_TV.SelectedNode Is Nothing = False Then
+                ' A top-level node has no series part in its path, so it counts as no selection.
+                If TreeView_TV.SelectedNode IsNot Nothing AndAlso TreeView_TV.SelectedNode.FullPath.Contains("\") Then
 
                     Dim NodeSplit() As String = TreeView_TV.SelectedNode.Tag.Split("\")
                     Dim PathSplit() As String = TreeView_TV.SelectedNode.FullPath.Split("\")
@@ -353,7 +354,7 @@ Partial Public Class Form_TvDB
                         ' The series name is Base64-encoded so spaces and symbols can travel in
                         ' the query string.
                         my_VideoSerie = Convert.ToBase64String(System.Text.Encoding.UTF8.GetBytes(my_VideoSerie))
-                        WebBrowser_Video.Navigate("http://tvthemes.example/suggest-a-video.html?id=" & my_Selected_SeriesID & "&series=" & my_VideoSerie)
+                        WebBrowser_Video.Navigate("http://tvthemes.example/suggest-a-video.html?id=" & my_Selected_SeriesID & "&series=" & Uri.EscapeDataString(my_VideoSerie))
                     End If
                 Else
                     Label_Video_URL.Visible = False

@@ -178,6 +178,7 @@ Public Class Test_Export
         UI(Sub() my_Export.TB_File.Text = my_File)
         Raise(my_Export.Button_Export, "Click")
         Assert.Contains("Error cannot export: db 70002.xml not found!", MsgBox_Texts)
+        Assert.DoesNotContain("Database exported!", MsgBox_Texts)
         Assert.DoesNotContain("Harbor Patrol", File.ReadAllText(my_File))
         Raise(my_Export.Button_Close, "Click")
         File.Delete(my_File)

@@ -98,6 +98,7 @@ Public Class Test_IMDB
         Assert.DoesNotContain("mediaindex?page=2", my_Log)
         Assert.False(File.Exists(Data_Path() & IMDB_Cache))
         Assert.Equal(0, Thumbnails(my_Main).Count)
+        Assert.False(PRG_Busy)
 
         ' stop pressed when the first thumbnail is shown: the page ends there
         Dim my_StopThumbs As ControlEventHandler = Sub(s, e)
@@ -114,6 +115,32 @@ Public Class Test_IMDB
         ' the next page loads in full again
         Raise(Page_Label(my_Main, "N"), "MouseClick")
         Assert.Equal(3, Thumbnails(my_Main).Count)
+    End Sub
+
+    <Fact>
+    Public Sub IMDb_Title_Without_Pictures_Or_Without_A_Page_Ends_The_Loading()
+        Dim my_Main = Fresh_Start()
+        Add_Series("harbor", "70001")
+        Add_Series("harbor", "70002")
+        UI(Sub() my_Main.TabControl_Tv.SelectedTab = my_Main.TabPage_IMDB_Images)
+        Dim my_Series As String = Data_Path() & "DB_Data/seriesData/70001.xml"
+
+        ' a title whose page has no picture list: an empty list is cached and the tab says so
+        File.WriteAllText(my_Series, File.ReadAllText(my_Series).Replace("tt7000101", "tt7000102"))
+        Select_Series(my_Main, "70001")
+        Assert.True(Wait_For(Function() my_Main.Label_IMDB_Images.Text = "No images found on IMDb" And Not my_Main.Button_IMDB_Stop.Visible))
+        Assert.False(PRG_Busy)
+        Assert.Contains("<images>", File.ReadAllText(Data_Path() & "DB_Data/images/imdb/img-tt7000102.xml"))
+
+        ' a title the server does not know: the first page fails, nothing is cached
+        File.WriteAllText(my_Series, File.ReadAllText(my_Series).Replace("tt7000102", "tt7000199"))
+        Select_Series(my_Main, "70002")
+        Dim my_From As Long = Log_Size("standin.log")
+        Select_Series(my_Main, "70001")
+        Assert.Contains("tt7000199/mediaindex -> 404", Wait_Log("standin.log", my_From, "tt7000199/mediaindex"))
+        Assert.True(Wait_For(Function() Not my_Main.Button_IMDB_Stop.Visible))
+        Assert.False(PRG_Busy)
+        Assert.False(File.Exists(Data_Path() & "DB_Data/images/imdb/img-tt7000199.xml"))
     End Sub
 
 #Region "Helpers"

@@ -81,6 +81,13 @@ Public Class Test_Video
         UI(Sub() my_Main.TreeView_TV.SelectedNode = my_Series.Nodes("1"))
         Assert.Equal("Harbor Lights - opening theme", UI(Function() my_Main.Label_Video_Series.Text))
         Assert.Equal("http://youtu.be/HLopening01", UI(Function() CStr(my_Main.Label_Video_URL.Tag)))
+
+        ' a category is no series: nothing is played and the window is not left busy
+        UI(Sub() my_Main.TabControl_Tv.SelectedTab = my_Main.TabPage_Series)
+        UI(Sub() my_Main.TreeView_TV.SelectedNode = my_Main.TreeView_TV.Nodes(0))
+        UI(Sub() my_Main.TabControl_Tv.SelectedTab = my_Main.TabPage_Video)
+        Assert.False(UI(Function() my_Main.Button_Find_YouTube_Video.Enabled))
+        Assert.False(PRG_Busy)
     End Sub
 
     <Fact>
@@ -213,6 +220,16 @@ Public Class Test_Video
 
         Raise(my_Main.PB_Rotate_Bloopers, "Click")
         Assert.Equal(my_Bloopers, UI(Function() my_Boxes.Select(Function(p) CStr(p.Tag)).OrderBy(Function(t) t).ToArray))
+        Assert.True(UI(Function() my_Boxes.All(Function(p) p.Visible And p.Image IsNot Nothing)))
+
+        ' a list too short for the six boxes hides them; the full list, its thumbnails saved, shows them again
+        Dim my_List As FieldInfo = GetType(Form_Main).GetField("PRB_DB_BloopersGallery", BindingFlags.NonPublic Or BindingFlags.Instance)
+        Dim my_Full As ArrayList = my_List.GetValue(my_Main)
+        UI(Sub() my_List.SetValue(my_Main, my_Full.GetRange(0, 2)))
+        Raise(my_Main.PB_Rotate_Bloopers, "Click")
+        Assert.True(UI(Function() my_Boxes.All(Function(p) Not p.Visible)))
+        UI(Sub() my_List.SetValue(my_Main, my_Full))
+        Raise(my_Main.PB_Rotate_Bloopers, "Click")
         Assert.True(UI(Function() my_Boxes.All(Function(p) p.Visible And p.Image IsNot Nothing)))
     End Sub
 

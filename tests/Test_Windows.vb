@@ -108,6 +108,27 @@ Public Class Test_Windows
             Dim my_View As Form = UI(Function() Application.OpenForms.Cast(Of Form).Single(Function(f) f.FormBorderStyle = FormBorderStyle.FixedToolWindow))
             Assert.Equal("32x24 - Harbor Lights", UI(Function() my_View.Text))
             UI(Sub() my_View.Dispose())
+            ' another episode lists its own guest stars: none of 710201's is in the cast file, and
+            ' 710101's Tobias Renn is not listed a second time
+            UI(Sub() my_TvDB.TreeView_TV.SelectedNode = my_TvDB.TreeView_TV.Nodes.Find("70001\2\710201", True)(0))
+            Assert.Equal({"Mara Quill", "Tobias Renn", "Ida Voss"}, UI(Function() my_TvDB.ListView_Cast.Items.Cast(Of ListViewItem).Select(Function(i) i.Text).ToArray))
+
+            ' a category typed with an apostrophe is saved
+            UI(Sub() my_TvDB.CB_Category.Text = "Kids' Corner")
+            UI(Sub() my_TvDB.DB_Categories_SaveXML())
+            Assert.Contains("<category>Kids&#96; Corner</category>", File.ReadAllText(Data_Path() & "DB_Data/Categories.xml"))
+
+            ' a bloopers list once too short hides the boxes; the full one, its thumbnails saved, shows them again
+            UI(Sub() my_TvDB.TabControl_Tv.SelectedTab = my_TvDB.TabPage_Bloopers)
+            Dim my_Boxes() As PictureBox = UI(Function() {my_TvDB.PB_Bloopers_1, my_TvDB.PB_Bloopers_2, my_TvDB.PB_Bloopers_3, my_TvDB.PB_Bloopers_4, my_TvDB.PB_Bloopers_5, my_TvDB.PB_Bloopers_6})
+            Dim my_List As Reflection.FieldInfo = GetType(Form_TvDB).GetField("PRB_DB_BloopersGallery", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+            Dim my_Full As ArrayList = my_List.GetValue(my_TvDB)
+            UI(Sub() my_List.SetValue(my_TvDB, my_Full.GetRange(0, 2)))
+            UI(Sub() my_TvDB.Rotate_Video_Bloopers())
+            Assert.True(UI(Function() my_Boxes.All(Function(p) Not p.Visible)))
+            UI(Sub() my_List.SetValue(my_TvDB, my_Full))
+            UI(Sub() my_TvDB.Rotate_Video_Bloopers())
+            Assert.True(UI(Function() my_Boxes.All(Function(p) p.Visible And p.Image IsNot Nothing)))
         Finally
             UI(Sub() my_TvDB.Close())
         End Try
