@@ -17,7 +17,7 @@ Public Class Form_Export
 
     End Sub
 
-    Private Sub RadioButton_EXT_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles RadioButton_TXT.MouseClick, RadioButton_CSV.MouseClick, RadioButton_XML.MouseClick
+    Private Sub RadioButton_EXT_MouseClick(sender As System.Object, e As System.EventArgs) Handles RadioButton_TXT.MouseClick, RadioButton_CSV.MouseClick, RadioButton_XML.MouseClick
 
     End Sub
 

@@ -21,7 +21,7 @@ Partial Public Class Form_Main
     ''' Decides whether the main window may close. For administrators it also stores which tree
     ''' nodes are expanded and the window's size and position.
     ''' </summary>
-    Private Sub Form_TvDB_FormClosing(ByVal sender As System.Object, ByVal e As FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub Form_Main_FormClosing(ByVal sender As System.Object, ByVal e As FormClosingEventArgs) Handles Me.FormClosing
 
         If PRG_Loading = True Then
             ' 7 is DialogResult.No, so answering No keeps the window open. Answering Yes closes it

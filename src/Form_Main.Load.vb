@@ -8,7 +8,7 @@ Partial Public Class Form_Main
 
     'FORM
 
-    Private Sub Form_TVShowDB_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub Form_Main_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' PRG_Loading stays True until the wait panel is cleared below.
         Init_PRG_Data(Application.ExecutablePath) : PRG_Loading = True
 

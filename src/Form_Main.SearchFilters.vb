@@ -146,19 +146,19 @@ Partial Public Class Form_Main
 
     End Sub
 
-    Private Sub remove_ListBox_Highlight(ByRef my_ListBox As ListView)
+    Private Sub remove_ListView_Highlight(ByRef my_ListView As ListView)
 
         Try
 
             Dim mi1 As Integer
-            For mi1 = 0 To my_ListBox.Items.Count - 1
-                If my_ListBox.Items(mi1).BackColor = Color.Gold Then
-                    my_ListBox.Items(mi1).BackColor = Color.White
+            For mi1 = 0 To my_ListView.Items.Count - 1
+                If my_ListView.Items(mi1).BackColor = Color.Gold Then
+                    my_ListView.Items(mi1).BackColor = Color.White
                 End If
             Next
 
         Catch ex As Exception
-            Update_LOG("ERROR [remove_ListBox_Highlight] [" & ex.Message & "]", False, "", False)
+            Update_LOG("ERROR [remove_ListView_Highlight] [" & ex.Message & "]", False, "", False)
         End Try
 
     End Sub
@@ -179,8 +179,8 @@ Partial Public Class Form_Main
                 Exit Sub
             End If
 
-            remove_ListBox_Highlight(ListView_VGallery_Anime)
-            remove_ListBox_Highlight(ListView_VGallery_TVSeries)
+            remove_ListView_Highlight(ListView_VGallery_Anime)
+            remove_ListView_Highlight(ListView_VGallery_TVSeries)
 
             TB_Video_Search.Text = TB_Video_Search.Text.Trim
             FILTER_VG_Highlight = False
@@ -292,7 +292,7 @@ Partial Public Class Form_Main
                 Exit Sub
             End If
 
-            remove_ListBox_Highlight(ListView_Bloopers)
+            remove_ListView_Highlight(ListView_Bloopers)
 
             TB_Bloopers_Search.Text = TB_Bloopers_Search.Text.Trim
             FILTER_Bloopers_Highlight = False
@@ -357,7 +357,7 @@ Partial Public Class Form_Main
     ''' late-bound. SelectedItems(0) fails for a picture box or an empty selection, so the code
     ''' falls back to the sender's Tag. A missing Tag compares equal to "" in VB, so nothing loads.
     ''' </summary>
-    Private Sub PB_Bloopers_1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles _
+    Private Sub PB_Bloopers_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles _
         PB_Bloopers_1.Click, PB_Bloopers_2.Click, PB_Bloopers_3.Click, _
         PB_Bloopers_4.Click, PB_Bloopers_5.Click, PB_Bloopers_6.Click, _
         ListView_Bloopers.SelectedIndexChanged
@@ -390,7 +390,7 @@ Partial Public Class Form_Main
             End If
 
         Catch ex As Exception
-            Update_LOG("ERROR [PB_Bloopers_1_Click] [" & ex.Message & "]", False, "", False)
+            Update_LOG("ERROR [PB_Bloopers_Click] [" & ex.Message & "]", False, "", False)
             Update_Status("", False)
         End Try
 

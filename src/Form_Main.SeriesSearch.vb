@@ -18,7 +18,7 @@ Partial Public Class Form_Main
 
 #Region " Control Events "
 
-    Private Sub Button_ScanDir_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PB_ScanDir.Click, Label_ScanDir.Click
+    Private Sub PB_ScanDir_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PB_ScanDir.Click, Label_ScanDir.Click
         Dim my_Dir As String
         Dim my_Dirs() As String
         Dim my_SearchedDir As Hashtable
@@ -94,8 +94,8 @@ Partial Public Class Form_Main
                 End If
             End If
         Catch ex As Exception
-            Update_LOG("ERROR [Button_ScanDir_Click] [" & ex.Message & "]", False, "", False)
-            GA_Report_ERR("Button_ScanDir_Click [" & ex.Message & "]")
+            Update_LOG("ERROR [PB_ScanDir_Click] [" & ex.Message & "]", False, "", False)
+            GA_Report_ERR("PB_ScanDir_Click [" & ex.Message & "]")
             Show_Wait_Panel("")
         End Try
     End Sub
@@ -112,7 +112,7 @@ Partial Public Class Form_Main
 
     End Sub
 
-    Private Sub TB_SearchSeries_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles TB_SearchSeries.MouseUp
+    Private Sub TB_SearchSeries_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles TB_SearchSeries.MouseUp
         If e.Button = Windows.Forms.MouseButtons.Right Then PRV_AlreadySearched = False
     End Sub
 
@@ -295,7 +295,7 @@ Partial Public Class Form_Main
         End Try
     End Function
 
-    Private Sub ListView_SearchSeries_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles ListView_SearchSeries.Click
+    Private Sub ListView_SearchSeries_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ListView_SearchSeries.Click
         Dim my_ListItem As ListView.SelectedListViewItemCollection
         Dim my_ItmSerie As String
         Dim my_ItmTitle As String
@@ -362,7 +362,7 @@ Partial Public Class Form_Main
             If my_ItmSerie <> "" Then Update_Status(my_ItmSerie, False)
 
         Catch ex As Exception
-            Update_LOG("ERROR [ListView_SearchSeries_SelectedIndexChanged] [" & ex.Message & "]", False, "", False)
+            Update_LOG("ERROR [ListView_SearchSeries_Click] [" & ex.Message & "]", False, "", False)
         End Try
     End Sub
 

@@ -227,7 +227,7 @@ Partial Public Class Form_TvDB
     End Function
 
     ' Selezionato un elemento della ListView
-    Private Sub ListView_SearchSeries_SelectedIndexChanged(ByVal sender As Object, _
+    Private Sub ListView_SearchSeries_Click(ByVal sender As Object, _
                                                            ByVal e As System.EventArgs) _
                                                            Handles ListView_SearchSeries.Click
         ' Wired to Click, not SelectedIndexChanged. With nothing selected, index 0 throws and the
@@ -317,7 +317,7 @@ Partial Public Class Form_TvDB
             End If
 
         Catch ex As Exception
-            Update_LOG("ERROR [ListView_SearchSeries_SelectedIndexChanged] [" & ex.Message & "]", False)
+            Update_LOG("ERROR [ListView_SearchSeries_Click] [" & ex.Message & "]", False)
 
         End Try
     End Sub

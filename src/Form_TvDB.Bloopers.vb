@@ -27,7 +27,7 @@ Partial Public Class Form_TvDB
             ' Repeating the last search text does nothing and keeps the current highlights.
             If FILTER_Bloopers_Last = TB_Bloopers_Search.Text Then : Exit Sub : End If
             ' Old highlights are cleared first so only the new matches stay gold.
-            Call remove_ListBox_Highlight(ListView_Bloopers)
+            Call remove_ListView_Highlight(ListView_Bloopers)
 
             Dim RESULT As Boolean
             Dim COUNTER As Integer
@@ -92,7 +92,7 @@ Partial Public Class Form_TvDB
 
 #End Region
 
-    Private Sub PB_Bloopers_1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PB_Bloopers_1.Click, PB_Bloopers_2.Click, PB_Bloopers_3.Click, PB_Bloopers_4.Click, PB_Bloopers_5.Click, PB_Bloopers_6.Click, ListView_Bloopers.SelectedIndexChanged
+    Private Sub PB_Bloopers_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PB_Bloopers_1.Click, PB_Bloopers_2.Click, PB_Bloopers_3.Click, PB_Bloopers_4.Click, PB_Bloopers_5.Click, PB_Bloopers_6.Click, ListView_Bloopers.SelectedIndexChanged
 
         Try
 
@@ -113,7 +113,7 @@ Partial Public Class Form_TvDB
             End If
 
         Catch ex As Exception
-            Update_LOG("ERROR [PB_Bloopers_1_Click] [" & ex.Message & "]", False)
+            Update_LOG("ERROR [PB_Bloopers_Click] [" & ex.Message & "]", False)
             Update_Status("")
         End Try
 

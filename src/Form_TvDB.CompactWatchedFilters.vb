@@ -525,16 +525,16 @@ Partial Public Class Form_TvDB
 
   End Sub
 
-  Private Sub remove_ListBox_Highlight(ByRef my_ListBox As ListView)
+  Private Sub remove_ListView_Highlight(ByRef my_ListView As ListView)
     Try
-      For i As Integer = 0 To my_ListBox.Items.Count - 1
+      For i As Integer = 0 To my_ListView.Items.Count - 1
         ' Only Gold items are reset to White.
-        If my_ListBox.Items(i).BackColor = Color.Gold Then
-          my_ListBox.Items(i).BackColor = Color.White
+        If my_ListView.Items(i).BackColor = Color.Gold Then
+          my_ListView.Items(i).BackColor = Color.White
         End If
       Next
     Catch ex As Exception
-      Update_LOG("ERROR [remove_ListBox_Highlight] [" & ex.Message & "]", False)
+      Update_LOG("ERROR [remove_ListView_Highlight] [" & ex.Message & "]", False)
     End Try
   End Sub
 
@@ -552,8 +552,8 @@ Partial Public Class Form_TvDB
       ' Runs only when the text differs from the last video search, compared before trimming.
       If FILTER_VG_Last = TB_Video_Search.Text Then Exit Sub
 
-      remove_ListBox_Highlight(ListView_VGallery_Anime)
-      remove_ListBox_Highlight(ListView_VGallery_TVSeries)
+      remove_ListView_Highlight(ListView_VGallery_Anime)
+      remove_ListView_Highlight(ListView_VGallery_TVSeries)
       TB_Video_Search.Text = TB_Video_Search.Text.Trim()
       FILTER_VG_Highlight = False
       FILTER_VG_Anime_Pos = -1

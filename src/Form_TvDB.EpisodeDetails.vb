@@ -359,7 +359,7 @@ Partial Public Class Form_TvDB
     End Sub
 
 
-    Private Sub Button_ScanDir_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PB_ScanDir.Click, Label_ScanDir.Click
+    Private Sub PB_ScanDir_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PB_ScanDir.Click, Label_ScanDir.Click
         Try
             ' No scan is started while the program is still loading.
             If PRG_Loading Then
@@ -433,7 +433,7 @@ Partial Public Class Form_TvDB
             End If
         Catch ex As Exception
             GroupBox_Wait.Visible = False
-            Update_LOG("ERROR [Button_ScanDir_Click] [" & ex.Message & "]", False)
+            Update_LOG("ERROR [PB_ScanDir_Click] [" & ex.Message & "]", False)
             Exit Sub
         End Try
     End Sub
@@ -448,7 +448,7 @@ Partial Public Class Form_TvDB
         End If
     End Sub
 
-    Private Sub TB_SearchSeries_MouseClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles TB_SearchSeries.MouseUp
+    Private Sub TB_SearchSeries_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles TB_SearchSeries.MouseUp
         If e.Button = Windows.Forms.MouseButtons.Right Then
             PRV_AlreadySearched = False
         End If

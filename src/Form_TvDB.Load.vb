@@ -3,7 +3,7 @@ Imports System.IO
 Partial Public Class Form_TvDB
    Inherits Form
 
-   Private Sub Form_TVShowDB_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+   Private Sub Form_TvDB_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
       Dim StartOK As Boolean = True
       Init_PRG_Data(Application.ExecutablePath)
 

@@ -422,7 +422,7 @@ Module Module_TvDB
                     ' shown. The handlers below close it.
                     my_FormImg.Visible = True
                     AddHandler .MouseClick, AddressOf Full_Image_Click
-                    AddHandler my_FormImg.KeyUp, AddressOf Full_Image_Keypress
+                    AddHandler my_FormImg.KeyUp, AddressOf Full_Image_KeyUp
                 End With
                 Return True
             Else
@@ -459,7 +459,7 @@ Module Module_TvDB
         End Try
     End Sub
     'image keypress events
-    Private Sub Full_Image_Keypress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub Full_Image_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
         Try
             ' Escape or Enter closes the pop-up. Errors here are ignored.
             If e.KeyCode = Keys.Escape Or e.KeyCode = Keys.Return Then sender.dispose()
