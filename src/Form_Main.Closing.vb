@@ -3,10 +3,6 @@ Imports System.IO
 Partial Public Class Form_Main
     Inherits System.Windows.Forms.Form
 
-#Region "Variables"
-
-#End Region
-
 #Region "Functions|Sub"
 
     Public Sub show_Loading_Msg()
@@ -24,9 +20,9 @@ Partial Public Class Form_Main
     Private Sub Form_Main_FormClosing(ByVal sender As System.Object, ByVal e As FormClosingEventArgs) Handles Me.FormClosing
 
         If PRG_Loading = True Then
-            ' 7 is DialogResult.No, so answering No keeps the window open. Answering Yes closes it
+            ' Answering No keeps the window open. Answering Yes closes it
             ' without saving the tree state or the window settings below.
-            If MessageBox.Show("The software is initializing the database, are you sure you want to exit? This may cause some errors.", PRG_Name, MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation) = 7 Then
+            If MessageBox.Show("The software is initializing the database, are you sure you want to exit? This may cause some errors.", PRG_Name, MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation) = DialogResult.No Then
                 e.Cancel = True
             Else
                 PRG_Exit = True                 'the loading ends the program when it returns

@@ -1,7 +1,7 @@
 Partial Class Form_Main
     Inherits System.Windows.Forms.Form
 
-#Region "  "
+#Region " Declarations "
     Friend WithEvents PB_Fanart_1 As System.Windows.Forms.PictureBox
     Friend WithEvents PB_Fanart_6 As System.Windows.Forms.PictureBox
     Friend WithEvents PB_Fanart_5 As System.Windows.Forms.PictureBox

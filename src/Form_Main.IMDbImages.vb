@@ -15,10 +15,6 @@ Imports Free_TvDB.Module_GA
 Partial Public Class Form_Main
     Inherits System.Windows.Forms.Form
 
-#Region "Declarations"
-
-#End Region
-
 #Region "IMDb - Show Images"
 
     Private Sub Show_IMDBImages(ByVal my_IMDB_ID As String)

@@ -3,7 +3,7 @@ Imports System.IO
 Partial Public Class Form_Main
     Inherits System.Windows.Forms.Form
 
-#Region "Series"
+#Region "Posters"
 
     Private Sub Show_Posters(ByVal my_SeriesID As String)
         Try
@@ -107,7 +107,7 @@ Partial Public Class Form_Main
                 Offline_Mode(True)
                 Update_Status(MSG_ServerDown, True)
             Else
-                Update_Status("Error while downloading some images, please retry", True)
+                Update_Status(MSG_ErrorDwl_Images, True)
             End If
 
         Catch ex As Exception
@@ -276,7 +276,7 @@ Partial Public Class Form_Main
                 Offline_Mode(True)
                 Update_Status(MSG_ServerDown, True)
             Else
-                Update_Status("Error while downloading some images, please retry", True)
+                Update_Status(MSG_ErrorDwl_Images, True)
             End If
 
         Catch ex As Exception

@@ -6,15 +6,7 @@ Partial Public Class Form_Main
 
     Inherits System.Windows.Forms.Form
 
-#Region " Windows Form Designer generated code "
-
-#End Region
-
     Private PRV_SearchData As System.Collections.Hashtable
-
-#Region " Private Const "
-
-#End Region
 
 #Region " Control Events "
 

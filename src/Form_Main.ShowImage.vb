@@ -220,7 +220,7 @@ Partial Public Class Form_Main
 
 #End Region
 
-#Region "Timer Handlers"
+#Region "Timer and Picture Handlers"
 
     Private Sub Timer_IMDB_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Timer_IMDB.Tick
         ' Disabled first so the tick cannot fire again while this runs.

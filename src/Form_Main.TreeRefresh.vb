@@ -17,11 +17,6 @@ Partial Public Class Form_Main
 
     Inherits System.Windows.Forms.Form
 
-#Region " Private Constants and Variables "
-
-
-#End Region '##########################################################################################################
-
 #Region " Subs and Functions "
 
     Private Sub Refresh_TvDBTree(Optional ByVal my_AddSeriesID As String = "", Optional ByVal my_ForceUpdate As Boolean = False)

@@ -503,7 +503,7 @@ Partial Public Class Form_TvDB
             If DAT_ImageMenu_Picture Is Nothing = False Then
                 ' Passes the stored control itself, unlike the handlers below which use the file
                 ' path in Tag.
-                CopyToClipboard(DAT_ImageMenu_Picture, Me, 10)
+                CopyToClipboard(DAT_ImageMenu_Picture, Me, CB_Cover)
             End If
         Catch ex As Exception
 
@@ -519,7 +519,7 @@ Partial Public Class Form_TvDB
             If DAT_ImageMenu_Picture Is Nothing = False Then
                 If DAT_ImageMenu_Picture.tag <> "" Then
                     ' Loads the full image from the path in Tag rather than the picture shown.
-                    CopyToClipboard(Read_Image(CStr(DAT_ImageMenu_Picture.tag), True), Me, 10)
+                    CopyToClipboard(Read_Image(CStr(DAT_ImageMenu_Picture.tag), True), Me, CB_Cover)
                 End If
             End If
         Catch ex As Exception
@@ -536,7 +536,7 @@ Partial Public Class Form_TvDB
             If DAT_ImageMenu_Picture Is Nothing = False Then
                 If DAT_ImageMenu_Picture.tag <> "" Then
                     ' Copies the path string held in Tag.
-                    CopyToClipboard(DAT_ImageMenu_Picture.tag, Me, 10)
+                    CopyToClipboard(DAT_ImageMenu_Picture.tag, Me, CB_Cover)
                 End If
             End If
         Catch ex As Exception

@@ -1,7 +1,7 @@
 Partial Class Form_TvDB
     Inherits System.Windows.Forms.Form
 
-#Region " Dein Code "
+#Region " Controls "
 
     Friend WithEvents PB_Posters_1 As System.Windows.Forms.PictureBox
     Friend WithEvents PB_Posters_3 As System.Windows.Forms.PictureBox
@@ -60,6 +60,6 @@ Partial Class Form_TvDB
     Friend WithEvents CMS_Season As System.Windows.Forms.ContextMenuStrip
     Friend WithEvents TSM_Del_Season As System.Windows.Forms.ToolStripMenuItem
 
-#End Region ' Dein Code
+#End Region ' Controls
 
 End Class

@@ -13,9 +13,6 @@ Partial Public Class Form_TvDB
     Private PRV_DBFile_Series As String
 #End Region
 
-#Region "Controls"
-#End Region
-
 #Region "Form Related"
     Private Sub Refresh_TvDBTree(Optional ByVal my_AddSeriesID As String = "", Optional ByVal my_ForceUpdate As Boolean = False)
         ' With no database file there is nothing to show, so the tree is left as it is and no

@@ -1,12 +1,12 @@
 Module Module_GA
 
-#Region "Module Public Variables"
+#Region "Module Variables"
     '
     '   URLS
     '
     Private Const GA_StatsURL As String = "http://www.tvstats.example/track.aspx"   'statistics hits
 
-#End Region 'module public variables
+#End Region 'module variables
 
 #Region "functions"
 
