@@ -294,7 +294,7 @@ Module Module_MyFunctions
                     Update_LOG("ERROR [get_Temp_Dir.Delete(" & DAT_PathTemp & ")] " & ex.Message, False, "", False)
                 End Try
             End If
-            ' Timestamp plus a random number, as the legacy code did; taken again if it exists.
+            ' Timestamp plus a random number; taken again if it exists.
             Do
                 my_Folder = DAT_PathTemp & Now.ToString("yyyyMMddHHmmssfff", CultureInfo.InvariantCulture) & MY_Random.Next(0, 9999999) & "\"
             Loop While Directory.Exists(my_Folder)
@@ -324,7 +324,7 @@ Module Module_MyFunctions
     Public Function Read_Image(ByVal my_File As String, ByVal my_InMemory As Boolean) As Image
         ' my_InMemory is always True: the bytes are read with File (so MONO_IOMAP maps the path)
         ' and the image is built from a memory stream, which stays with the image.
-        ' A missing or broken file throws, as Image.FromFile did.
+        ' A missing or broken file throws.
         Dim my_Bytes() As Byte = File.ReadAllBytes(my_File)
         Return Image.FromStream(New MemoryStream(my_Bytes))
     End Function

@@ -1,6 +1,6 @@
 Imports Free_TvDB
 
-'   compacting the database (K1–K2), opened from the main window (M38)
+'   compacting the database, opened from the main window
 Public Class Test_Compact
 
     Private Function Images() As String

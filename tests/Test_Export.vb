@@ -1,7 +1,7 @@
 Imports System.Xml
 Imports Free_TvDB
 
-'   exporting the library to a text, CSV or XML file (E1–E3), opened from the main window (M37)
+'   exporting the library to a text, CSV or XML file, opened from the main window
 Public Class Test_Export
 
     '   the export window the main window opened
@@ -46,13 +46,13 @@ Public Class Test_Export
         Dim my_Library = UI(Function() my_Main.TreeView_TV.Nodes.Cast(Of TreeNode).Select(Function(c) Tuple.Create(c.Text, c.Nodes.Cast(Of TreeNode).Select(Function(s) CStr(s.Tag)).ToList)).ToList)
         Assert.Equal(2, my_Library.Count)
 
-        ' E1: first opening, nothing remembered: TXT and no file
+        ' first opening, nothing remembered: TXT and no file
         Raise(my_Main.Label_ExportDB, "Click")
         Dim my_Export = Export_Window()
         Assert.True(UI(Function() my_Export.Visible And my_Export.RadioButton_TXT.Checked))
         Assert.Equal("", UI(Function() my_Export.TB_File.Text))
 
-        ' TXT, the file chosen in the Save dialog (E2)
+        ' TXT, the file chosen in the Save dialog
         Dim my_TXT = Data_Path() & "export_test.txt"
         File.Delete(my_TXT)
         Dim my_Filter As String = ""
@@ -121,7 +121,7 @@ Public Class Test_Export
         Assert.Equal(my_Expected, my_Rows)
         Assert.Contains(my_Rows, Function(r) r.Contains("father`s funeral"))
 
-        ' E1: the last choice is remembered and restored
+        ' the last choice is remembered and restored
         Assert.Equal("xml", Config_Value("exportFormat"))
         Assert.Equal(my_XML, Config_Value("exportFile"))
         Raise(my_Export.Button_Close, "Click")

@@ -52,7 +52,7 @@ Public Class Test_Library
 
 #End Region
 
-#Region "closing the window (M2)"
+#Region "closing the window"
 
     <Fact>
     Public Sub Close_Asks_While_Loading_Refuses_While_Saving_And_Keeps_The_Tree_State()
@@ -106,7 +106,7 @@ Public Class Test_Library
 
 #End Region
 
-#Region "categories (M6, M7)"
+#Region "categories"
 
     <Fact>
     Public Sub Category_Typed_When_Adding_Is_Saved_And_Removing_One_Asks_And_Takes_It_Out_Of_Every_List()
@@ -164,7 +164,7 @@ Public Class Test_Library
 
 #End Region
 
-#Region "watched (M10, M11)"
+#Region "watched"
 
     <Fact>
     Public Sub Episode_And_Season_Marked_Watched_Change_The_Pictures_The_Season_Text_And_The_Library()
@@ -237,7 +237,7 @@ Public Class Test_Library
 
 #End Region
 
-#Region "storage place (M12)"
+#Region "storage place"
 
     <Fact>
     Public Sub Storage_Place_Typed_Is_Saved_Listed_Once_And_The_Save_Picture_Returns()
@@ -274,7 +274,7 @@ Public Class Test_Library
 
 #End Region
 
-#Region "delete and move (M14, M15)"
+#Region "delete and move"
 
     <Fact>
     Public Sub Delete_A_Season_Then_The_Series_From_The_Tree_Menus()
@@ -348,7 +348,7 @@ Public Class Test_Library
 
 #End Region
 
-#Region "episode list to the clipboard (M16)"
+#Region "episode list to the clipboard"
 
     <Fact>
     Public Sub Copy_Episode_Lists_Of_A_Series_And_A_Season_Through_The_Mask()
@@ -369,7 +369,7 @@ Public Class Test_Library
 
 #End Region
 
-#Region "finding series (M17)"
+#Region "finding series"
 
     <Fact>
     Public Sub Find_Series_In_The_Tree_Highlights_Reports_And_Clears()
@@ -405,7 +405,7 @@ Public Class Test_Library
 
 #End Region
 
-#Region "episode guide tab (M18)"
+#Region "episode guide tab"
 
     <Fact>
     Public Sub Episode_Guide_Tab_For_A_Series_And_A_Season_Logs_No_Error()
@@ -428,7 +428,7 @@ Public Class Test_Library
 
 #End Region
 
-#Region "gallery searches (M32, M34)"
+#Region "gallery searches"
 
     <Fact>
     Public Sub Search_Opening_Themes_And_Bloopers_Highlights_Or_Reports_Not_Found()

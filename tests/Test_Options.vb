@@ -1,6 +1,6 @@
 Imports Free_TvDB
 
-'   the Options window (C1–C7) opened from the main window (M36), and its settings at work in the main window
+'   the Options window opened from the main window, and its settings at work in the main window
 Public Class Test_Options
 
     '   opens Options from the main window and returns it (its Load has run)

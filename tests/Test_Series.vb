@@ -81,7 +81,7 @@ Public Class Test_Series
     <Fact>
     Public Sub Scan_Folder_Searches_Each_Series_Folder_Name_Once()
         Dim my_Main = Main_Window()
-        Dim my_Root As String = Path.Combine(Path.GetTempPath, "t1scan" & Guid.NewGuid.ToString("N"))
+        Dim my_Root As String = Path.Combine(Path.GetTempPath, "scan" & Guid.NewGuid.ToString("N"))
         Directory.CreateDirectory(Path.Combine(my_Root, "Harbor.Lights", "Harbor.Lights.S01"))
         Directory.CreateDirectory(Path.Combine(my_Root, "Harbor.Lights", "Harbor_Lights_s02"))
         Directory.CreateDirectory(Path.Combine(my_Root, "Desert.Line.S10"))

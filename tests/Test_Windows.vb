@@ -1,7 +1,7 @@
 Imports System.Xml
 Imports Free_TvDB
 
-'   the small windows of the main window (overview M25, donation M39, about M40) and the older main window Form_TvDB
+'   the small windows of the main window (overview, donation, about) and the older main window Form_TvDB
 Public Class Test_Windows
 
     <Fact>
