@@ -41,13 +41,13 @@ Partial Public Class Form_Main
             Dim [iS] As Integer
             Dim iE As Integer
             Dim iR As Integer
-            Dim my_SelectedSeries As Integer
+            Dim my_MaxRecords As Integer
             Dim my_SeriesName, my_PreviousSeriesID As String
             Dim my_ExpandSeason As Boolean
             Dim my_Load_TreeError As Boolean
             Dim my_Series_DB As Class_XMLDB
-            Dim my_ExpandedStatus As Hashtable
-            Dim my_Status As String
+            Dim my_HashSeries As Hashtable
+            Dim my_SeriesCategory As String
             Dim mn As DictionaryEntry
             Dim my_Watched_Episodes, my_UnWatched_Episodes, my_Total_Episodes As Integer
             Dim my_display_episode_n As Integer
@@ -62,22 +62,22 @@ Partial Public Class Form_Main
             ' in the same category.
             If my_ForceUpdate Then
                 'force update of all series
-                my_ExpandedStatus = New Hashtable
-                my_Status = ""
+                my_HashSeries = New Hashtable
+                my_SeriesCategory = ""
 
                 For iE = 0 To PRV_DB_Series.RS_Data.Length - 1
                     If PRV_DB_Series.RS_Data(iE).Item("id") <> "[INTERNAL_USE]" Then
-                        If Not my_ExpandedStatus.ContainsKey(PRV_DB_Series.RS_Data(iE).Item("id")) Then
-                            my_Status = Read_DSItem(PRV_DB_Series.RS_Data(iE).Item("category"), "")
+                        If Not my_HashSeries.ContainsKey(PRV_DB_Series.RS_Data(iE).Item("id")) Then
+                            my_SeriesCategory = Read_DSItem(PRV_DB_Series.RS_Data(iE).Item("category"), "")
                             ' Rows without a category go under "TV Series", matching the default
                             ' used when building nodes.
-                            If my_Status = "" Then my_Status = "TV Series"
-                            my_ExpandedStatus.Add(PRV_DB_Series.RS_Data(iE).Item("id"), my_Status)
+                            If my_SeriesCategory = "" Then my_SeriesCategory = "TV Series"
+                            my_HashSeries.Add(PRV_DB_Series.RS_Data(iE).Item("id"), my_SeriesCategory)
                         End If
                     End If
                 Next
 
-                For Each mn In my_ExpandedStatus
+                For Each mn In my_HashSeries
                     If Download_Series(CStr(mn.Key), "") Then Add_SeriesToDB(CStr(mn.Key), "", CStr(mn.Value))
                     ' Waits between downloads so consecutive requests to the online database are
                     ' spaced out.
@@ -85,13 +85,13 @@ Partial Public Class Form_Main
                 Next
             End If
             '####################################################################################################################
-            my_SelectedSeries = PRV_DB_Series.RS_Data.Length - 1
+            my_MaxRecords = PRV_DB_Series.RS_Data.Length - 1
             my_SeriesID = "" : my_Season = "" : my_Category = ""
             my_Watched = "" : my_EpisodeTitle = "" : my_Episode = "" : my_EpisodeID = ""
-            my_ExpandedStatus = New Hashtable
+            my_HashSeries = New Hashtable
             my_Series_DB = Nothing : my_PreviousSeriesID = ""
 
-            For iR = 0 To my_SelectedSeries
+            For iR = 0 To my_MaxRecords
                 If PRV_DB_Series.RS_Data(iR).Item("id") <> "[INTERNAL_USE]" And (my_AddSeriesID = "" Or my_AddSeriesID = PRV_DB_Series.RS_Data(iR).Item("id")) Then
                     [iS] = -1 : iC = -1 : my_SeriesID = CStr(PRV_DB_Series.RS_Data(iR).Item("id"))
                     my_Season = CStr(PRV_DB_Series.RS_Data(iR).Item("season"))
@@ -122,7 +122,7 @@ Partial Public Class Form_Main
                     ' written exactly as SeasonNumber in the series XML.
                     my_Series_DB.RS_Search("SeasonNumber='" & my_Season & "'")
 
-                    Dim mySeason As New TreeNode
+                    Dim my_Node As New TreeNode
                     iC = -1 : [iS] = -1
                     For iE = 0 To TreeView_TV.Nodes.Count - 1
                         If TreeView_TV.Nodes(iE).Name = my_Category Then iC = iE : Exit For
@@ -131,11 +131,11 @@ Partial Public Class Form_Main
                     ' A category node is created on first use and then located again by Name to
                     ' get its index.
                     If iC = -1 Then     'category not present -> add to treeview
-                        mySeason = New TreeNode
-                        mySeason.Text = my_Category : mySeason.Name = my_Category
-                        mySeason.Tag = ""
-                        mySeason.ImageKey = "Category"
-                        TreeView_TV.Nodes.Add(mySeason)
+                        my_Node = New TreeNode
+                        my_Node.Text = my_Category : my_Node.Name = my_Category
+                        my_Node.Tag = ""
+                        my_Node.ImageKey = "Category"
+                        TreeView_TV.Nodes.Add(my_Node)
                         Application.DoEvents()
                         For iE = 0 To TreeView_TV.Nodes.Count - 1
                             If TreeView_TV.Nodes(iE).Name = my_Category Then iC = iE : Exit For
@@ -145,13 +145,13 @@ Partial Public Class Form_Main
                     ' This table is reused here as a cache from series id to the index of its node
                     ' under the category. The indexes stay valid only because nodes are appended
                     ' during this loop and the tree is sorted after it.
-                    If my_ExpandedStatus.ContainsKey(my_SeriesID) Then
-                        [iS] = Convert.ToInt32(my_ExpandedStatus.Item(my_SeriesID))
+                    If my_HashSeries.ContainsKey(my_SeriesID) Then
+                        [iS] = Convert.ToInt32(my_HashSeries.Item(my_SeriesID))
                     Else
                         For iE = 0 To TreeView_TV.Nodes.Item(iC).Nodes.Count - 1
                             If TreeView_TV.Nodes.Item(iC).Nodes.Item(iE).Name = my_SeriesID Then
                                 [iS] = iE
-                                my_ExpandedStatus.Add(my_SeriesID, [iS])
+                                my_HashSeries.Add(my_SeriesID, [iS])
                                 Exit For
                             End If
                         Next
@@ -160,14 +160,14 @@ Partial Public Class Form_Main
                     ' A series node is added only once per category. Its Tag holds the series id
                     ' that the tree state lookup uses.
                     If [iS] = -1 Then 'series not present -> add to treeview
-                        mySeason = New TreeNode
-                        mySeason.Text = my_SeriesName
-                        mySeason.Name = my_SeriesID
-                        mySeason.Tag = my_SeriesID
-                        mySeason.ImageKey = "Series"
-                        mySeason.SelectedImageKey = "Series"
-                        mySeason.ContextMenuStrip = CMS_Series
-                        TreeView_TV.Nodes.Item(iC).Nodes.Add(mySeason)
+                        my_Node = New TreeNode
+                        my_Node.Text = my_SeriesName
+                        my_Node.Name = my_SeriesID
+                        my_Node.Tag = my_SeriesID
+                        my_Node.ImageKey = "Series"
+                        my_Node.SelectedImageKey = "Series"
+                        my_Node.ContextMenuStrip = CMS_Series
+                        TreeView_TV.Nodes.Item(iC).Nodes.Add(my_Node)
 
                         For iE = 0 To TreeView_TV.Nodes.Item(iC).Nodes.Count - 1
                             If TreeView_TV.Nodes.Item(iC).Nodes.Item(iE).Name = my_SeriesID Then [iS] = iE : Exit For
@@ -191,17 +191,17 @@ Partial Public Class Form_Main
                     ' The season node is built under a throwaway parent so that it can be attached
                     ' at the end only if it has episodes. A season with no titled episodes never
                     ' shows up in the tree.
-                    Dim myTMP1 As New TreeNode
-                    mySeason = New TreeNode
+                    Dim my_SeasonNode As New TreeNode
+                    my_Node = New TreeNode
                     ' The displayed season is padded to two digits ("3" becomes "03"), while Name
                     ' keeps the raw value that later searches compare against.
-                    mySeason.Text = "Season " & Strings.Right("0" & my_Season, 2)
-                    mySeason.Name = my_Season
-                    mySeason.Tag = my_SeriesID & "\" & my_Season
-                    mySeason.ImageKey = "Season"
-                    mySeason.SelectedImageKey = "Season"
-                    mySeason.ContextMenuStrip = CMS_Season
-                    myTMP1.Nodes.Add(mySeason)
+                    my_Node.Text = "Season " & Strings.Right("0" & my_Season, 2)
+                    my_Node.Name = my_Season
+                    my_Node.Tag = my_SeriesID & "\" & my_Season
+                    my_Node.ImageKey = "Season"
+                    my_Node.SelectedImageKey = "Season"
+                    my_Node.ContextMenuStrip = CMS_Season
+                    my_SeasonNode.Nodes.Add(my_Node)
 
                     my_Watched_Episodes = 0 : my_UnWatched_Episodes = 0 : my_Total_Episodes = 0 : my_display_episode_n = 2
                     If Not my_Series_DB.RS_SearchResult Is Nothing Then
@@ -216,25 +216,25 @@ Partial Public Class Form_Main
                             If my_EpisodeTitle <> "" Then
                                 my_EpisodeID = my_SeriesID & "\" & my_Season & "\" & Read_DSItem(my_Series_DB.RS_SearchResult(iE).Item("id"), "")
                                 my_Episode = Read_DSItem(my_Series_DB.RS_SearchResult(iE).Item("EpisodeNumber"), "")
-                                mySeason = New TreeNode
+                                my_Node = New TreeNode
                                 ' Right("00" & n, width) pads the episode number to the chosen
                                 ' width. For example, "7" with width 2 gives "07".
-                                mySeason.Text = "Ep. " & Strings.Right("00" & my_Episode, my_display_episode_n) & " - " & my_EpisodeTitle
+                                my_Node.Text = "Ep. " & Strings.Right("00" & my_Episode, my_display_episode_n) & " - " & my_EpisodeTitle
                                 ' Episode nodes carry the same Tag as their season, and the
                                 ' episode id lives in Name as "series\season\id".
-                                mySeason.Name = my_EpisodeID : mySeason.Tag = my_SeriesID & "\" & my_Season
+                                my_Node.Name = my_EpisodeID : my_Node.Tag = my_SeriesID & "\" & my_Season
                                 my_Total_Episodes += 1
                                 ' The watched list is pipe-delimited, so both sides are wrapped in
                                 ' pipes to match whole numbers only. For example, "|1|11|"
                                 ' contains "|1|" for episode 1, but "|2|" for episode 2 is not
                                 ' found inside "|12|".
                                 If InStr("|" & my_Watched & "|", "|" & my_Episode & "|") > 0 Then
-                                    mySeason.ImageKey = "Watched" : mySeason.SelectedImageKey = "Watched" : my_Watched_Episodes += 1
+                                    my_Node.ImageKey = "Watched" : my_Node.SelectedImageKey = "Watched" : my_Watched_Episodes += 1
                                 Else
-                                    mySeason.ImageKey = "ToWatch" : mySeason.SelectedImageKey = "ToWatch" : my_UnWatched_Episodes += 1
+                                    my_Node.ImageKey = "ToWatch" : my_Node.SelectedImageKey = "ToWatch" : my_UnWatched_Episodes += 1
                                 End If
-                                mySeason.ContextMenuStrip = CMS_Season
-                                myTMP1.Nodes(0).Nodes.Add(mySeason)
+                                my_Node.ContextMenuStrip = CMS_Season
+                                my_SeasonNode.Nodes(0).Nodes.Add(my_Node)
                             End If
                         Next
                     End If
@@ -242,14 +242,14 @@ Partial Public Class Form_Main
                     ' watched)"; with 3 of 10 watched it reads "(3/10 ep. watched)".
                     If my_UnWatched_Episodes <> 0 Then 'all episodes watched?
                         If my_Watched_Episodes = 0 Then
-                            myTMP1.Nodes.Item(0).Text &= " (not watched)"
+                            my_SeasonNode.Nodes.Item(0).Text &= " (not watched)"
                         Else
-                            myTMP1.Nodes.Item(0).Text &= " (" & my_Watched_Episodes & "/" & my_Total_Episodes & " ep. watched)"
+                            my_SeasonNode.Nodes.Item(0).Text &= " (" & my_Watched_Episodes & "/" & my_Total_Episodes & " ep. watched)"
                         End If
                     End If
 
-                    If myTMP1.Nodes.Item(0).Nodes.Count > 0 Then
-                        TreeView_TV.Nodes.Item(iC).Nodes.Item([iS]).Nodes.Add(myTMP1.Nodes.Item(0))
+                    If my_SeasonNode.Nodes.Item(0).Nodes.Count > 0 Then
+                        TreeView_TV.Nodes.Item(iC).Nodes.Item([iS]).Nodes.Add(my_SeasonNode.Nodes.Item(0))
                     End If
                     ' Errors while re-expanding are ignored so that one failed expand does not
                     ' abort the refresh.
@@ -269,7 +269,7 @@ Partial Public Class Form_Main
                         ' VB "/" is floating division. For example, row 5 of 0..10 gives 50. With
                         ' a single row, 0/0 gives NaN and Convert throws; the empty Catch swallows
                         ' that.
-                        Me.PBAR_Tree.Value = Convert.ToInt32(Math.Floor((iR * 100) / my_SelectedSeries))
+                        Me.PBAR_Tree.Value = Convert.ToInt32(Math.Floor((iR * 100) / my_MaxRecords))
                     Catch : End Try
                 End If
 

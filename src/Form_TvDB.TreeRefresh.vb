@@ -35,7 +35,7 @@ Partial Public Class Form_TvDB
 
             Dim my_CurrentSeriesID As String = ""
             Dim my_Expanded As Boolean = False
-            Dim my_SeriesExpanded As Boolean = False
+            Dim my_ExpandSeason As Boolean = False
 
             ' When a series id is given, only that series' records are processed and the rest of
             ' the tree is kept. Otherwise the tree is rebuilt from empty.
@@ -48,23 +48,23 @@ Partial Public Class Form_TvDB
                 ' One series has a record per season. The hashtable keeps each series id once,
                 ' along with the category of the first record seen, so each series is downloaded
                 ' and re-added a single time.
-                Dim my_SeriesStatus As New Hashtable
-                Dim my_Status As String = ""
+                Dim my_SeriesCategories As New Hashtable
+                Dim my_SeriesCategory As String = ""
 
                 For my_DBIndex As Integer = 0 To PRV_DB_Series.RS_Data.Length - 1
                     If PRV_DB_Series.RS_Data(my_DBIndex).Item("id") <> "[INTERNAL_USE]" Then
-                        If Not my_SeriesStatus.ContainsKey(PRV_DB_Series.RS_Data(my_DBIndex).Item("id")) Then
-                            'Get status of series
-                            my_Status = Read_DSItem(PRV_DB_Series.RS_Data(my_DBIndex).Item("category"))
-                            If my_Status = "" Then
-                                my_Status = "TV Series"
+                        If Not my_SeriesCategories.ContainsKey(PRV_DB_Series.RS_Data(my_DBIndex).Item("id")) Then
+                            'Get category of series
+                            my_SeriesCategory = Read_DSItem(PRV_DB_Series.RS_Data(my_DBIndex).Item("category"))
+                            If my_SeriesCategory = "" Then
+                                my_SeriesCategory = "TV Series"
                             End If
-                            my_SeriesStatus.Add(PRV_DB_Series.RS_Data(my_DBIndex).Item("id"), my_Status)
+                            my_SeriesCategories.Add(PRV_DB_Series.RS_Data(my_DBIndex).Item("id"), my_SeriesCategory)
                         End If
                     End If
                 Next
 
-                For Each my_CurrentItem As System.Collections.DictionaryEntry In my_SeriesStatus
+                For Each my_CurrentItem As System.Collections.DictionaryEntry In my_SeriesCategories
                     If Download_Series(my_CurrentItem.Key.ToString, "") Then
                         Add_SeriesToDB(my_CurrentItem.Key.ToString, "", my_CurrentItem.Value.ToString)
                     End If
@@ -208,13 +208,13 @@ Partial Public Class Form_TvDB
                     '----------------
 
                     '-----Check if season exists-----
-                    my_SeriesExpanded = False
+                    my_ExpandSeason = False
                     ' In single-series mode, an existing season node is removed so the rebuilt
                     ' node replaces it. Its expanded state is kept for re-expansion below. After a
                     ' full clear there is normally nothing to match here.
                     For a As Integer = 0 To TreeView_TV.Nodes(my_CategoryIndex).Nodes(my_SeriesIndex).Nodes.Count - 1
                         If TreeView_TV.Nodes(my_CategoryIndex).Nodes(my_SeriesIndex).Nodes(a).Name = my_CurrentSeason Then
-                            my_SeriesExpanded = TreeView_TV.Nodes(my_CategoryIndex).Nodes(my_SeriesIndex).Nodes(a).IsExpanded
+                            my_ExpandSeason = TreeView_TV.Nodes(my_CategoryIndex).Nodes(my_SeriesIndex).Nodes(a).IsExpanded
                             TreeView_TV.Nodes(my_CategoryIndex).Nodes(my_SeriesIndex).Nodes(a).Remove()
                             Exit For
                         End If
@@ -307,7 +307,7 @@ Partial Public Class Form_TvDB
 
                     ' Seasons are re-expanded only in single-series mode. A full refresh restores
                     ' expansion from the saved tree state instead.
-                    If my_AddSeriesID <> "" And my_SeriesExpanded Then
+                    If my_AddSeriesID <> "" And my_ExpandSeason Then
                         Try
                             For a As Integer = 0 To TreeView_TV.Nodes(my_CategoryIndex).Nodes(my_SeriesIndex).Nodes.Count - 1
                                 If TreeView_TV.Nodes(my_CategoryIndex).Nodes(my_SeriesIndex).Nodes(a).Name = my_CurrentSeason Then
