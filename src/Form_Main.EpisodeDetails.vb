@@ -53,7 +53,7 @@ Partial Public Class Form_Main
             If PRV_TreeRefreshing Or TreeView_TV.SelectedNode.Name Is Nothing Then Exit Sub
 
             Dim my_SelectedItemTAG As String = TreeView_TV.SelectedNode.Tag.ToString
-            Dim my_SelectedItemNAME As String = TreeView_TV.SelectedNode.Name.ToString
+            Dim my_SelectedItemNAME As String = TreeView_TV.SelectedNode.Name
 
             ' The previous series is captured before FRM_ClearFields runs. It decides below
             ' whether series-wide fields are cleared and which tab is shown.
@@ -71,7 +71,7 @@ Partial Public Class Form_Main
 
             Dim my_Downloaded As Boolean
 
-            Dim my_AllResultsID As Integer
+            Dim my_BannerIndex As Integer
             Dim my_banner_graphical_IMAGE As String = ""
             Dim my_banner_seasonwide_IMAGE As String = ""
 
@@ -208,7 +208,7 @@ Partial Public Class Form_Main
             my_banner_graphical_IMAGE = ""
 
             Dim my_RND As New Random
-            Dim my_DoDowload_BG As Boolean = False
+            Dim my_ImageFailed As Boolean = False
 
             If my_LastSelectedSeries <> my_SelectedSeriesID Then FRM_ClearFields(True)
 
@@ -344,7 +344,7 @@ Partial Public Class Form_Main
             If IO.Directory.Exists(Free_TvDB.Module_TvDB.TVDB_PATH_Images_Screen & my_SelectedSeriesID) = False Then IO.Directory.CreateDirectory(Free_TvDB.Module_TvDB.TVDB_PATH_Images_Screen & my_SelectedSeriesID)
             ' Any image that Show_Image cannot display marks the server as down. At the end this
             ' switches the program to offline mode.
-            If Me.Show_Image(PB_Series_Screen, Free_TvDB.Module_TvDB.TVDB_PATH_Images_Screen & my_SelectedSeriesID & "\", my_Filename, Free_TvDB.Module_TvDB.TVDB_Mirror & Free_TvDB.Module_TvDB.TVDB_Images, PB_DWL_Screens, PB_NOT_Screens, False, PBAR_Screen, False, 0, 0, False) = False Then my_DoDowload_BG = True
+            If Me.Show_Image(PB_Series_Screen, Free_TvDB.Module_TvDB.TVDB_PATH_Images_Screen & my_SelectedSeriesID & "\", my_Filename, Free_TvDB.Module_TvDB.TVDB_Mirror & Free_TvDB.Module_TvDB.TVDB_Images, PB_DWL_Screens, PB_NOT_Screens, False, PBAR_Screen, False, 0, 0, False) = False Then my_ImageFailed = True
 
             '-------------------------------------------------------------------
             ' Banners
@@ -362,26 +362,26 @@ Partial Public Class Form_Main
                         If my_DB.RS_Search("BannerType='series' and BannerType2='graphical'" & my_sq_check) = True Then
                             ' Random.Next(n) returns 0 to n-1, so any matching banner may be
                             ' picked. If no query matches, the image name stays "".
-                            my_AllResultsID = my_RND.Next(my_DB.RS_SearchResult.Length)
-                            Try : my_banner_graphical_IMAGE = Read_DSItem(my_DB.RS_SearchResult(my_AllResultsID).Item("BannerPath"), "") : Catch ex As Exception : my_banner_graphical_IMAGE = "" : End Try
+                            my_BannerIndex = my_RND.Next(my_DB.RS_SearchResult.Length)
+                            Try : my_banner_graphical_IMAGE = Read_DSItem(my_DB.RS_SearchResult(my_BannerIndex).Item("BannerPath"), "") : Catch ex As Exception : my_banner_graphical_IMAGE = "" : End Try
                             Exit For
                         End If
                     Next
-                    If Me.Show_Image(PB_Series_Banner, Free_TvDB.Module_TvDB.TVDB_PATH_Images_Graphical, my_banner_graphical_IMAGE, Free_TvDB.Module_TvDB.TVDB_Mirror & Free_TvDB.Module_TvDB.TVDB_Images, PB_DWL_Banners, PB_NOT_Banners, False, PBAR_Banner, False, 0, 0, False) = False Then my_DoDowload_BG = True
+                    If Me.Show_Image(PB_Series_Banner, Free_TvDB.Module_TvDB.TVDB_PATH_Images_Graphical, my_banner_graphical_IMAGE, Free_TvDB.Module_TvDB.TVDB_Mirror & Free_TvDB.Module_TvDB.TVDB_Images, PB_DWL_Banners, PB_NOT_Banners, False, PBAR_Banner, False, 0, 0, False) = False Then my_ImageFailed = True
                 Catch ex As Exception
                 End Try
                 Try
                     For i9 As Integer = 0 To sq_List.Length - 1
                         my_sq_check = sq_List(i9)
                         If my_DB.RS_Search("BannerType='season' and BannerType2='season' and Season='" & my_SeasonNumber & "'" & my_sq_check) = True Then
-                            my_AllResultsID = my_RND.Next(my_DB.RS_SearchResult.Length)
-                            Try : my_banner_seasonwide_IMAGE = Read_DSItem(my_DB.RS_SearchResult(my_AllResultsID).Item("BannerPath"), "") : Catch ex As Exception : my_banner_seasonwide_IMAGE = "" : End Try
+                            my_BannerIndex = my_RND.Next(my_DB.RS_SearchResult.Length)
+                            Try : my_banner_seasonwide_IMAGE = Read_DSItem(my_DB.RS_SearchResult(my_BannerIndex).Item("BannerPath"), "") : Catch ex As Exception : my_banner_seasonwide_IMAGE = "" : End Try
                             ' The chosen season banner also becomes the series poster.
                             PRV_SelectedSeries_Poster = my_banner_seasonwide_IMAGE
                             Exit For
                         End If
                     Next
-                    If Me.Show_Image(PB_Series_Season, Free_TvDB.Module_TvDB.TVDB_PATH_Images_Season, my_banner_seasonwide_IMAGE, Free_TvDB.Module_TvDB.TVDB_Mirror & Free_TvDB.Module_TvDB.TVDB_Images, PB_DWL_Posters, PB_NOT_Seasons, False, PBAR_Season, True, 0, 0, False) = False Then my_DoDowload_BG = True
+                    If Me.Show_Image(PB_Series_Season, Free_TvDB.Module_TvDB.TVDB_PATH_Images_Season, my_banner_seasonwide_IMAGE, Free_TvDB.Module_TvDB.TVDB_Mirror & Free_TvDB.Module_TvDB.TVDB_Images, PB_DWL_Posters, PB_NOT_Seasons, False, PBAR_Season, True, 0, 0, False) = False Then my_ImageFailed = True
                 Catch ex As Exception
                 End Try
             Else
@@ -394,7 +394,7 @@ Partial Public Class Form_Main
             ' The cast list is built even when banner loading failed.
             Generate_ListViewCast(my_SelectedSeriesID, my_Actors)
 
-            If my_DoDowload_BG = True Then
+            If my_ImageFailed = True Then
                 Update_Status(MSG_ServerDown, True)
                 Offline_Mode(True)
             Else
@@ -427,52 +427,52 @@ Partial Public Class Form_Main
         PB_Cast_Actor.Image = PB_Blank_Actor.Image
         PB_Cast_Actor.Tag = ""
 
-        Dim my_Actors_Array As String = ""
+        Dim my_ActorName As String = ""
         Dim my_Actors_Image As String = ""
         Dim my_Actors_Role As String = ""
 
-        Dim my_List As System.Windows.Forms.ListViewItem
+        Dim my_Item As System.Windows.Forms.ListViewItem
 
         Dim my_DB_ACT As Class_XMLDB
 
         Dim my_Actors_List() As String = Split(my_Actors, "|")
 
-        my_Actors_Array = ""
+        my_ActorName = ""
         my_Actors_Image = ""
         my_Actors_Role = ""
 
         my_DB_ACT = New Class_XMLDB(Free_TvDB.Module_TvDB.TVDB_PATH_Series & my_SeriesID & "-actors.xml")
         ' If the actors file cannot be opened, the list stays empty.
         If my_DB_ACT.DB_Open("Actor", "") = True Then
-            For Each my_Actors_Array In my_Actors_List
+            For Each my_ActorName In my_Actors_List
 
                 ' Empty entries, as from a leading "|" or "||", are skipped. A name given twice is
                 ' listed twice.
-                If my_Actors_Array <> "" Then
-                    my_Actors_Array = Trim(my_Actors_Array)
-                    If my_DB_ACT.RS_Search("name='" & my_Actors_Array & "'") = True Then
+                If my_ActorName <> "" Then
+                    my_ActorName = Trim(my_ActorName)
+                    If my_DB_ACT.RS_Search("name='" & my_ActorName & "'") = True Then
                         Try
-                            my_List = New System.Windows.Forms.ListViewItem()
-                            my_List.Text = my_Actors_Array
+                            my_Item = New System.Windows.Forms.ListViewItem()
+                            my_Item.Text = my_ActorName
                             Try : my_Actors_Image = Read_DSItem(my_DB_ACT.RS_SearchResult(0).Item("Image"), "") : Catch ex As Exception : my_Actors_Image = "" : End Try
                             ' The item Name holds the image path that
                             ' ListView_Cast_SelectedIndexChanged loads.
-                            my_List.Name = my_Actors_Image
+                            my_Item.Name = my_Actors_Image
                             ' Multiple roles stored as "a|b" are shown as "a, b".
                             Try : my_Actors_Role = Read_DSItem(my_DB_ACT.RS_SearchResult(0).Item("Role"), "").Replace("|", ", ") : Catch ex As Exception : my_Actors_Role = "" : End Try
-                            my_List.SubItems.Add(my_Actors_Role)
-                            ListView_Cast.Items.Add(my_List)
+                            my_Item.SubItems.Add(my_Actors_Role)
+                            ListView_Cast.Items.Add(my_Item)
                             System.Windows.Forms.Application.DoEvents()
                         Catch ex As Exception
                         End Try
                     Else
                         ' unknow actor! may be a GuestStar
-                        my_List = New System.Windows.Forms.ListViewItem()
-                        my_List.Text = my_Actors_Array
+                        my_Item = New System.Windows.Forms.ListViewItem()
+                        my_Item.Text = my_ActorName
                         ' Guest stars get an empty image name and the fixed role "Guest star".
-                        my_List.Name = ""
-                        my_List.SubItems.Add("Guest star")
-                        ListView_Cast.Items.Add(my_List)
+                        my_Item.Name = ""
+                        my_Item.SubItems.Add("Guest star")
+                        ListView_Cast.Items.Add(my_Item)
                     End If
                 End If
             Next
@@ -482,16 +482,12 @@ Partial Public Class Form_Main
 
     Private Sub ListView_Cast_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListView_Cast.SelectedIndexChanged
 
-        Dim my_Actor_Image As String
-
         Try
             If ListView_Cast.SelectedItems.Count > 0 Then
                 ' A guest star's Name is "" rather than Nothing, so guest stars also go through
                 ' Show_Image.
                 If IsNothing(ListView_Cast.SelectedItems(0).Name) = False Then
-                    my_Actor_Image = ListView_Cast.SelectedItems(0).Name
-
-                    If Me.Show_Image(PB_Cast_Actor, Free_TvDB.Module_TvDB.TVDB_PATH_Images_Actor, my_Actor_Image, Free_TvDB.Module_TvDB.TVDB_Mirror & Free_TvDB.Module_TvDB.TVDB_Images, PB_DWL_Posters, PB_Blank_Actor, False, PBAR_Cast, False, 0, 0, False) = False Then
+                    If Me.Show_Image(PB_Cast_Actor, Free_TvDB.Module_TvDB.TVDB_PATH_Images_Actor, ListView_Cast.SelectedItems(0).Name, Free_TvDB.Module_TvDB.TVDB_Mirror & Free_TvDB.Module_TvDB.TVDB_Images, PB_DWL_Posters, PB_Blank_Actor, False, PBAR_Cast, False, 0, 0, False) = False Then
                         ' A failed photo only updates the status. Unlike the episode view, it does
                         ' not switch to offline mode.
                         Update_Status(MSG_ServerDown, True)

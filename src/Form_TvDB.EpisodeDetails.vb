@@ -344,8 +344,7 @@ Partial Public Class Form_TvDB
                 ' When the item has no image path, the blank picture is shown and the Tag points
                 ' at the actor folder.
                 If Not IsNothing(ListView_Cast.SelectedItems(0).Name) Then
-                    Dim TMP_Actor_img As String = ListView_Cast.SelectedItems(0).Name
-                    Show_Image(PB_Cast_Actor, TVDB_PATH_Images_Actor, TMP_Actor_img, TVDB_Mirror & TVDB_Images, PB_DWL_Posters, PB_Blank_Actor, False, PBAR_Cast, False)
+                    Show_Image(PB_Cast_Actor, TVDB_PATH_Images_Actor, ListView_Cast.SelectedItems(0).Name, TVDB_Mirror & TVDB_Images, PB_DWL_Posters, PB_Blank_Actor, False, PBAR_Cast, False)
                     PRV_Selected_Actor = ListView_Cast.SelectedItems(0).Text
                 Else
                     PB_Cast_Actor.Image = PB_Blank_Actor.Image
