@@ -46,7 +46,7 @@ Partial Public Class Form_Main
         If my_Category = "" Then my_MsgBox("Select or enter a category!", MessageBoxIcon.Exclamation, False) : Return
         If CheckDBState() = False Then Return
 
-        Dim my_NewDB As Boolean = False
+        Dim my_AnyAdded As Boolean = False
         Dim my_AddedCount As Integer = 0
         PRG_Busy = True : Dim my_IsAdded As Boolean = False
         For Each my_Item In my_AddSeries
@@ -62,13 +62,13 @@ Partial Public Class Form_Main
             If my_IsAdded = False Then Continue For
             Delete_Series(my_Item.Series_ID, "", True)
             Refresh_TvDBTree(my_Item.Series_ID, False)
-            Update_Status("Series [" + my_Item.Series_Name + "] has been added to database") : my_NewDB = True : my_AddedCount += 1
+            Update_Status("Series [" + my_Item.Series_Name + "] has been added to database") : my_AnyAdded = True : my_AddedCount += 1
         Next : Show_Wait_Panel("Updating database")
 
         ' The total counts the series added and is shown only when more than one was requested
         ' and at least one was added.
-        If my_NewDB And my_AddSeries.Length - 1 > 1 Then Update_Status(CStr(my_AddedCount) + " series added to database")
-        If my_NewDB = True Then
+        If my_AnyAdded And my_AddSeries.Length - 1 > 1 Then Update_Status(CStr(my_AddedCount) + " series added to database")
+        If my_AnyAdded = True Then
             PB_SearchBanner.Image = Nothing : TB_SearchSeries.Text = "" : TB_SearchOverview.Text = ""
 
             If TreeView_TV.Nodes.Count = 1 Then

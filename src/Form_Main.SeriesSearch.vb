@@ -166,10 +166,10 @@ Partial Public Class Form_Main
         Dim my_ItmName As String
         Dim my_ItmFirstAired As String
         Dim my_ItmOverview As String
-        Dim my_MP As String
+        Dim my_VideoMark As String
         Dim my_Lang As String
         Dim V_DS As DataSet
-        Dim Vitm As System.Windows.Forms.ListViewItem
+        Dim my_Item As System.Windows.Forms.ListViewItem
 
         Try
             Me.Cursor = Cursors.WaitCursor
@@ -187,7 +187,7 @@ Partial Public Class Form_Main
             my_ItmImg = ""
             my_ItmName = ""
             my_ItmFirstAired = ""
-            my_MP = ""
+            my_VideoMark = ""
             my_ItmID = ""
             my_Lang = ""
             my_ItmOverview = ""
@@ -218,14 +218,14 @@ Partial Public Class Form_Main
                         ' Rows without a series id are skipped and do not change the return code.
                         If my_ItmID <> "" Then
                             my_Return = ""
-                            my_MP = ""
+                            my_VideoMark = ""
 
                             ' elimino i duplicati mantenenedo solo la prima occorrenza
                             If Not PRV_SearchData.ContainsKey(my_ItmID & "-" & my_Lang) Then
                                 PRV_SearchData.Add(my_ItmID & "-" & my_Lang, my_ItmOverview)
 
-                                Vitm = New Windows.Forms.ListViewItem
-                                Vitm.Text = my_ItmID
+                                my_Item = New Windows.Forms.ListViewItem
+                                my_Item.Text = my_ItmID
 
                                 Try
                                     my_ItmImg = Read_DSItem(my_DataRow.Item("banner"), "")
@@ -248,21 +248,21 @@ Partial Public Class Form_Main
                                 If DEBUG_DEV Then
                                     ' Marks the title with " (*)" when the id, or the id followed
                                     ' by "-1", is already in PRV_DB_VideoHT.
-                                    If PRV_DB_VideoHT.ContainsKey(my_ItmID) Or PRV_DB_VideoHT.ContainsKey(my_ItmID & "-1") Then my_MP = " (*)"
+                                    If PRV_DB_VideoHT.ContainsKey(my_ItmID) Or PRV_DB_VideoHT.ContainsKey(my_ItmID & "-1") Then my_VideoMark = " (*)"
                                 End If
 
                                 ' The banner path goes in the item tag, and an empty string tells
                                 ' the click handler to show the no-banner image.
-                                Vitm.Tag = my_ItmImg
-                                Vitm.SubItems.Add(Convert_Language(my_Lang))
-                                Vitm.SubItems.Add(my_ItmName & my_MP)
-                                Vitm.SubItems.Add(my_ItmFirstAired)
+                                my_Item.Tag = my_ItmImg
+                                my_Item.SubItems.Add(Convert_Language(my_Lang))
+                                my_Item.SubItems.Add(my_ItmName & my_VideoMark)
+                                my_Item.SubItems.Add(my_ItmFirstAired)
                                 ' The raw language code is kept in the tag because the visible
                                 ' text holds the converted name. The click handler rebuilds the
                                 ' lookup key from this code.
-                                Vitm.SubItems(1).Tag = my_Lang
+                                my_Item.SubItems(1).Tag = my_Lang
 
-                                ListView_SearchSeries.Items.Add(Vitm)
+                                ListView_SearchSeries.Items.Add(my_Item)
                             End If
                             Application.DoEvents()
                         End If
@@ -288,27 +288,27 @@ Partial Public Class Form_Main
     End Function
 
     Private Sub ListView_SearchSeries_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ListView_SearchSeries.Click
-        Dim my_ListItem As ListView.SelectedListViewItemCollection
-        Dim my_ItmSerie As String
-        Dim my_ItmTitle As String
+        Dim my_SelectedItems As ListView.SelectedListViewItemCollection
+        Dim my_StatusText As String
+        Dim my_ClipText As String
         Dim my_TimeStart As Date
 
         Try
-            my_ListItem = ListView_SearchSeries.SelectedItems
+            my_SelectedItems = ListView_SearchSeries.SelectedItems
 
-            my_ItmSerie = ""
-            If my_ListItem.Count = 0 Then Exit Sub
+            my_StatusText = ""
+            If my_SelectedItems.Count = 0 Then Exit Sub
 
             If DEV_Youtube Then
-                my_ItmTitle = Clipboard.GetText
+                my_ClipText = Clipboard.GetText
                 my_TimeStart = Now()
 
                 ' Youtube ID here
-                If InStr(my_ItmTitle, ".be/") > 0 Then
-                    my_ItmTitle = Mid(my_ItmTitle, InStr(my_ItmTitle, ".be/") + 4)
+                If InStr(my_ClipText, ".be/") > 0 Then
+                    my_ClipText = Mid(my_ClipText, InStr(my_ClipText, ".be/") + 4)
 
                     ' The clipboard text becomes the series name, id and video id joined by "|".
-                    my_ItmTitle = my_ListItem(0).SubItems(2).Text & "|" & my_ListItem(0).Text & "|" & my_ItmTitle
+                    my_ClipText = my_SelectedItems(0).SubItems(2).Text & "|" & my_SelectedItems(0).Text & "|" & my_ClipText
 
                     Me.Cursor = Cursors.WaitCursor
 
@@ -317,8 +317,8 @@ Partial Public Class Form_Main
                     While True
                         Try
                             Clipboard.Clear()
-                            Clipboard.SetText(my_ItmTitle)
-                            my_ItmSerie = "[" & my_ListItem(0).SubItems(2).Text & "] (*)"
+                            Clipboard.SetText(my_ClipText)
+                            my_StatusText = "[" & my_SelectedItems(0).SubItems(2).Text & "] (*)"
                             Exit While
                         Catch ex As Exception
                             Thread.Sleep(250)
@@ -326,32 +326,32 @@ Partial Public Class Form_Main
                         End Try
 
                         If my_TimeStart.AddSeconds(10) < Now() Then
-                            my_ItmSerie = "[" & my_ListItem(0).SubItems(2).Text & "] (---)"
+                            my_StatusText = "[" & my_SelectedItems(0).SubItems(2).Text & "] (---)"
                             Exit While
                         End If
                     End While
 
-                    If PRV_DB_VideoHT.ContainsKey(my_ListItem(0).Text) Or PRV_DB_VideoHT.ContainsKey(my_ListItem(0).Text & "-1") Then my_ItmSerie &= " (DUP)"
+                    If PRV_DB_VideoHT.ContainsKey(my_SelectedItems(0).Text) Or PRV_DB_VideoHT.ContainsKey(my_SelectedItems(0).Text & "-1") Then my_StatusText &= " (DUP)"
 
                 End If
                 Me.Cursor = Cursors.Default
             End If
 
             ' Rebuilds the id-language key from the item text and the tag of the language column.
-            If PRV_SearchData.Contains(my_ListItem(0).Text & "-" & my_ListItem(0).SubItems(1).Tag) Then
-                TB_SearchOverview.Text = PRV_SearchData(my_ListItem(0).Text & "-" & my_ListItem(0).SubItems(1).Tag)
+            If PRV_SearchData.Contains(my_SelectedItems(0).Text & "-" & my_SelectedItems(0).SubItems(1).Tag) Then
+                TB_SearchOverview.Text = PRV_SearchData(my_SelectedItems(0).Text & "-" & my_SelectedItems(0).SubItems(1).Tag)
             Else
                 TB_SearchOverview.Text = ""
             End If
 
-            If my_ListItem(0).Tag <> "" Then
-                Show_Image(PB_SearchBanner, TVDB_PATH_Images_Graphical, my_ListItem(0).Tag, TVDB_Mirror & TVDB_Images, PB_DWL_Banners, PB_NOT_Banners, False, PBAR_SearchBanner, False, 0, 0, False)
+            If my_SelectedItems(0).Tag <> "" Then
+                Show_Image(PB_SearchBanner, TVDB_PATH_Images_Graphical, my_SelectedItems(0).Tag, TVDB_Mirror & TVDB_Images, PB_DWL_Banners, PB_NOT_Banners, False, PBAR_SearchBanner, False, 0, 0, False)
             Else
                 PB_SearchBanner.Image = PB_NOT_Banners.Image
                 PB_SearchBanner.Tag = ""
             End If
 
-            If my_ItmSerie <> "" Then Update_Status(my_ItmSerie, False)
+            If my_StatusText <> "" Then Update_Status(my_StatusText, False)
 
         Catch ex As Exception
             Update_LOG("ERROR [ListView_SearchSeries_Click] [" & ex.Message & "]", False, "", False)
@@ -360,23 +360,23 @@ Partial Public Class Form_Main
 
 
     Private Function Add_SeriesToDB(ByVal my_ID As String, Optional ByVal my_Season As String = "", Optional ByVal my_Category As String = "") As Boolean
-        Dim my_Return As Boolean
-        Dim my_HT As Hashtable
-        Dim i As String
-        Dim my_SW_Found, my_SW_EndCycle As Boolean
+        Dim my_Found As Boolean
+        Dim my_Seasons As Hashtable
+        Dim my_SeasonNumber As String
+        Dim my_SW_Found, my_Added As Boolean
         Dim my_Prev_Season As String
-        Dim my_AddSeries_SN As Integer
+        Dim my_MaxEpisode As Integer
         Dim my_DB_Season As String
-        Dim ii, my_PrevWatched As Integer
+        Dim ii, my_Index As Integer
         Dim my_DB_Series As Class_XMLDB
-        Dim my_MyWatch, my_MyStore, my_MyCategory, my_MyLastUpdate As String
+        Dim my_MyWatch, my_MyLocation, my_MyCategory, my_MyLastUpdate As String
 
         my_Prev_Season = ""
-        i = ""
-        my_HT = New Hashtable
-        my_Return = False
+        my_SeasonNumber = ""
+        my_Seasons = New Hashtable
+        my_Found = False
         my_SW_Found = False
-        my_SW_EndCycle = False
+        my_Added = False
 
         ' Date in yyyy-MM-dd form with zero padding; for example, month 3 becomes "03".
         my_MyLastUpdate = Now.Year & "-" & Strings.Right("0" & Now.Month, 2) & "-" & Strings.Right("0" & Now.Day, 2)
@@ -387,54 +387,54 @@ Partial Public Class Form_Main
         If Not my_DB_Series.DB_Open("Episode", "") Then
             If my_MsgBox("No data available for this series. Do you want to add it to the database?", MessageBoxIcon.Information, True) = DialogResult.No Then Exit Function
             my_Season = "0"
-            my_AddSeries_SN = 0
+            my_MaxEpisode = 0
         Else
             ' The loop runs over episode rows, not seasons, so the upper bound is the index of the
             ' last episode.
-            my_AddSeries_SN = my_DB_Series.RS_Data.Length - 1
+            my_MaxEpisode = my_DB_Series.RS_Data.Length - 1
         End If
 
         my_DB_Series.DB_Open("Episode", "")
 
-        For ii = 0 To my_AddSeries_SN
+        For ii = 0 To my_MaxEpisode
 
             If my_DB_Series.RS_Data Is Nothing Then
-                i = "0"
+                my_SeasonNumber = "0"
             Else
-                i = Read_DSItem(my_DB_Series.RS_Data(ii).Item("SeasonNumber"), "")
+                my_SeasonNumber = Read_DSItem(my_DB_Series.RS_Data(ii).Item("SeasonNumber"), "")
             End If
 
             ' Collects every season seen in the episode data, which the cleanup below checks
             ' against.
-            If Not my_HT.ContainsKey(i) Then my_HT.Add(i, i)
-            my_Return = False
+            If Not my_Seasons.ContainsKey(my_SeasonNumber) Then my_Seasons.Add(my_SeasonNumber, my_SeasonNumber)
+            my_Found = False
             If my_Season = "" Then
                 ' When all seasons are requested, a row is written only when the season differs
                 ' from the previous episode row, so a run of episodes from one season writes that
                 ' season once.
-                If Not i = "" And Not i = my_Prev_Season Then
-                    my_Return = True
+                If Not my_SeasonNumber = "" And Not my_SeasonNumber = my_Prev_Season Then
+                    my_Found = True
                 End If
-            ElseIf (my_Season = i) Then
-                my_Return = True
+            ElseIf (my_Season = my_SeasonNumber) Then
+                my_Found = True
                 my_SW_Found = True
             End If
 
 
-            If my_Return Then
-                my_SW_EndCycle = True
+            If my_Found Then
+                my_Added = True
 
                 ' get value for removal
                 my_MyWatch = ""
-                my_MyStore = ""
+                my_MyLocation = ""
                 my_MyCategory = ""
                 ' The watched state, location and category are read before the delete below so
                 ' that rewriting the row keeps them. They are kept only when exactly one row
                 ' matches.
-                If PRV_DB_Series.RS_Search("id='" & my_ID & "' and season='" & i & "'") Then
+                If PRV_DB_Series.RS_Search("id='" & my_ID & "' and season='" & my_SeasonNumber & "'") Then
                     If PRV_DB_Series.RS_SearchResult.Length = 1 Then
                         my_MyWatch = Read_DSItem(PRV_DB_Series.RS_SearchResult(0).Item("watched"), "")
-                        my_MyStore = Read_DSItem(PRV_DB_Series.RS_SearchResult(0).Item("location"), "")
+                        my_MyLocation = Read_DSItem(PRV_DB_Series.RS_SearchResult(0).Item("location"), "")
                         my_MyCategory = Read_DSItem(PRV_DB_Series.RS_SearchResult(0).Item("category"), "")
                     End If
                 End If
@@ -444,38 +444,38 @@ Partial Public Class Form_Main
                 If my_Category <> "" Then my_MyCategory = my_Category
                 If my_MyCategory = "" Then my_MyCategory = "TV Series"
 
-                PRV_DB_Series.RS_Delete("id='" & my_ID & "' and season='" & i & "'")
+                PRV_DB_Series.RS_Delete("id='" & my_ID & "' and season='" & my_SeasonNumber & "'")
 
                 PRV_DB_Series.RS_AddNew()
                 PRV_DB_Series.RS_NewDataRow.Item("id") = my_ID
-                PRV_DB_Series.RS_NewDataRow.Item("season") = i
+                PRV_DB_Series.RS_NewDataRow.Item("season") = my_SeasonNumber
                 PRV_DB_Series.RS_NewDataRow.Item("category") = my_MyCategory
                 PRV_DB_Series.RS_NewDataRow.Item("watched") = my_MyWatch
-                PRV_DB_Series.RS_NewDataRow.Item("location") = my_MyStore
+                PRV_DB_Series.RS_NewDataRow.Item("location") = my_MyLocation
                 PRV_DB_Series.RS_NewDataRow.Item("lastupd") = my_MyLastUpdate
                 PRV_DB_Series.RS_Save()
             End If
 
             ' --- loop management
             If my_SW_Found Then Exit For
-            my_Prev_Season = i
+            my_Prev_Season = my_SeasonNumber
         Next
 
         ' if there are seasons in the database that are not in the xml series data, remove them
-        my_PrevWatched = 0
-        ' Rows for this id whose season is not in my_HT are deleted.
-        ' After one season was found the loop ended early and my_HT is incomplete, so none is deleted.
+        my_Index = 0
+        ' Rows for this id whose season is not in my_Seasons are deleted.
+        ' After one season was found the loop ended early and my_Seasons is incomplete, so none is deleted.
         If Not my_SW_Found AndAlso PRV_DB_Series.RS_Search("id='" & my_ID & "'") Then
-            For my_PrevWatched = 0 To PRV_DB_Series.RS_SearchResult.Length - 1
-                my_DB_Season = Read_DSItem(PRV_DB_Series.RS_SearchResult(my_PrevWatched).Item("season"), "")
-                If Not my_HT.ContainsKey(my_DB_Season) Then PRV_DB_Series.RS_Delete("id='" & my_ID & "' and season='" & my_DB_Season & "'")
+            For my_Index = 0 To PRV_DB_Series.RS_SearchResult.Length - 1
+                my_DB_Season = Read_DSItem(PRV_DB_Series.RS_SearchResult(my_Index).Item("season"), "")
+                If Not my_Seasons.ContainsKey(my_DB_Season) Then PRV_DB_Series.RS_Delete("id='" & my_ID & "' and season='" & my_DB_Season & "'")
             Next
         End If
 
         ' The XML is saved only when at least one season row was written, and the same flag is
         ' returned.
-        If my_SW_EndCycle Then DB_SaveXML(False)
-        Add_SeriesToDB = my_SW_EndCycle
+        If my_Added Then DB_SaveXML(False)
+        Add_SeriesToDB = my_Added
 
     End Function
 

@@ -450,7 +450,7 @@ Partial Public Class Form_TvDB
 
     Private Sub PB_AddSeries_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PB_AddSeries.Click, Button_AddSeries.Click
         Dim WORK_SelectedItems As ListView.SelectedListViewItemCollection
-        Dim WORK_SkipOverview As Boolean
+        Dim WORK_AnyAdded As Boolean
         Dim WORK_Counter As Integer
 
         WORK_SelectedItems = ListView_SearchSeries.SelectedItems
@@ -477,7 +477,7 @@ Partial Public Class Form_TvDB
         ' Stop before any download if the database is not ready.
         If CheckDBState() = False Then Exit Sub
 
-        WORK_SkipOverview = False
+        WORK_AnyAdded = False
         GroupBox_Wait.Visible = True
 
         ' Every selected row is downloaded and added in turn.
@@ -485,17 +485,13 @@ Partial Public Class Form_TvDB
             ' Text is the row's series id, SubItems(1).Tag its language code and SubItems(2) the
             ' series name. Download_Series receives the id and language, and Add_SeriesToDB
             ' receives the id.
-            Dim TVDB_SeriesName As String = WORK_SelectedItems(WORK_Counter).Text
-            Dim TVDB_SeriesFirstAired As String = WORK_SelectedItems(WORK_Counter).SubItems(2).Text
-            Dim TVDB_SeriesID As String = Trim(WORK_SelectedItems(WORK_Counter).SubItems(1).Tag)
+            Dim WORK_SeriesID As String = WORK_SelectedItems(WORK_Counter).Text
+            Dim WORK_SeriesName As String = WORK_SelectedItems(WORK_Counter).SubItems(2).Text
+            Dim WORK_SeriesLanguage As String = Trim(WORK_SelectedItems(WORK_Counter).SubItems(1).Tag)
             Dim TVDB_Category As String = CB_Category.Text
-            Dim TVDB_Watched As String = ""
-            Dim TVDB_Local As String = ""
-            Dim ForceDelete As Boolean = False
-            Dim WORK_Reserved As Boolean = False
             Dim CheckAddSeries As Boolean = False
 
-            If Download_Series(TVDB_SeriesName, TVDB_SeriesID) = True Then
+            If Download_Series(WORK_SeriesID, WORK_SeriesLanguage) = True Then
                 ' Aggiorno il DB
                 Update_Status("Updating DB... please wait...")
                 ' The filter is cleared first so the new series is not hidden in the tree.
@@ -503,7 +499,7 @@ Partial Public Class Form_TvDB
                     ' Pulisco il filtro per poter mostrare la serie dopo "l'aggiunta"
                     PB_Filter_Clear_Click(Nothing, Nothing)
                 End If
-                CheckAddSeries = Add_SeriesToDB(TVDB_SeriesName, , TVDB_Category)
+                CheckAddSeries = Add_SeriesToDB(WORK_SeriesID, , TVDB_Category)
                 Update_Status()
 
                 If CheckAddSeries = True Then
@@ -512,18 +508,18 @@ Partial Public Class Form_TvDB
                     ' a cancellare i file generati dal PRG per procedere ad un riaggiornamento
 
                     ' Elimino tutti i dati relativi alla singola serie
-                    Delete_Series(TVDB_SeriesName, "", True)
+                    Delete_Series(WORK_SeriesID, "", True)
 
                     ' Aggiorno lo stato dei dati visualizzati
-                    Refresh_TvDBTree(TVDB_SeriesName, False)
+                    Refresh_TvDBTree(WORK_SeriesID, False)
 
                     ' Salvo le categorie in XML
                     DB_Categories_SaveXML(False)
 
-                    Update_Status("Series [" & TVDB_SeriesFirstAired & "] has been added to database")
+                    Update_Status("Series [" & WORK_SeriesName & "] has been added to database")
                     PB_SearchBanner.Image = Nothing
                     TB_SearchOverview.Text = ""
-                    WORK_SkipOverview = True
+                    WORK_AnyAdded = True
 
                 End If
 
@@ -533,12 +529,12 @@ Partial Public Class Form_TvDB
         GroupBox_Wait.Visible = False
 
         ' Reports the number of selected rows, not the number actually added.
-        If WORK_SkipOverview = True And WORK_SelectedItems.Count > 1 Then
+        If WORK_AnyAdded = True And WORK_SelectedItems.Count > 1 Then
             Update_Status(WORK_SelectedItems.Count & " series added to database")
 
         End If
 
-        If WORK_SkipOverview = True Then
+        If WORK_AnyAdded = True Then
             ' Aggiorno gli oggetti della form
             set_FormTitle()
 
