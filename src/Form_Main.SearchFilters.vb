@@ -85,7 +85,7 @@ Partial Public Class Form_Main
                 Exit Sub
             End If
 
-            Dim fff As Boolean = False
+            Dim my_Found As Boolean = False
             For mi1 = 0 To TreeView_TV.Nodes.Count - 1
                 For mi2 = 0 To TreeView_TV.Nodes(mi1).Nodes.Count - 1
                     ' This is a case-insensitive substring match, done by upper-casing both sides.
@@ -93,7 +93,7 @@ Partial Public Class Form_Main
 
                         ' The first match is scrolled into view. Later matches only expand their
                         ' category, so the tree view does not jump.
-                        If fff = False Then
+                        If my_Found = False Then
                             TreeView_TV.Nodes(mi1).Nodes(mi2).EnsureVisible()
                         Else
                             TreeView_TV.Nodes(mi1).Expand()
@@ -109,13 +109,13 @@ Partial Public Class Form_Main
                             FILTER_PosName = mi2
                         End If
 
-                        fff = True
+                        my_Found = True
 
                     End If
                 Next
             Next
 
-            If Not fff Then
+            If Not my_Found Then
                 my_MsgBox("Series not found!", MessageBoxIcon.Exclamation, False)
                 Exit Sub
             End If
@@ -189,8 +189,8 @@ Partial Public Class Form_Main
             FILTER_VG_Last = TB_Video_Search.Text
 
             Dim mi1 As Integer
-            Dim fff1, fff2 As Boolean
-            fff1 = False : fff2 = False
+            Dim my_Found_Anime, my_Found_Series As Boolean
+            my_Found_Anime = False : my_Found_Series = False
 
             If ListView_VGallery_Anime.Items.Count > 0 And FILTER_VG_Last <> "" Then
 
@@ -202,14 +202,14 @@ Partial Public Class Form_Main
                         End If
 
                         ListView_VGallery_Anime.Items(mi1).BackColor = Color.Gold
-                        fff1 = True
+                        my_Found_Anime = True
 
                     End If
                 Next
 
             End If
 
-            If fff1 Then
+            If my_Found_Anime Then
                 Try
                     ' Scrolling to the top first means the next EnsureVisible brings the target in
                     ' from below. Aiming 5 rows past the first match leaves the match above the
@@ -236,7 +236,7 @@ Partial Public Class Form_Main
                         End If
 
                         ListView_VGallery_TVSeries.Items(mi1).BackColor = Color.Gold
-                        fff2 = True
+                        my_Found_Series = True
 
                     End If
                 Next
@@ -244,7 +244,7 @@ Partial Public Class Form_Main
             End If
 
 
-            If fff2 Then
+            If my_Found_Series Then
                 Try
                     ' Same scrolling as the anime list, but the threshold here is 9.
                     ListView_VGallery_TVSeries.Items(0).EnsureVisible()
@@ -256,7 +256,7 @@ Partial Public Class Form_Main
                 Catch : End Try
             End If
 
-            If Not fff1 And Not fff2 And FILTER_VG_Last <> "" Then
+            If Not my_Found_Anime And Not my_Found_Series And FILTER_VG_Last <> "" Then
                 my_MsgBox("Video not found!", MessageBoxIcon.Exclamation, False)
             End If
 
@@ -300,8 +300,8 @@ Partial Public Class Form_Main
             FILTER_Bloopers_Last = TB_Bloopers_Search.Text
 
             Dim mi1 As Integer
-            Dim fff As Boolean
-            fff = False
+            Dim my_Found As Boolean
+            my_Found = False
 
             If ListView_Bloopers.Items.Count > 0 And FILTER_Bloopers_Last <> "" Then
 
@@ -313,14 +313,14 @@ Partial Public Class Form_Main
                         End If
 
                         ListView_Bloopers.Items(mi1).BackColor = Color.Gold
-                        fff = True
+                        my_Found = True
 
                     End If
                 Next
 
             End If
 
-            If fff Then
+            If my_Found Then
                 Try
                     ' Unlike the gallery lists there is no lower threshold, so even an early match
                     ' scrolls to the item 5 rows below it when one exists.
@@ -333,7 +333,7 @@ Partial Public Class Form_Main
                 Catch : End Try
             End If
 
-            If Not fff And FILTER_Bloopers_Last <> "" Then
+            If Not my_Found And FILTER_Bloopers_Last <> "" Then
                 my_MsgBox("Video not found!", MessageBoxIcon.Exclamation, False)
             End If
 
@@ -463,36 +463,36 @@ Partial Public Class Form_Main
     ''' </summary>
     Private Sub check_YoutubeVideo_status(ByRef my_PictureBox As PictureBox, ByVal my_VideoArray As ArrayList, Optional ByVal my_SearchID As Boolean = False)
 
-        Dim t_ACT As String = ""
+        Dim t_VideoID As String = ""
         Dim t_Count As Integer = 0
-        Dim t_HT As Hashtable
+        Dim t_VideoHT As Hashtable
 
         Dim my_file As StreamWriter
         If my_PictureBox Is PB_Youtube_1 Then
             'video gallery
-            t_HT = PRV_DB_VideoHT
+            t_VideoHT = PRV_DB_VideoHT
             my_file = New StreamWriter(DAT_Path & "videolistcheck.txt", False)
         Else
             'bloopers gallery
-            t_HT = PRV_DB_VideoBloopersHT
+            t_VideoHT = PRV_DB_VideoBloopersHT
             my_file = New StreamWriter(DAT_Path & "videolistcheck_bloopers.txt", False)
             ' Only the bloopers file starts with a <bloopers> line.
             my_file.WriteLine("<bloopers>")
         End If
 
-        For Each t_ACT In my_VideoArray
+        For Each t_VideoID In my_VideoArray
             t_Count += 1
             Update_Status("checking [" & t_Count & "][" & my_VideoArray.Count & "]", False)
 
             ' Only videos whose image cannot be shown get written out.
-            If Show_Youtube_Image(my_PictureBox, t_ACT, True) = False Then
+            If Show_Youtube_Image(my_PictureBox, t_VideoID, True) = False Then
 
                 'get the original Name
                 Dim t_Name As String = ""
                 If my_SearchID Then
                     'search for name and id
-                    For Each t_item In t_HT
-                        If t_item.value = t_ACT Then
+                    For Each t_item In t_VideoHT
+                        If t_item.value = t_VideoID Then
                             t_Name = t_item.key
                             ' Only the part of the key before the first "|" is kept. For example,
                             ' "Name|2" becomes "Name".
@@ -506,7 +506,7 @@ Partial Public Class Form_Main
 
                 ' The title is written as @reload@. The name stays empty when my_SearchID is False
                 ' or no entry matched.
-                my_file.WriteLine("<yt>" & t_ACT & "</yt><id>" & t_Name & "</id><title>@reload@</title>")
+                my_file.WriteLine("<yt>" & t_VideoID & "</yt><id>" & t_Name & "</id><title>@reload@</title>")
 
             End If
         Next

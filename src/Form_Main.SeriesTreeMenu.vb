@@ -225,7 +225,7 @@ Partial Public Class Form_Main
             Dim my_EpisodeName As String = ""
             Dim my_SeasonName As String = ""
             Dim my_Series As String = ""
-            Dim my_Series2 As String = ""
+            Dim my_EpisodeLine As String = ""
             Dim my_RemoveSpecialChars As String
             Dim my_MaskSeparator As String
             Dim my_MaskEpisode As String
@@ -280,15 +280,15 @@ Partial Public Class Form_Main
                 ' digits would cut "100" to "00", so a season search with more than 99 episodes
                 ' uses three digits: "7" -> "007", "123" -> "123". Whole-series lists always use
                 ' two.
-                my_Series2 = my_MaskEpisode.Replace("<%season>", my_SeasonName).Replace("<%episode>", Strings.Right("00" & (Read_DSItem(my_dbEpisode.RS_SearchResult(my_Index).Item("EpisodeNumber"), "")).Trim, numDigits))
-                my_Series2 = my_Series2.Replace("<%series>", my_Series).Replace("<%episodetitle>", my_EpisodeName.Trim)
+                my_EpisodeLine = my_MaskEpisode.Replace("<%season>", my_SeasonName).Replace("<%episode>", Strings.Right("00" & (Read_DSItem(my_dbEpisode.RS_SearchResult(my_Index).Item("EpisodeNumber"), "")).Trim, numDigits))
+                my_EpisodeLine = my_EpisodeLine.Replace("<%series>", my_Series).Replace("<%episodetitle>", my_EpisodeName.Trim)
                 ' The separator is applied after the series and title are inserted, so spaces
                 ' inside the names are replaced too. For example, with "." the text "My Show 1x02"
                 ' becomes "My.Show.1x02".
                 If my_MaskSeparator <> " " Then
-                    my_Series2 = my_Series2.Replace(" ", my_MaskSeparator)
+                    my_EpisodeLine = my_EpisodeLine.Replace(" ", my_MaskSeparator)
                 End If
-                my_ClipboardData &= my_Series2 & vbNewLine
+                my_ClipboardData &= my_EpisodeLine & vbNewLine
             Next
 
             ' Trim drops the trailing newline added after the last episode.
@@ -314,7 +314,7 @@ Partial Public Class Form_Main
         Try
             Dim my_Index As Integer
             Dim my_Index2 As Integer
-            Dim my_ffID As Integer = -1
+            Dim my_SeriesNodeIndex As Integer = -1
             Dim my_SeriesID As String = my_ID
             Dim my_SeasonNumber As String = my_Season
 
@@ -334,33 +334,33 @@ Partial Public Class Form_Main
 
             my_Index = 0
             my_Index2 = 0
-            my_ffID = -1
+            my_SeriesNodeIndex = -1
             ' The tree has three levels: category, then a series node named by series ID, then
             ' season nodes named by season number. After Exit For, my_Index still holds the
             ' category of the match, and the removals below depend on it.
             For my_Index = 0 To TreeView_TV.Nodes.Count - 1
                 For my_Index2 = 0 To TreeView_TV.Nodes(my_Index).Nodes.Count - 1
                     If TreeView_TV.Nodes(my_Index).Nodes(my_Index2).Name = my_SeriesID Then
-                        my_ffID = my_Index2
+                        my_SeriesNodeIndex = my_Index2
                         Exit For
                     End If
                 Next
-                If my_ffID > -1 Then
+                If my_SeriesNodeIndex > -1 Then
                     Exit For
                 End If
             Next
 
-            If my_ffID > -1 Then
+            If my_SeriesNodeIndex > -1 Then
                 If my_SeasonNumber = "" Then
                     ' Season nodes are removed one by one until none are left. The empty series
                     ' node is then dropped by the count check below.
-                    Do While TreeView_TV.Nodes(my_Index).Nodes(my_ffID).Nodes.Count <> 0
-                        TreeView_TV.Nodes(my_Index).Nodes(my_ffID).Nodes(0).Remove()
+                    Do While TreeView_TV.Nodes(my_Index).Nodes(my_SeriesNodeIndex).Nodes.Count <> 0
+                        TreeView_TV.Nodes(my_Index).Nodes(my_SeriesNodeIndex).Nodes(0).Remove()
                     Loop
                 Else
-                    For my_Index2 = 0 To TreeView_TV.Nodes(my_Index).Nodes(my_ffID).Nodes.Count - 1
-                        If TreeView_TV.Nodes(my_Index).Nodes(my_ffID).Nodes(my_Index2).Name = my_SeasonNumber Then
-                            TreeView_TV.Nodes(my_Index).Nodes(my_ffID).Nodes(my_Index2).Remove()
+                    For my_Index2 = 0 To TreeView_TV.Nodes(my_Index).Nodes(my_SeriesNodeIndex).Nodes.Count - 1
+                        If TreeView_TV.Nodes(my_Index).Nodes(my_SeriesNodeIndex).Nodes(my_Index2).Name = my_SeasonNumber Then
+                            TreeView_TV.Nodes(my_Index).Nodes(my_SeriesNodeIndex).Nodes(my_Index2).Remove()
                             Exit For
                         End If
                     Next
@@ -368,8 +368,8 @@ Partial Public Class Form_Main
                 ' An empty series node is removed, and then an empty category. Deleting the last
                 ' season therefore also removes its series and, if that was the last series, its
                 ' category.
-                If TreeView_TV.Nodes(my_Index).Nodes(my_ffID).Nodes.Count = 0 Then
-                    TreeView_TV.Nodes(my_Index).Nodes(my_ffID).Remove()
+                If TreeView_TV.Nodes(my_Index).Nodes(my_SeriesNodeIndex).Nodes.Count = 0 Then
+                    TreeView_TV.Nodes(my_Index).Nodes(my_SeriesNodeIndex).Remove()
                 End If
                 If TreeView_TV.Nodes(my_Index).Nodes.Count = 0 Then
                     TreeView_TV.Nodes(my_Index).Remove()
@@ -397,7 +397,7 @@ Partial Public Class Form_Main
                 ' FullPath is "category\series name\...", so element 1 is the series name. Other
                 ' Tag shapes leave the previous selection state in place.
                 p_Tag = Split(CStr(e.Node.Tag), "\")
-                p_FullPath = Split(e.Node.FullPath.ToString, "\")
+                p_FullPath = Split(e.Node.FullPath, "\")
 
                 If p_Tag.Length = 1 Then
                     PRV_TreeSeriesID = p_Tag(0)
@@ -457,7 +457,7 @@ Partial Public Class Form_Main
         Dim my_SelectedNodeTag As String = ""
         If TreeView_TV.SelectedNode IsNot Nothing Then
             my_SelectedNodeTag = TreeView_TV.SelectedNode.Tag.ToString()
-            my_SelectedNodeName = TreeView_TV.SelectedNode.Name.ToString()
+            my_SelectedNodeName = TreeView_TV.SelectedNode.Name
         End If
 
         ' The whole series is downloaded even for a season update. Only Add_SeriesToDB receives

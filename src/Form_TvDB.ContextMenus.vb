@@ -150,7 +150,7 @@ Partial Public Class Form_TvDB
     Private Sub Delete_Series(ByVal my_ID As String, Optional ByVal my_Season As String = "", Optional ByVal my_RemoveFromTree As Boolean = False)
         Dim my_CategoryIndex As Integer
         Dim my_SeriesIndex As Integer
-        Dim my_SeasonIndex As Integer
+        Dim my_SeriesNodeIndex As Integer
         'check if DB is available
         If CheckDBState() = False Then Exit Sub
         'delete series from DB
@@ -179,36 +179,36 @@ Partial Public Class Form_TvDB
         'loop all parent node (category)
         my_CategoryIndex = 0
         my_SeriesIndex = 0
-        ' Despite its name, my_SeasonIndex holds the index of the matched series node; -1 means no
+        ' my_SeriesNodeIndex holds the index of the matched series node; -1 means no
         ' series node named my_ID was found.
-        my_SeasonIndex = -1
+        my_SeriesNodeIndex = -1
         For my_CategoryIndex = 0 To TreeView_TV.Nodes.Count - 1
             'loop all sub nodes (series)
             For my_SeriesIndex = 0 To TreeView_TV.Nodes(my_CategoryIndex).Nodes.Count - 1
                 ' Series nodes are matched by Name against the series id, and only the first match
                 ' in any category is used.
                 If TreeView_TV.Nodes(my_CategoryIndex).Nodes(my_SeriesIndex).Name = my_ID Then
-                    my_SeasonIndex = my_SeriesIndex
+                    my_SeriesNodeIndex = my_SeriesIndex
                     Exit For
                 End If
             Next
             ' Leaving the outer loop here keeps my_CategoryIndex on the matched category;
             ' otherwise the For would move it past that category.
-            If my_SeasonIndex > -1 Then Exit For
+            If my_SeriesNodeIndex > -1 Then Exit For
         Next
         'if series found then remove
-        If my_SeasonIndex > -1 Then
+        If my_SeriesNodeIndex > -1 Then
             If my_Season = "" Then
                 'full series
-                Do While TreeView_TV.Nodes(my_CategoryIndex).Nodes(my_SeasonIndex).Nodes.Count <> 0
-                    TreeView_TV.Nodes(my_CategoryIndex).Nodes(my_SeasonIndex).Nodes(0).Remove()
+                Do While TreeView_TV.Nodes(my_CategoryIndex).Nodes(my_SeriesNodeIndex).Nodes.Count <> 0
+                    TreeView_TV.Nodes(my_CategoryIndex).Nodes(my_SeriesNodeIndex).Nodes(0).Remove()
                 Loop
             Else
                 'single season
-                For my_SeriesIndex = 0 To TreeView_TV.Nodes(my_CategoryIndex).Nodes(my_SeasonIndex).Nodes.Count - 1
+                For my_SeriesIndex = 0 To TreeView_TV.Nodes(my_CategoryIndex).Nodes(my_SeriesNodeIndex).Nodes.Count - 1
                     ' Season nodes are matched by Name against the season value.
-                    If TreeView_TV.Nodes(my_CategoryIndex).Nodes(my_SeasonIndex).Nodes(my_SeriesIndex).Name = my_Season Then
-                        TreeView_TV.Nodes(my_CategoryIndex).Nodes(my_SeasonIndex).Nodes(my_SeriesIndex).Remove()
+                    If TreeView_TV.Nodes(my_CategoryIndex).Nodes(my_SeriesNodeIndex).Nodes(my_SeriesIndex).Name = my_Season Then
+                        TreeView_TV.Nodes(my_CategoryIndex).Nodes(my_SeriesNodeIndex).Nodes(my_SeriesIndex).Remove()
                         ' Stop after the first match, since the removal shifts the indexes under a
                         ' loop bound fixed at the start.
                         Exit For
@@ -216,8 +216,8 @@ Partial Public Class Form_TvDB
                 Next
             End If
             'remove parent (series) if no more season nodes
-            If TreeView_TV.Nodes(my_CategoryIndex).Nodes(my_SeasonIndex).Nodes.Count = 0 Then
-                TreeView_TV.Nodes(my_CategoryIndex).Nodes(my_SeasonIndex).Remove()
+            If TreeView_TV.Nodes(my_CategoryIndex).Nodes(my_SeriesNodeIndex).Nodes.Count = 0 Then
+                TreeView_TV.Nodes(my_CategoryIndex).Nodes(my_SeriesNodeIndex).Remove()
             End If
             'remove parent (category) if no more series nodes
             If TreeView_TV.Nodes(my_CategoryIndex).Nodes.Count = 0 Then
@@ -318,15 +318,15 @@ Partial Public Class Form_TvDB
     '*
     Private Sub TSM_SeasonWatched_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TSM_SeasonWatched.Click
         Dim my_Episodes As String
-        Dim my_Array As Integer
-        Dim my_Temp As String
+        Dim my_Index As Integer
+        Dim my_CurrentEP As String
         Dim my_DB_Episodes As Class_XMLDB
         ' Needs a season node; a series node leaves the DB unchanged.
         If PRV_TreeSeriesID <> "" And PRV_TreeSeasonID <> "" Then
             If CheckDBState() = False Then Exit Sub
             'load associate series
             If IO.File.Exists(TVDB_PATH_Series & PRV_TreeSeriesID & ".xml") = True Then
-                my_Temp = ""
+                my_CurrentEP = ""
                 my_Episodes = ""
                 'open episodes db
                 my_DB_Episodes = New Class_XMLDB(TVDB_PATH_Series & PRV_TreeSeriesID & ".xml")
@@ -335,15 +335,15 @@ Partial Public Class Form_TvDB
                 'load all episodes for relative season
                 my_DB_Episodes.RS_Search("SeasonNumber='" & PRV_TreeSeasonID & "'")
                 'list episodes
-                For my_Array = 0 To my_DB_Episodes.RS_SearchResult.Length - 1
+                For my_Index = 0 To my_DB_Episodes.RS_SearchResult.Length - 1
                     'get episode number
-                    my_Temp = Read_DSItem(my_DB_Episodes.RS_SearchResult(my_Array).Item("EpisodeNumber"))
+                    my_CurrentEP = Read_DSItem(my_DB_Episodes.RS_SearchResult(my_Index).Item("EpisodeNumber"))
                     'add to the array only if is a single season (no full series)
                     If PRV_TreeSeasonID = "" Then
                         'full series [not implemented]
                     Else
                         'single season
-                        my_Episodes = my_Episodes & my_Temp & "|"
+                        my_Episodes = my_Episodes & my_CurrentEP & "|"
                     End If
                 Next
                 'remove last "|" char
