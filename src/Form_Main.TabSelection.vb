@@ -8,8 +8,8 @@ Partial Public Class Form_Main
     ''' </summary>
     Private Sub TabControl_Tv_SelectedIndexChanged(sender As Object, e As System.EventArgs) Handles TabControl_Tv.SelectedIndexChanged
 
-        Dim POS_1 As Integer
-        Dim POS_2 As Integer
+        Dim my_Col As Integer
+        Dim my_Row As Integer
         Dim Tag_Series As String = ""
 
         PRG_Busy = True
@@ -116,20 +116,16 @@ Partial Public Class Form_Main
                     If TB_Series_Episode.Text = "" Then
                         ' only series selected 
                         ' Ignore the episode field
-                        Dim TempActorsString As String = ""
-
                         Dim XMLDB_S As New Class_XMLDB(TVDB_PATH_Series & Tag_Series & ".xml")
                         XMLDB_S.DB_Open("Series", "")
 
-                        TempActorsString = Read_DSItem(XMLDB_S.RS_Data(0)("Actors"), "")
-
-                        Generate_ListViewCast(Tag_Series, TempActorsString)
+                        Generate_ListViewCast(Tag_Series, Read_DSItem(XMLDB_S.RS_Data(0)("Actors"), ""))
                     End If
 
                     ' Starting at -1 makes the first increment land on column 0. The grid is 6
                     ' columns wide with 83x124 cells and a 2px gap, so x = col*85+2 and y =
                     ' row*126+2. The 7th picture goes to column 0, row 1, at (2,128).
-                    POS_1 = -1
+                    my_Col = -1
 
                     ' Locations are set in unscrolled panel coordinates. Scrolling stays off until
                     ' every picture is placed and is turned back on after the loop.
@@ -152,14 +148,14 @@ Partial Public Class Form_Main
 
                         If S_Image <> "" Then
 
-                            POS_1 = POS_1 + 1
-                            If POS_1 > 5 Then
-                                POS_1 = 0
-                                POS_2 = POS_2 + 1
+                            my_Col = my_Col + 1
+                            If my_Col > 5 Then
+                                my_Col = 0
+                                my_Row = my_Row + 1
                             End If
 
                             Dim PB As New PictureBox
-                            PB.Location = New Point(((POS_1 * 83) + 2 + (POS_1 * 2)), ((POS_2 * 124) + 2 + (POS_2 * 2)))
+                            PB.Location = New Point(((my_Col * 83) + 2 + (my_Col * 2)), ((my_Row * 124) + 2 + (my_Row * 2)))
                             PB.Size = New Size(83, 124)
                             PB.BorderStyle = BorderStyle.FixedSingle
                             PB.SizeMode = PictureBoxSizeMode.StretchImage

@@ -25,8 +25,7 @@ Partial Public Class Form_Main
 
         Dim my_PictureBox As PictureBox
         Dim my_Value As String
-        Dim my_BackItem As Integer
-        Dim my_Video As Boolean
+        Dim my_Theme As Boolean
         Dim my_Opening As Boolean
         Dim my_I As Integer
 
@@ -89,44 +88,42 @@ Partial Public Class Form_Main
                     "Searching " & my_Type & " of this series on YouTube... please wait..."
             Application.DoEvents()
 
-            Dim my_Value1 As String = my_SeriesName
-            Dim my_Value2 As String = ""
+            Dim my_SearchName As String = my_SeriesName
+            Dim my_LocalName As String = ""
 
             ' For a non-English language the series page title gives a second search name. If it
             ' is empty or equals the first name ignoring case, the second pass is skipped.
             If TVDB_Language.ToUpper <> "EN" Then
                 my_Value = WEB_Get("http://www.thetvdb.com/?tab=series&id=" & my_SeriesID, False, False, False, False, False, False, "")
                 If IsNothing(my_Value) = False Then
-                    my_Value2 = Parse_Page_Data(my_Value, "<title>|: Series Info<", False, False, False, True)
+                    my_LocalName = Parse_Page_Data(my_Value, "<title>|: Series Info<", False, False, False, True)
                 End If
             End If
 
-            If my_Value2 = "" Then my_Value2 = my_Value1
+            If my_LocalName = "" Then my_LocalName = my_SearchName
 
-            Dim my_Opening_Video As New ArrayList
-            Dim my_Opening_List As String = ""
+            Dim my_Other_Videos As New ArrayList
+            Dim my_Video_Entry As String = ""
             Dim my_Opening_Item As String = ""
-            Dim my_Video_Item As String = ""
-            Dim my_Video_List As New ArrayList
+            Dim my_Theme_Item As String = ""
 
             my_Opening = False
-            my_Video = False
-            my_BackItem = 1
+            my_Theme = False
 
             ' SEARCHES
 
             For my_Item As Integer = 1 To 2
-                If my_Item = 1 Or (my_Item = 2 And my_Value1.ToUpper <> my_Value2.ToUpper) Then
+                If my_Item = 1 Or (my_Item = 2 And my_SearchName.ToUpper <> my_LocalName.ToUpper) Then
 
                     If my_Item = 2 Then
-                        my_Value1 = my_Value2
+                        my_SearchName = my_LocalName
                     End If
 
-                    Dim my_SearchList As String() = Split(my_Value1, " ")
+                    Dim my_SearchList As String() = Split(my_SearchName, " ")
                     Dim my_SearchType As String = ""
                     Dim my_SearchUrl As String = ""
                     Dim my_SearchPage As String = ""
-                    Dim MyDataCollection As Hashtable
+                    Dim my_Seen_URLs As Hashtable
 
                     If my_OnlyOpening = True Then
                         my_SearchType = "+opening"
@@ -136,11 +133,11 @@ Partial Public Class Form_Main
 
                     ' Duplicate checks are per search name, so a clip found under both names is
                     ' listed twice.
-                    MyDataCollection = New Hashtable
+                    my_Seen_URLs = New Hashtable
 
                     For my_Page As Integer = 1 To 3
                         my_SearchUrl = TVDB_YouTube_Parser.YT_queryurl.Replace( _
-                            "%SEARCH%", my_Value1.Replace(" ", "+") & my_SearchType).Replace( _
+                            "%SEARCH%", my_SearchName.Replace(" ", "+") & my_SearchType).Replace( _
                             "%PAGE%", "&page=" & my_Page)
                         my_SearchPage = WEB_Get(my_SearchUrl, False, False, False, False, False, False, "")
                         If IsNothing(my_SearchPage) = False Then
@@ -163,7 +160,7 @@ Partial Public Class Form_Main
                                 ' No further video link means this page is done.
                                 If my_VideoURL = "" Then Exit Do
 
-                                If MyDataCollection.Contains(my_VideoURL) = False Then
+                                If my_Seen_URLs.Contains(my_VideoURL) = False Then
 
                                     ' SEARCH VIDEO TITLE
                                     my_VideoTitle = Trim(Parse_Page_Data(my_SearchPage, TVDB_YouTube_Parser.YT_videotitle, True, False, False, True))
@@ -175,7 +172,7 @@ Partial Public Class Form_Main
                                     End If
 
                                     ' SEARCH FILTERING
-                                    Dim my_Filtering As Integer = 0
+                                    Dim my_Matched_Words As Integer = 0
                                     ' A word counts only as a whole word at the start, at the end
                                     ' or between spaces. Example: for the name "The Office", the
                                     ' title "The Office Bloopers" scores 2. "Office" alone scores
@@ -184,12 +181,12 @@ Partial Public Class Form_Main
                                         If my_VideoTitle.ToUpper.StartsWith(my_Word.ToUpper & " ") Or _
                                             my_VideoTitle.ToUpper.EndsWith(" " & my_Word.ToUpper) Or _
                                             InStr(my_VideoTitle.ToUpper, " " & my_Word.ToUpper & " ") > 0 Then
-                                            my_Filtering = my_Filtering + 1
+                                            my_Matched_Words = my_Matched_Words + 1
                                         End If
                                     Next
 
                                     ' VIDEO VALIDATION
-                                    If my_Filtering = my_SearchList.Length And my_OnlyOpening = True Then
+                                    If my_Matched_Words = my_SearchList.Length And my_OnlyOpening = True Then
                                         ' Only when every word matches in opening mode: the first
                                         ' OPENING/INTRO title and the first THEME title are held
                                         ' apart to head the list. Later ones join the general
@@ -198,20 +195,20 @@ Partial Public Class Form_Main
                                             InStr(my_VideoTitle.ToUpper, "INTRO") > 0) And my_Opening = False Then
                                             my_Opening_Item = my_VideoURL & "|" & my_VideoTitle
                                             my_Opening = True
-                                        ElseIf InStr(my_VideoTitle.ToUpper, "THEME") > 0 And my_Video = False Then
-                                            my_Video_Item = my_VideoURL & "|" & my_VideoTitle
-                                            my_Video = True
+                                        ElseIf InStr(my_VideoTitle.ToUpper, "THEME") > 0 And my_Theme = False Then
+                                            my_Theme_Item = my_VideoURL & "|" & my_VideoTitle
+                                            my_Theme = True
                                         Else
-                                            my_Opening_Video.Add(my_VideoURL & "|" & my_VideoTitle)
+                                            my_Other_Videos.Add(my_VideoURL & "|" & my_VideoTitle)
                                         End If
-                                    ElseIf my_Filtering > 0 Then
+                                    ElseIf my_Matched_Words > 0 Then
                                         ' Partial matches, and any match outside opening mode, go
                                         ' to the general list in the order found.
-                                        my_Opening_Video.Add(my_VideoURL & "|" & my_VideoTitle)
+                                        my_Other_Videos.Add(my_VideoURL & "|" & my_VideoTitle)
                                     End If
                                     ' Recorded even when rejected, so later pages for the same
                                     ' name do not reconsider it.
-                                    MyDataCollection.Add(my_VideoURL, my_VideoURL)
+                                    my_Seen_URLs.Add(my_VideoURL, my_VideoURL)
                                 End If
 
                             Loop Until my_SearchPage.IndexOf(TVDB_YouTube_Parser.YT_enddata) > -1 AndAlso _
@@ -229,11 +226,10 @@ Partial Public Class Form_Main
 
             ' Final order: opening clip, theme clip, then the rest in the order found.
             If my_Opening = True Then my_Video_Array.Add(my_Opening_Item)
-            If my_Video = True Then my_Video_Array.Add(my_Video_Item)
+            If my_Theme = True Then my_Video_Array.Add(my_Theme_Item)
 
-            For Each my_Video_List_Item In my_Opening_Video
-                my_Opening_List = my_Video_List_Item
-                my_Video_Array.Add(my_Opening_List)
+            For Each my_Video_List_Item In my_Other_Videos
+                my_Video_Array.Add(my_Video_List_Item)
             Next
 
             ' Scrolling is off while thumbnails are added and is turned back on after the Try,
@@ -242,11 +238,11 @@ Partial Public Class Form_Main
             my_I = -1
 
             If my_Video_Array.Count > 0 Then
-                For Each my_Opening_List In my_Video_Array
+                For Each my_Video_Entry In my_Video_Array
                     ' The count shown is the number of thumbnails placed so far, because failed
                     ' slots are taken back below.
                     Show_Wait_Panel("Downloading thumbnails (" & my_I + 1 & "/" & my_Video_Array.Count & ")")
-                    Dim my_Array() As String = Split(my_Opening_List, "|")
+                    Dim my_Array() As String = Split(my_Video_Entry, "|")
 
                     If PRG_Exit Then
                         Exit Sub
@@ -271,7 +267,7 @@ Partial Public Class Form_Main
                     If my_PictureBox.Tag <> "" Then
                         ' Tag is replaced with "id|title", which Show_YouTube_Video splits on "|".
                         ' A title containing "|" is cut at it.
-                        my_PictureBox.Tag = my_Opening_List
+                        my_PictureBox.Tag = my_Video_Entry
                         Set_Tooltip(my_PictureBox, my_Array(1))
                         AddHandler my_PictureBox.MouseClick, AddressOf Show_YouTube_Video
                         Panel_YouTube_Opening_Video.Controls.Add(my_PictureBox)
@@ -327,10 +323,10 @@ Partial Public Class Form_Main
                     ' Button_Find_YouTube_Video.Tag must hold at least two "|"-separated parts.
                     ' Fewer raise an index error, which the inner Catch logs, and then the clip
                     ' plays instead.
-                    Dim my_SerieName As String() = Split(Button_Find_YouTube_Video.Tag, "|")
+                    Dim my_SeriesTag As String() = Split(Button_Find_YouTube_Video.Tag, "|")
 
                     ' Clipboard text is: second tag part | first tag part | video id.
-                    my_Text = my_SerieName(1) & "|" & my_SerieName(0) & "|" & my_Value(0)
+                    my_Text = my_SeriesTag(1) & "|" & my_SeriesTag(0) & "|" & my_Value(0)
 
                     my_Start = Now
                     Me.Cursor = Cursors.WaitCursor
@@ -343,7 +339,7 @@ Partial Public Class Form_Main
                         Try
                             Clipboard.Clear()
                             Clipboard.SetText(my_Text)
-                            my_Result = "[" & my_SerieName(1) & "] (*)"
+                            my_Result = "[" & my_SeriesTag(1) & "] (*)"
                             Exit While
                         Catch my_Err2
                             Threading.Thread.Sleep(250)
@@ -352,7 +348,7 @@ Partial Public Class Form_Main
 
                         ' The deadline is checked only after a failed attempt.
                         If my_Start.AddSeconds(10) < Now Then
-                            my_Result = "[" & my_SerieName(1) & "] (---)"
+                            my_Result = "[" & my_SeriesTag(1) & "] (---)"
                             Exit While
                         End If
 
