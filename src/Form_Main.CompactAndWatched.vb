@@ -187,7 +187,7 @@ Partial Public Class Form_Main
 		' open DB if not reading it ...
 		PRV_DB_Series.DB_Open("", "")
 
-		Dim my_k As Double
+		Dim my_FileCount As Double
 		Dim my_Folders() As String = { _
 		TVDB_PATH_Images_Fanart, _
 		TVDB_PATH_Images_Graphical, _
@@ -202,10 +202,9 @@ Partial Public Class Form_Main
 		Dim my_ActiveIDs As New Hashtable
 		Dim DB_SeriesID As String = ""
 		Dim DB_IMDB_ID As String = ""
-		Dim DB_IMDB_XMLFolders As New ArrayList
 		Dim DB_XML As Class_XMLDB
-		Dim my_FoldersIn() As String
-		Dim my_File_Size As Double
+		Dim my_FolderFiles() As String
+		Dim my_DeletedCount As Double
 		Dim my_Counter As Double
 		Dim my_i As Integer
 
@@ -254,7 +253,7 @@ Partial Public Class Form_Main
 				my_Counter = 0
 
 				' calculate all forder files in current image folder
-				my_k = my_FilesIn.Length
+				my_FileCount = my_FilesIn.Length
 
 				For Each my_File In my_FilesIn
 					my_Counter += 1
@@ -267,8 +266,8 @@ Partial Public Class Form_Main
 						If Not my_ActiveIDs.ContainsValue(my_FileName) Then
 
 							' addedd info about directories deleted
-							my_FoldersIn = Directory.GetFiles(my_File, "*.*", SearchOption.AllDirectories)
-							my_File_Size += my_FoldersIn.Length
+							my_FolderFiles = Directory.GetFiles(my_File, "*.*", SearchOption.AllDirectories)
+							my_DeletedCount += my_FolderFiles.Length
 
 							Try
 								' Folder and XML deletions are tried separately, so a folder that
@@ -300,7 +299,7 @@ Partial Public Class Form_Main
 							' remove file
 							If Not my_ActiveIDs.ContainsKey(my_FileName) Then
 								Try
-									my_File_Size += 1
+									my_DeletedCount += 1
 									File.Delete(my_File)
 								Catch ex As Exception
 									Update_LOG("ERROR [compactDB_RemoveOrphans.(File.Delete)] [" & ex.Message & "]", False, "", False)
@@ -314,7 +313,7 @@ Partial Public Class Form_Main
 					Try
 						' Progress restarts for each folder, e.g. file 3 of 8 gives Floor(300/8) =
 						' 37; any conversion error shows 100.
-						PBAR_Tree.Value = Convert.ToInt32(Math.Floor((my_Counter * 100) / my_k))
+						PBAR_Tree.Value = Convert.ToInt32(Math.Floor((my_Counter * 100) / my_FileCount))
 					Catch ex As Exception
 						PBAR_Tree.Value = 100
 					End Try

@@ -56,8 +56,8 @@ Partial Public Class Form_Main
         PRV_IMDB_Stop = False
 
         Try
-            Dim myIMG_Perline As Integer = 4
-            Dim myNewLine As Integer
+            Dim myNext_X As Integer = 4
+            Dim myRow As Integer
 
             Dim myPB As PictureBox
             Dim myNode As XmlNode
@@ -116,7 +116,7 @@ Partial Public Class Form_Main
             End Try
 
             Dim Webpage As String = ""
-            Dim myIMG As String = ""
+            Dim myThumbList As String = ""
             Dim myIMG_URL As String = ""
             Dim myNextLink As String = ""
 
@@ -164,11 +164,11 @@ Partial Public Class Form_Main
                     ' Only the part from THUMB_LIST up to the first closing div is searched for
                     ' image sources. A page without it has no images.
                     If InStr(Webpage.ToUpper, "THUMB_LIST") = 0 Then Exit While
-                    myIMG = Mid(Webpage, InStr(Webpage.ToUpper, "THUMB_LIST"))
-                    myIMG = Strings.Left(myIMG, InStr(myIMG.ToUpper, "</DIV>"))
+                    myThumbList = Mid(Webpage, InStr(Webpage.ToUpper, "THUMB_LIST"))
+                    myThumbList = Strings.Left(myThumbList, InStr(myThumbList.ToUpper, "</DIV>"))
 
-                    While InStr(myIMG.ToUpper, "SRC=""") <> 0
-                        myIMG_URL = Mid(myIMG, InStr(myIMG.ToUpper, "SRC=""") + 5)
+                    While InStr(myThumbList.ToUpper, "SRC=""") <> 0
+                        myIMG_URL = Mid(myThumbList, InStr(myThumbList.ToUpper, "SRC=""") + 5)
                         If InStr(myIMG_URL, """") = 0 Then
                             myIMG_URL = ""
                         Else
@@ -184,7 +184,7 @@ Partial Public Class Form_Main
                             myIMG_URL = ""
                         End If
 
-                        myIMG = Mid(myIMG, InStr(myIMG.ToUpper, "SRC=""") + 5)
+                        myThumbList = Mid(myThumbList, InStr(myThumbList.ToUpper, "SRC=""") + 5)
                         If myIMG_URL <> "" Then myImages.Add(myIMG_URL & ".jpg")
                     End While
 
@@ -233,7 +233,7 @@ Partial Public Class Form_Main
             ' Assumes the imdbdata root exists. If it does not, the outer catch handles the error.
             myNodeList = myNodeList.Item(0).SelectNodes("images/image")
 
-            Dim myHeightTotal As Integer = 100
+            Dim myThumbSize As Integer = 100
             Dim myImageCount As Integer = 0
             Dim myIndex As Integer
             Dim myWidth As Integer
@@ -294,22 +294,22 @@ Partial Public Class Form_Main
 
                             ' Only images that Show_Image reports as loaded are placed and made
                             ' clickable.
-                            If Show_Image(myPB, TVDB_PATH_Images_IMDB & my_IMDB_ID, myImageURLThumb, myImageURL, PB_DWL_Posters, Nothing, True, PBAR_IMDB, True, myHeightTotal, myHeightTotal, True) Then
+                            If Show_Image(myPB, TVDB_PATH_Images_IMDB & my_IMDB_ID, myImageURLThumb, myImageURL, PB_DWL_Posters, Nothing, True, PBAR_IMDB, True, myThumbSize, myThumbSize, True) Then
 
                                 myWidth = myPB.Image.Width
 
                                 ' Flow layout. x starts at 4 and wraps to a new row when the next
                                 ' image would pass the panel width minus 25.
-                                If myIMG_Perline + myWidth > Panel_IMDB_Images.Width - 25 Then
-                                    myIMG_Perline = 4
-                                    myNewLine += 1
+                                If myNext_X + myWidth > Panel_IMDB_Images.Width - 25 Then
+                                    myNext_X = 4
+                                    myRow += 1
                                 End If
 
                                 ' Row y is row*height + 4 + row*4 + 30. The 30 clears the title
                                 ' label (at y 2, height 26). With height 100, row 2 sits at
                                 ' 200+4+8+30 = 242.
-                                myPB.Location = New Point(myIMG_Perline, (myNewLine * myHeightTotal) + 4 + (myNewLine * 4) + 30)
-                                myIMG_Perline = myIMG_Perline + (myWidth + 4)
+                                myPB.Location = New Point(myNext_X, (myRow * myThumbSize) + 4 + (myRow * 4) + 30)
+                                myNext_X = myNext_X + (myWidth + 4)
                                 Panel_IMDB_Images.Controls.Add(myPB)
 
                                 System.Windows.Forms.Application.DoEvents()
@@ -324,7 +324,7 @@ Partial Public Class Form_Main
 
                 myLabelP = New Label
                 ' The paging labels go on the row after the last image row.
-                myNewLine += 1
+                myRow += 1
                 myLabelP.Text = "Previous page"
                 myLabelP.Tag = "P"
                 myLabelP.BorderStyle = BorderStyle.FixedSingle
@@ -333,7 +333,7 @@ Partial Public Class Form_Main
                 myLabelP.TextAlign = ContentAlignment.TopCenter
                 myLabelP.Cursor = Cursors.Hand
                 myLabelP.Size = New Size(150, 16)
-                myLabelP.Location = New Point(30, (myNewLine * myHeightTotal) + 4 + (myNewLine * 4) + 30)
+                myLabelP.Location = New Point(30, (myRow * myThumbSize) + 4 + (myRow * 4) + 30)
                 Panel_IMDB_Images.Controls.Add(myLabelP)
                 AddHandler myLabelP.MouseClick, AddressOf Label_IMDB_Page_Click
 
@@ -346,7 +346,7 @@ Partial Public Class Form_Main
                 myLabelN.TextAlign = ContentAlignment.TopCenter
                 myLabelN.Cursor = Cursors.Hand
                 myLabelN.Size = New Size(150, 16)
-                myLabelN.Location = New Point(340, (myNewLine * myHeightTotal) + 4 + (myNewLine * 4) + 30)
+                myLabelN.Location = New Point(340, (myRow * myThumbSize) + 4 + (myRow * 4) + 30)
                 Panel_IMDB_Images.Controls.Add(myLabelN)
                 AddHandler myLabelN.MouseClick, AddressOf Label_IMDB_Page_Click
 
@@ -357,7 +357,7 @@ Partial Public Class Form_Main
                 myLabelT.ForeColor = Color.Black
                 myLabelT.TextAlign = ContentAlignment.TopCenter
                 myLabelT.Size = New Size(100, 16)
-                myLabelT.Location = New Point(210, (myNewLine * myHeightTotal) + 4 + (myNewLine * 4) + 30)
+                myLabelT.Location = New Point(210, (myRow * myThumbSize) + 4 + (myRow * 4) + 30)
                 Panel_IMDB_Images.Controls.Add(myLabelT)
 
                 Panel_IMDB_Images.AutoScroll = True

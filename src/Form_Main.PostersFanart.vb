@@ -51,7 +51,6 @@ Partial Public Class Form_Main
                 Label_Posters_Page.Text = "Page [" & Strings.Right("0" & CStr(PRV_Posters_CPage), 2) & "] / [" & Strings.Right("0" & CStr(PRV_Posters_TPage), 2) & "]"
 
                 '*** Calculate First Element/Last Element
-                Dim _Last_El As Integer = PRV_Posters_CPage * 6
                 ' A zero-based slice of six results. Page 1 covers elements 0..5 and page 3 covers
                 ' 12..17.
                 Dim _First_El As Integer = (PRV_Posters_CPage * 6) - 6
@@ -219,7 +218,6 @@ Partial Public Class Form_Main
                 Label_Fanart_Page.Text = "Page [" & Strings.Right("0" & CStr(PRV_Fanart_CPage), 2) & "] / [" & Strings.Right("0" & CStr(PRV_Fanart_TPage), 2) & "]"
 
                 '*** Calculate First Element/Last Element
-                Dim _Last_El As Integer = PRV_Fanart_CPage * 6
                 Dim _First_El As Integer = (PRV_Fanart_CPage * 6) - 6
 
                 '*** Fill Download Array
@@ -392,10 +390,10 @@ Partial Public Class Form_Main
         ' In debug mode the gallery is never rotated or cleared.
         If DEBUG_MODE Then Exit Sub
 
-        Dim _DB_DB As New HashTable
+        Dim _Used_Indexes As New HashTable
         Dim _RND As Integer
         Dim _MAX_VALUE As Integer
-        Dim _MyImgName As String = ""
+        Dim _VideoID As String = ""
 
         ' Nine slots need at least nine entries. With fewer, all nine boxes are cleared, emptied
         ' of their tags and hidden rather than partly filled.
@@ -443,50 +441,50 @@ Partial Public Class Form_Main
         _MAX_VALUE = PRB_DB_VideoGallery.Count
 
         '*** Get Random Img
-        _RND = Rotate_Fanart_GetRnd(_DB_DB, _MAX_VALUE)
-        _MyImgName = PRB_DB_VideoGallery(_RND)
+        _RND = Rotate_Fanart_GetRnd(_Used_Indexes, _MAX_VALUE)
+        _VideoID = PRB_DB_VideoGallery(_RND)
         ' A thumbnail that fails to load shows the placeholder image instead of staying blank.
-        If Not Show_Youtube_Image(PB_Youtube_1, _MyImgName, False) Then PB_Youtube_1.Image = PB_NOT_Screens.Image
+        If Not Show_Youtube_Image(PB_Youtube_1, _VideoID, False) Then PB_Youtube_1.Image = PB_NOT_Screens.Image
 
         '*** Get Random Img
-        _RND = Rotate_Fanart_GetRnd(_DB_DB, _MAX_VALUE)
-        _MyImgName = PRB_DB_VideoGallery(_RND)
-        If Not Show_Youtube_Image(PB_Youtube_2, _MyImgName, False) Then PB_Youtube_2.Image = PB_NOT_Screens.Image
+        _RND = Rotate_Fanart_GetRnd(_Used_Indexes, _MAX_VALUE)
+        _VideoID = PRB_DB_VideoGallery(_RND)
+        If Not Show_Youtube_Image(PB_Youtube_2, _VideoID, False) Then PB_Youtube_2.Image = PB_NOT_Screens.Image
 
         '*** Get Random Img
-        _RND = Rotate_Fanart_GetRnd(_DB_DB, _MAX_VALUE)
-        _MyImgName = PRB_DB_VideoGallery(_RND)
-        If Not Show_Youtube_Image(PB_Youtube_3, _MyImgName, False) Then PB_Youtube_3.Image = PB_NOT_Screens.Image
+        _RND = Rotate_Fanart_GetRnd(_Used_Indexes, _MAX_VALUE)
+        _VideoID = PRB_DB_VideoGallery(_RND)
+        If Not Show_Youtube_Image(PB_Youtube_3, _VideoID, False) Then PB_Youtube_3.Image = PB_NOT_Screens.Image
 
         '*** Get Random Img
-        _RND = Rotate_Fanart_GetRnd(_DB_DB, _MAX_VALUE)
-        _MyImgName = PRB_DB_VideoGallery(_RND)
-        If Not Show_Youtube_Image(PB_Youtube_4, _MyImgName, False) Then PB_Youtube_4.Image = PB_NOT_Screens.Image
+        _RND = Rotate_Fanart_GetRnd(_Used_Indexes, _MAX_VALUE)
+        _VideoID = PRB_DB_VideoGallery(_RND)
+        If Not Show_Youtube_Image(PB_Youtube_4, _VideoID, False) Then PB_Youtube_4.Image = PB_NOT_Screens.Image
 
         '*** Get Random Img
-        _RND = Rotate_Fanart_GetRnd(_DB_DB, _MAX_VALUE)
-        _MyImgName = PRB_DB_VideoGallery(_RND)
-        If Not Show_Youtube_Image(PB_Youtube_5, _MyImgName, False) Then PB_Youtube_5.Image = PB_NOT_Screens.Image
+        _RND = Rotate_Fanart_GetRnd(_Used_Indexes, _MAX_VALUE)
+        _VideoID = PRB_DB_VideoGallery(_RND)
+        If Not Show_Youtube_Image(PB_Youtube_5, _VideoID, False) Then PB_Youtube_5.Image = PB_NOT_Screens.Image
 
         '*** Get Random Img
-        _RND = Rotate_Fanart_GetRnd(_DB_DB, _MAX_VALUE)
-        _MyImgName = PRB_DB_VideoGallery(_RND)
-        If Not Show_Youtube_Image(PB_Youtube_6, _MyImgName, False) Then PB_Youtube_6.Image = PB_NOT_Screens.Image
+        _RND = Rotate_Fanart_GetRnd(_Used_Indexes, _MAX_VALUE)
+        _VideoID = PRB_DB_VideoGallery(_RND)
+        If Not Show_Youtube_Image(PB_Youtube_6, _VideoID, False) Then PB_Youtube_6.Image = PB_NOT_Screens.Image
 
         '*** Get Random Img
-        _RND = Rotate_Fanart_GetRnd(_DB_DB, _MAX_VALUE)
-        _MyImgName = PRB_DB_VideoGallery(_RND)
-        If Not Show_Youtube_Image(PB_Youtube_7, _MyImgName, False) Then PB_Youtube_7.Image = PB_NOT_Screens.Image
+        _RND = Rotate_Fanart_GetRnd(_Used_Indexes, _MAX_VALUE)
+        _VideoID = PRB_DB_VideoGallery(_RND)
+        If Not Show_Youtube_Image(PB_Youtube_7, _VideoID, False) Then PB_Youtube_7.Image = PB_NOT_Screens.Image
 
         '*** Get Random Img
-        _RND = Rotate_Fanart_GetRnd(_DB_DB, _MAX_VALUE)
-        _MyImgName = PRB_DB_VideoGallery(_RND)
-        If Not Show_Youtube_Image(PB_Youtube_8, _MyImgName, False) Then PB_Youtube_8.Image = PB_NOT_Screens.Image
+        _RND = Rotate_Fanart_GetRnd(_Used_Indexes, _MAX_VALUE)
+        _VideoID = PRB_DB_VideoGallery(_RND)
+        If Not Show_Youtube_Image(PB_Youtube_8, _VideoID, False) Then PB_Youtube_8.Image = PB_NOT_Screens.Image
 
         '*** Get Random Img
-        _RND = Rotate_Fanart_GetRnd(_DB_DB, _MAX_VALUE)
-        _MyImgName = PRB_DB_VideoGallery(_RND)
-        If Not Show_Youtube_Image(PB_Youtube_9, _MyImgName, False) Then PB_Youtube_9.Image = PB_NOT_Screens.Image
+        _RND = Rotate_Fanart_GetRnd(_Used_Indexes, _MAX_VALUE)
+        _VideoID = PRB_DB_VideoGallery(_RND)
+        If Not Show_Youtube_Image(PB_Youtube_9, _VideoID, False) Then PB_Youtube_9.Image = PB_NOT_Screens.Image
 
     End Sub
 #End Region

@@ -43,18 +43,14 @@ Partial Public Class Form_TvDB
     Dim f_Files() As String
     Dim f_label As String
     Dim i As Integer
-    Dim t_item As String = ""
-    Dim t_add As Boolean
-    Dim f_HashOrphans As New Hashtable
-    Dim f_Array As New ArrayList
+    Dim f_HashActiveIDs As New Hashtable
     For i = 0 To PRV_DB_Series.RS_Data.Length() - 1
 
       If PRV_DB_Series.RS_Data(i)("id") <> "[INTERNAL_USE]" Then
         ' Hashtable.Add throws on a duplicate key, and the same id appears on several rows, one
         ' per season, so existing keys are skipped.
-        t_add = Not f_HashOrphans.ContainsKey(PRV_DB_Series.RS_Data(i)("id"))
-        If t_add = True Then
-          f_HashOrphans.Add(PRV_DB_Series.RS_Data(i)("id"), PRV_DB_Series.RS_Data(i)("id"))
+        If Not f_HashActiveIDs.ContainsKey(PRV_DB_Series.RS_Data(i)("id")) Then
+          f_HashActiveIDs.Add(PRV_DB_Series.RS_Data(i)("id"), PRV_DB_Series.RS_Data(i)("id"))
         End If
       End If
 
@@ -171,23 +167,23 @@ Partial Public Class Form_TvDB
 
             t_watched = ""
             t_watched_new = ""
-            Dim TOT_episodes As Integer = 0
+            Dim TOT_watched As Integer = 0
             ' Rebuilds the list without the selected episode, then appends it again only when
             ' checked, so toggling never stores duplicates and blank entries are dropped. For
-            ' example, "1|3|5" with episode 3 unchecked becomes "1|5" with TOT_episodes = 2.
+            ' example, "1|3|5" with episode 3 unchecked becomes "1|5" with TOT_watched = 2.
             For Each t_watched In t_watched_unstring
               If t_watched <> "" Then
                 If PRV_SelectedEpisode <> t_watched Then
 
                   t_watched_new &= t_watched & "|"
-                  TOT_episodes += 1
+                  TOT_watched += 1
                 End If
               End If
             Next
 
             If CK_Watched.Checked = True Then
               t_watched_new &= PRV_SelectedEpisode & "|"
-              TOT_episodes += 1
+              TOT_watched += 1
             End If
 
             ' Drops the trailing "|"; an empty list is stored as "".
@@ -211,14 +207,14 @@ Partial Public Class Form_TvDB
               ' Zero-pads the season to two digits: "3" gives "Season 03", while "12" stays "12".
               TreeView_TV.SelectedNode.Parent.Text = "Season " & Microsoft.VisualBasic.Right("0" & PRV_SelectedSeason, 2)
 
-              If TOT_episodes = 0 Then
+              If TOT_watched = 0 Then
                 TreeView_TV.SelectedNode.Parent.Text &= " (not watched)"
               Else
                 ' Compares against the number of child nodes under the season node. With 2 of 10
                 ' watched the label becomes "Season 03 (2/10 ep. watched)"; when all are watched
                 ' no suffix is added.
-                If TOT_episodes <> tot_ep Then
-                  TreeView_TV.SelectedNode.Parent.Text &= " (" & TOT_episodes & "/" & tot_ep & " ep. watched)"
+                If TOT_watched <> tot_ep Then
+                  TreeView_TV.SelectedNode.Parent.Text &= " (" & TOT_watched & "/" & tot_ep & " ep. watched)"
                 End If
               End If
 

@@ -43,7 +43,6 @@ Partial Public Class Form_TvDB
                 ' For example, "Page 2/3".
                 Label_Fanart_Page.Text = "Page " & PRV_Fanart_CPage & "/" & PRV_Fanart_TPage
 
-                Dim EndArray As Integer = PRV_Fanart_CPage * 6
                 ' Zero-based start of the page. Example: page 2 starts at 6 and fills slots 6 to
                 ' 11.
                 Dim StartArray As Integer = (PRV_Fanart_CPage * 6) - 6

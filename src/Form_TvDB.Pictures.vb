@@ -408,7 +408,6 @@ Partial Public Class Form_TvDB
 
                 Label_Posters_Page.Text = "Page " & PRV_Posters_CPage & "/" & PRV_Posters_TPage
 
-                Dim my_PageLimit As Integer = PRV_Posters_CPage * 6
                 ' First index on the page, e.g. page 3 starts at 12. Slots past the last poster
                 ' get "" so Show_Image hides those boxes.
                 Dim my_PStart As Integer = (PRV_Posters_CPage * 6) - 6
