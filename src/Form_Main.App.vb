@@ -28,7 +28,7 @@ Partial Public Class Form_Main
             If PRV_DB_Saving = True Then Return False
             PRV_DB_Saving = True
 
-            Dim my_WaitCursor As Cursor = Me.Cursor
+            Dim my_SavedCursor As Cursor = Me.Cursor
             Dim my_TEMPDBFile_Series As String = PRV_DBFile_Series & ".tmp"
 
             Me.Cursor = Cursors.WaitCursor
@@ -96,7 +96,7 @@ Partial Public Class Form_Main
             PRV_DB_Saving = False
             ' Restores the cursor saved before the save began. The error path below sets the
             ' default cursor instead.
-            Me.Cursor = my_WaitCursor
+            Me.Cursor = my_SavedCursor
 
             Return True
         Catch my_Err As Exception
@@ -256,7 +256,6 @@ Partial Public Class Form_Main
     Public Sub Refresh_Location()
         Dim my_RowIndex As Integer
         Dim my_ItemLocation As Hashtable
-        Dim my_ItemLocationC As Integer
         Dim my_DSItem As String
 
         Try
@@ -289,7 +288,6 @@ Partial Public Class Form_Main
                 If (PRV_DB_Series.RS_Data(my_RowIndex)("id") <> "[INTERNAL_USE]") Then
                     my_DSItem = Read_DSItem(PRV_DB_Series.RS_Data(my_RowIndex)("location"), "")
                     If (my_DSItem <> "") And Not (my_ItemLocation.ContainsKey(my_DSItem)) Then
-                        my_ItemLocationC += 1
                         my_ItemLocation.Add(my_DSItem, my_DSItem)
                         CB_Series_Location.Items.Add((my_DSItem))
                     End If

@@ -24,9 +24,9 @@ Partial Public Class Form_Main
             my_PictureBox.Visible = True
 
             ' If there is no "/", LastIndexOf gives -1, so the whole string is taken.
-            Dim my_Temp_FileImage As String = my_ImageFileURL.Substring(my_ImageFileURL.LastIndexOf("/") + 1)
+            Dim my_FileName As String = my_ImageFileURL.Substring(my_ImageFileURL.LastIndexOf("/") + 1)
 
-            Dim my_Temp_ImagePath As String = ""
+            Dim my_ImagePath_Loc As String = ""
             Dim my_DownloadOK As Boolean = True
 
             Dim my_Image_W As Integer = 0
@@ -39,9 +39,9 @@ Partial Public Class Form_Main
 
             If my_CreateThumb Then
                 ' The thumbnail is cached next to the full image as "tmb_" plus the file name.
-                my_Temp_ImagePath = my_ImagePath & "tmb_" & my_Temp_FileImage
+                my_ImagePath_Loc = my_ImagePath & "tmb_" & my_FileName
             Else
-                my_Temp_ImagePath = my_ImagePath & my_Temp_FileImage
+                my_ImagePath_Loc = my_ImagePath & my_FileName
             End If
 
             If Not Directory.Exists(my_ImagePath) Then Directory.CreateDirectory(my_ImagePath)
@@ -49,18 +49,18 @@ Partial Public Class Form_Main
             Try
                 ' This decode is only a check. A full image that fails to load is deleted, so the
                 ' step below downloads it again.
-                If File.Exists(my_ImagePath & my_Temp_FileImage) = True Then
-                    Using my_CheckImage As Image = Read_Image(my_ImagePath & my_Temp_FileImage, True)
+                If File.Exists(my_ImagePath & my_FileName) = True Then
+                    Using my_CheckImage As Image = Read_Image(my_ImagePath & my_FileName, True)
                         my_imageBitmap = New Bitmap(my_CheckImage)
                         my_imageBitmap.Dispose()
                     End Using
                 End If
             Catch ex As Exception
-                Update_LOG("ERROR [Show_Image.imageBitmapCK(" & my_ImagePath & my_Temp_FileImage & ")] [" & ex.Message & "]", False, "", False)
+                Update_LOG("ERROR [Show_Image.imageBitmapCK(" & my_ImagePath & my_FileName & ")] [" & ex.Message & "]", False, "", False)
                 Try
-                    File.Delete(my_ImagePath & my_Temp_FileImage)
+                    File.Delete(my_ImagePath & my_FileName)
                 Catch ex_ As Exception
-                    Update_LOG("ERROR [Show_Image.imageBitmapCK.DeleteWrongImage(" & my_ImagePath & my_Temp_FileImage & ")] [" & ex_.Message & "]", False, "", False)
+                    Update_LOG("ERROR [Show_Image.imageBitmapCK.DeleteWrongImage(" & my_ImagePath & my_FileName & ")] [" & ex_.Message & "]", False, "", False)
                 End Try
             End Try
 
@@ -69,8 +69,8 @@ Partial Public Class Form_Main
                 ' For IMDb images a cached thumbnail whose size differs from the requested thumb
                 ' size is deleted so it gets rebuilt below. The stream is closed before the delete
                 ' because the file stays locked while it is open.
-                If my_isIMDb AndAlso File.Exists(my_Temp_ImagePath) = True Then
-                    FS2 = New System.IO.FileStream(my_Temp_ImagePath, System.IO.FileMode.Open, System.IO.FileAccess.Read)
+                If my_isIMDb AndAlso File.Exists(my_ImagePath_Loc) = True Then
+                    FS2 = New System.IO.FileStream(my_ImagePath_Loc, System.IO.FileMode.Open, System.IO.FileAccess.Read)
                     my_imageBitmap = New Bitmap(Drawing.Image.FromStream(FS2))
                     Dim DeleteTh_OK As Boolean = False
                     If my_imageBitmap.Width <> my_ThumbWidth Or my_imageBitmap.Height <> my_ThumbHeight Then
@@ -82,7 +82,7 @@ Partial Public Class Form_Main
                     FS2.Close()
                     FS2.Dispose()
 
-                    If DeleteTh_OK Then File.Delete(my_Temp_ImagePath)
+                    If DeleteTh_OK Then File.Delete(my_ImagePath_Loc)
                 End If
             Catch ex As Exception
                 Update_LOG("ERROR [Show_Image.BitmapCK] [" & ex.Message & "]", False, "", False)
@@ -91,11 +91,11 @@ Partial Public Class Form_Main
 
             ' The full image is fetched only when it is missing. If it exists and only the
             ' thumbnail is missing, a thumbnail is forced even when my_CreateThumb was False.
-            If Not File.Exists(my_Temp_ImagePath) Or Not File.Exists(my_ImagePath & my_Temp_FileImage) Then
-                If File.Exists(my_ImagePath & my_Temp_FileImage) Then
+            If Not File.Exists(my_ImagePath_Loc) Or Not File.Exists(my_ImagePath & my_FileName) Then
+                If File.Exists(my_ImagePath & my_FileName) Then
                     my_CreateThumb = True
                 Else
-                    Update_Status("Downloading image [" & my_Temp_FileImage.Replace("@", "") & "]", False)
+                    Update_Status("Downloading image [" & my_FileName.Replace("@", "") & "]", False)
                     If my_DwlImage IsNot Nothing Then
                         ' The placeholder is shown and the form repainted before the download
                         ' blocks the UI thread.
@@ -128,55 +128,55 @@ Partial Public Class Form_Main
                 If my_CreateThumb And my_DownloadOK Then
                     my_PictureBox.Image = Nothing
 
-                    Update_Status("Creating thumbnail [" & my_Temp_FileImage.Replace("@", "") & "]", False)
+                    Update_Status("Creating thumbnail [" & my_FileName.Replace("@", "") & "]", False)
 
                     ' A MaximumSize width of 0 means no limit is set. In that case the size comes
                     ' from the box itself or from the thumb arguments. Otherwise the thumbnail is
                     ' fitted to MaximumSize.
                     If my_PictureBox.MaximumSize.Width = 0 Then
-                        Dim myCS_Resize As Boolean = False
+                        Dim my_CropSquare As Boolean = False
                         my_Image_W = my_PictureBox.Width
                         my_Image_H = my_PictureBox.Height
                         ' IMDb thumbnails take exactly my_ThumbWidth x my_ThumbHeight, matching
                         ' the size check above.
                         If my_isIMDb Then
-                            myCS_Resize = True
+                            my_CropSquare = True
                             my_Image_W = my_ThumbWidth
                             my_Image_H = my_ThumbHeight
                         ElseIf my_ThumbWidth > 0 Or my_ThumbHeight > 0 Then
-                            Dim BCH_Image As System.Drawing.Image = Read_Image(my_ImagePath & my_Temp_FileImage, True)
+                            Dim my_SourceImage As System.Drawing.Image = Read_Image(my_ImagePath & my_FileName, True)
                             If my_ThumbWidth > 0 Then
                                 my_Image_W = my_ThumbWidth
                                 ' Keeps the aspect ratio. For example, ThumbWidth 300 on a 758x140
                                 ' image gives floor(300*140/758) = 55.
-                                my_Image_H = Convert.ToInt32(Math.Floor(my_ThumbWidth * BCH_Image.Height / BCH_Image.Width))
+                                my_Image_H = Convert.ToInt32(Math.Floor(my_ThumbWidth * my_SourceImage.Height / my_SourceImage.Width))
                             Else
                                 my_Image_H = my_ThumbHeight
-                                my_Image_W = Convert.ToInt32(Math.Floor(my_ThumbHeight * BCH_Image.Width / BCH_Image.Height))
+                                my_Image_W = Convert.ToInt32(Math.Floor(my_ThumbHeight * my_SourceImage.Width / my_SourceImage.Height))
                             End If
-                            BCH_Image.Dispose()
-                            BCH_Image = Nothing
+                            my_SourceImage.Dispose()
+                            my_SourceImage = Nothing
                             my_PictureBox.Size = New Size(my_Image_W, my_Image_H)
                         End If
-                        Resize_Image(my_ImagePath & my_Temp_FileImage, my_Image_W, my_Image_H, myCS_Resize)
+                        Resize_Image(my_ImagePath & my_FileName, my_Image_W, my_Image_H, my_CropSquare)
                     Else
-                        Resize_Image(my_ImagePath & my_Temp_FileImage, my_PictureBox.MaximumSize.Width, my_PictureBox.MaximumSize.Height, False)
+                        Resize_Image(my_ImagePath & my_FileName, my_PictureBox.MaximumSize.Width, my_PictureBox.MaximumSize.Height, False)
                     End If
 
                     Update_Status("", False)
                 End If
             End If
 
-            If File.Exists(my_Temp_ImagePath) = True Then
+            If File.Exists(my_ImagePath_Loc) = True Then
                 Try
-                    my_PictureBox.Image = Read_Image(my_Temp_ImagePath, True)
+                    my_PictureBox.Image = Read_Image(my_ImagePath_Loc, True)
                     ' Tag holds the full image path, not the thumbnail path. The click handlers
                     ' open it, and "" marks a box with no image.
-                    my_PictureBox.Tag = my_ImagePath & my_Temp_FileImage
+                    my_PictureBox.Tag = my_ImagePath & my_FileName
                     ' With thumb dimensions given, the box takes the real size of the thumbnail
                     ' file. Otherwise it keeps its current size.
                     If my_ThumbWidth > 0 Or my_ThumbHeight > 0 Then
-                        Dim tmpIMG As System.Drawing.Image = Read_Image(my_Temp_ImagePath, True)
+                        Dim tmpIMG As System.Drawing.Image = Read_Image(my_ImagePath_Loc, True)
                         my_Image_W = tmpIMG.Width
                         my_Image_H = tmpIMG.Height
                         tmpIMG.Dispose()
@@ -189,11 +189,11 @@ Partial Public Class Form_Main
 
                     Application.DoEvents()
                 Catch ex As Exception
-                    Update_LOG("ERROR [Show_Image][" & my_Temp_ImagePath & "]: " & ex.Message, False, "", False)
+                    Update_LOG("ERROR [Show_Image][" & my_ImagePath_Loc & "]: " & ex.Message, False, "", False)
                     Try
-                        File.Delete(my_ImagePath & my_Temp_FileImage)
+                        File.Delete(my_ImagePath & my_FileName)
                     Catch ex_ As Exception
-                        Update_LOG("ERROR [Show_Image.Delete][" & my_Temp_ImagePath & "]: " & ex_.Message, False, "", False)
+                        Update_LOG("ERROR [Show_Image.Delete][" & my_ImagePath_Loc & "]: " & ex_.Message, False, "", False)
                     End Try
 
                     my_PictureBox.Image = Nothing

@@ -127,13 +127,13 @@ Partial Public Class Form_TvDB
         End If
 
         'Stores the XML file (categories)
-        Dim my_TmpF As New System.IO.StreamWriter(PRV_DBFile_Categories)
-        my_TmpF.WriteLine("<xml>")
-        my_TmpF.WriteLine(vbTab & "<!-- DO NOT MODIFY THIS FILE! -->")
-        my_TmpF.WriteLine(vbTab & "<categories>")
+        Dim my_Writer As New System.IO.StreamWriter(PRV_DBFile_Categories)
+        my_Writer.WriteLine("<xml>")
+        my_Writer.WriteLine(vbTab & "<!-- DO NOT MODIFY THIS FILE! -->")
+        my_Writer.WriteLine(vbTab & "<categories>")
         ' This sentinel row is filtered out by Refresh_Categories.
-        my_TmpF.WriteLine(vbTab & vbTab & "<category>[INTERNAL_USE_DO_NOT_MODIFY]</category>")
-        my_TmpF.WriteLine(vbTab & "</categories>")
+        my_Writer.WriteLine(vbTab & vbTab & "<category>[INTERNAL_USE_DO_NOT_MODIFY]</category>")
+        my_Writer.WriteLine(vbTab & "</categories>")
 
         'If not first run, stores the categoris already in combo
         If my_OnlyInitialize = False Then
@@ -142,46 +142,46 @@ Partial Public Class Form_TvDB
             ' The combo items are the source of the category file. Whatever is in
             ' CB_Category.Items at this point is exactly what gets stored, in the combo's order.
             For my_i = 0 To CB_Category.Items.Count - 1
-                my_TmpF.WriteLine(vbTab & "<categories>")
-                my_TmpF.WriteLine(vbTab & vbTab & "<category>" & Parse_DBDataOUT(CB_Category.Items(my_i).ToString) & "</category>")
-                my_TmpF.WriteLine(vbTab & "</categories>")
+                my_Writer.WriteLine(vbTab & "<categories>")
+                my_Writer.WriteLine(vbTab & vbTab & "<category>" & Parse_DBDataOUT(CB_Category.Items(my_i).ToString) & "</category>")
+                my_Writer.WriteLine(vbTab & "</categories>")
             Next
 
             'If not already in the combo, stores the default categories
         Else
             ' On first run the default categories are written instead of the combo contents.
-            my_TmpF.WriteLine(vbTab & "<categories>")
-            my_TmpF.WriteLine(vbTab & vbTab & "<category>TV Series</category>")
-            my_TmpF.WriteLine(vbTab & "</categories>")
-            my_TmpF.WriteLine(vbTab & "<categories>")
-            my_TmpF.WriteLine(vbTab & vbTab & "<category>Anime</category>")
-            my_TmpF.WriteLine(vbTab & "</categories>")
-            my_TmpF.WriteLine(vbTab & "<categories>")
-            my_TmpF.WriteLine(vbTab & vbTab & "<category>Cartoons</category>")
-            my_TmpF.WriteLine(vbTab & "</categories>")
-            my_TmpF.WriteLine(vbTab & "<categories>")
-            my_TmpF.WriteLine(vbTab & vbTab & "<category>Action</category>")
-            my_TmpF.WriteLine(vbTab & "</categories>")
-            my_TmpF.WriteLine(vbTab & "<categories>")
-            my_TmpF.WriteLine(vbTab & vbTab & "<category>Drama</category>")
-            my_TmpF.WriteLine(vbTab & "</categories>")
-            my_TmpF.WriteLine(vbTab & "<categories>")
-            my_TmpF.WriteLine(vbTab & vbTab & "<category>Science-Fiction</category>")
-            my_TmpF.WriteLine(vbTab & "</categories>")
-            my_TmpF.WriteLine(vbTab & "<categories>")
-            my_TmpF.WriteLine(vbTab & vbTab & "<category>Comedy</category>")
-            my_TmpF.WriteLine(vbTab & "</categories>")
-            my_TmpF.WriteLine(vbTab & "<categories>")
-            my_TmpF.WriteLine(vbTab & vbTab & "<category>Reality</category>")
-            my_TmpF.WriteLine(vbTab & "</categories>")
-            my_TmpF.WriteLine(vbTab & "<categories>")
-            my_TmpF.WriteLine(vbTab & vbTab & "<category>Mini-Series</category>")
-            my_TmpF.WriteLine(vbTab & "</categories>")
+            my_Writer.WriteLine(vbTab & "<categories>")
+            my_Writer.WriteLine(vbTab & vbTab & "<category>TV Series</category>")
+            my_Writer.WriteLine(vbTab & "</categories>")
+            my_Writer.WriteLine(vbTab & "<categories>")
+            my_Writer.WriteLine(vbTab & vbTab & "<category>Anime</category>")
+            my_Writer.WriteLine(vbTab & "</categories>")
+            my_Writer.WriteLine(vbTab & "<categories>")
+            my_Writer.WriteLine(vbTab & vbTab & "<category>Cartoons</category>")
+            my_Writer.WriteLine(vbTab & "</categories>")
+            my_Writer.WriteLine(vbTab & "<categories>")
+            my_Writer.WriteLine(vbTab & vbTab & "<category>Action</category>")
+            my_Writer.WriteLine(vbTab & "</categories>")
+            my_Writer.WriteLine(vbTab & "<categories>")
+            my_Writer.WriteLine(vbTab & vbTab & "<category>Drama</category>")
+            my_Writer.WriteLine(vbTab & "</categories>")
+            my_Writer.WriteLine(vbTab & "<categories>")
+            my_Writer.WriteLine(vbTab & vbTab & "<category>Science-Fiction</category>")
+            my_Writer.WriteLine(vbTab & "</categories>")
+            my_Writer.WriteLine(vbTab & "<categories>")
+            my_Writer.WriteLine(vbTab & vbTab & "<category>Comedy</category>")
+            my_Writer.WriteLine(vbTab & "</categories>")
+            my_Writer.WriteLine(vbTab & "<categories>")
+            my_Writer.WriteLine(vbTab & vbTab & "<category>Reality</category>")
+            my_Writer.WriteLine(vbTab & "</categories>")
+            my_Writer.WriteLine(vbTab & "<categories>")
+            my_Writer.WriteLine(vbTab & vbTab & "<category>Mini-Series</category>")
+            my_Writer.WriteLine(vbTab & "</categories>")
         End If
 
         'Closes the xml file
-        my_TmpF.WriteLine("</xml>")
-        my_TmpF.Close()
+        my_Writer.WriteLine("</xml>")
+        my_Writer.Close()
 
         'Refresh the categories in the tree if there is a new cat
         If my_NewCategory = True Then Call Refresh_Categories()
