@@ -206,9 +206,9 @@ Partial Public Class Form_Main
             Dim tmpVideoFile As String = ""
             Dim tmpVideoFileZIP As Byte() = Nothing
 
-            Dim tmpVideoFILES = get_Temp_Dir()
+            Dim tmpVideoDir = get_Temp_Dir()
             ' Stops before the lists are cleared, so the current galleries stay on screen.
-            If tmpVideoFILES = "" Then
+            If tmpVideoDir = "" Then
                 my_MsgBox("Cannot create temp directory, verify the log.", MessageBoxIcon.Error, False)
                 Update_Status("", False)
                 Exit Sub
@@ -236,31 +236,31 @@ Partial Public Class Form_Main
                         If (Config_Read("videoLastUpdate", "", False) <> tmpVideoFile) Or Not IO.File.Exists(PRV_DBFile_Video) Then
                             'download video list
                             If DEBUG_MODE Then
-                                tmpVideoFileZIP = WEB_Download("http://localhost:1958/data/freetvdb-data.zip", tmpVideoFILES, True, Nothing, False, True, False, False, False, True)
+                                tmpVideoFileZIP = WEB_Download("http://localhost:1958/data/freetvdb-data.zip", tmpVideoDir, True, Nothing, False, True, False, False, False, True)
                             Else
-                                tmpVideoFileZIP = WEB_Download(TVDB_Video, tmpVideoFILES, True, Nothing, False, True, False, False, False, True)
+                                tmpVideoFileZIP = WEB_Download(TVDB_Video, tmpVideoDir, True, Nothing, False, True, False, False, False, True)
                             End If
 
                             If Not tmpVideoFileZIP Is Nothing Then
                                 ' A throw here reaches the outer handler before videoLastUpdate is
                                 ' saved, so the next refresh tries the download again.
-                                If Not ZIP_Extract_Archive(tmpVideoFILES & "freetvdb-data.zip", tmpVideoFILES) Then Throw New Exception("cannot decompress video list [" & tmpVideoFILES & "freetvdb-data.zip]")
+                                If Not ZIP_Extract_Archive(tmpVideoDir & "freetvdb-data.zip", tmpVideoDir) Then Throw New Exception("cannot decompress video list [" & tmpVideoDir & "freetvdb-data.zip]")
 
-                                If IO.File.Exists(tmpVideoFILES & "Video.txt") Then
+                                If IO.File.Exists(tmpVideoDir & "Video.txt") Then
                                     Try
                                         If IO.File.Exists(PRV_DBFile_Video) Then IO.File.Delete(PRV_DBFile_Video)
-                                        IO.File.Copy(tmpVideoFILES & "Video.txt", PRV_DBFile_Video, True)
+                                        IO.File.Copy(tmpVideoDir & "Video.txt", PRV_DBFile_Video, True)
                                     Catch ex As Exception
-                                        Throw New Exception("cannot copy video list [" & tmpVideoFILES & "Video.txt] in [" & PRV_DBFile_Video & "] error: " & ex.Message)
+                                        Throw New Exception("cannot copy video list [" & tmpVideoDir & "Video.txt] in [" & PRV_DBFile_Video & "] error: " & ex.Message)
                                     End Try
                                 End If
 
-                                If IO.File.Exists(tmpVideoFILES & "Bloopers.txt") Then
+                                If IO.File.Exists(tmpVideoDir & "Bloopers.txt") Then
                                     Try
                                         If IO.File.Exists(PRV_DBFile_Bloopers) Then IO.File.Delete(PRV_DBFile_Bloopers)
-                                        IO.File.Copy(tmpVideoFILES & "Bloopers.txt", PRV_DBFile_Bloopers, True)
+                                        IO.File.Copy(tmpVideoDir & "Bloopers.txt", PRV_DBFile_Bloopers, True)
                                     Catch ex As Exception
-                                        Throw New Exception("cannot copy video list [" & tmpVideoFILES & "Bloopers.txt] in [" & PRV_DBFile_Bloopers & "] error: " & ex.Message)
+                                        Throw New Exception("cannot copy video list [" & tmpVideoDir & "Bloopers.txt] in [" & PRV_DBFile_Bloopers & "] error: " & ex.Message)
                                     End Try
                                 End If
 

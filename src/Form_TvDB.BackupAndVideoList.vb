@@ -71,7 +71,7 @@ Partial Public Class Form_TvDB
         Dim fileName As String
         Dim Temp_String As String
         Dim maxBK As Integer
-        Dim Temp_String1 As String()
+        Dim tmpFiles As String()
 
         Try
             Update_Status("Backup database in progress... please wait...")
@@ -93,14 +93,14 @@ Partial Public Class Form_TvDB
 
             'delete the oldest backuped version
             Try
-                Temp_String1 = Directory.GetFiles(DAT_Path & "BackupDB\") 'First access time the BK path
+                tmpFiles = Directory.GetFiles(DAT_Path & "BackupDB\") 'First access time the BK path
 
                 ' Each pass re-reads the folder and removes its first entry until fewer than maxBK
                 ' files remain, so the new zip brings the total back to at most maxBK. If a delete
                 ' throws, the loop stops, but the backup is still written.
-                While Temp_String1.Length >= maxBK
-                    File.Delete(Temp_String1(0))
-                    Temp_String1 = Directory.GetFiles(DAT_Path & "BackupDB\")
+                While tmpFiles.Length >= maxBK
+                    File.Delete(tmpFiles(0))
+                    tmpFiles = Directory.GetFiles(DAT_Path & "BackupDB\")
                     Application.DoEvents()
                 End While
             Catch ex As Exception
@@ -140,12 +140,12 @@ Partial Public Class Form_TvDB
 
             Update_Status("Downloading video list - please wait")
             ' TVDB_Video is a zip: its Video.txt becomes the local list.
-            Dim tmpVideoFILES As String = get_Temp_Dir()
-            Download = WEB_Download(TVDB_Video, tmpVideoFILES, True, Nothing, False, True)
-            If Download IsNot Nothing AndAlso ZIP_Extract_Archive(tmpVideoFILES & "freetvdb-data.zip", tmpVideoFILES) AndAlso File.Exists(tmpVideoFILES & "Video.txt") Then
+            Dim tmpVideoDir As String = get_Temp_Dir()
+            Download = WEB_Download(TVDB_Video, tmpVideoDir, True, Nothing, False, True)
+            If Download IsNot Nothing AndAlso ZIP_Extract_Archive(tmpVideoDir & "freetvdb-data.zip", tmpVideoDir) AndAlso File.Exists(tmpVideoDir & "Video.txt") Then
                 ' The old file is replaced only when the zip held the list. After a failure, the
                 ' previous local list is still read below.
-                File.Copy(tmpVideoFILES & "Video.txt", PRV_DBFile_Video, True)
+                File.Copy(tmpVideoDir & "Video.txt", PRV_DBFile_Video, True)
             Else
                 D_error = True
             End If

@@ -51,7 +51,7 @@ Partial Public Class Form_TvDB
                     Me.Hide()
                     Application.DoEvents()
 
-                    Dim treestateX As String = ""
+                    Dim xExpanded As String = ""
 
                     If File.Exists(TVDB_PATH & "TreeState.xml") = True Then
                         File.Delete(TVDB_PATH & "TreeState.xml")
@@ -67,11 +67,11 @@ Partial Public Class Form_TvDB
                         treestate.WriteLine(vbTab & "<category>")
                         treestate.WriteLine(vbTab & vbTab & "<name>" & TreeView_TV.Nodes(cat).Name & "</name>")
                         If TreeView_TV.Nodes(cat).IsExpanded = True Then
-                            treestateX = "1"
+                            xExpanded = "1"
                         Else
-                            treestateX = "0"
+                            xExpanded = "0"
                         End If
-                        treestate.WriteLine(vbTab & vbTab & "<expanded>" & treestateX & "</expanded>")
+                        treestate.WriteLine(vbTab & vbTab & "<expanded>" & xExpanded & "</expanded>")
                         treestate.WriteLine(vbTab & "</category>")
 
                     Next
@@ -80,18 +80,18 @@ Partial Public Class Form_TvDB
 
                         If TreeView_TV.Nodes(cat).Nodes.Count > 0 Then
 
-                            Dim serie, serie2 As Integer
+                            Dim serie, season As Integer
 
                             For serie = 0 To TreeView_TV.Nodes(cat).Nodes.Count - 1
 
                                 treestate.WriteLine(vbTab & "<series>")
                                 treestate.WriteLine(vbTab & vbTab & "<id>" & TreeView_TV.Nodes(cat).Nodes(serie).Tag & "</id>")
                                 If TreeView_TV.Nodes(cat).Nodes(serie).IsExpanded = True Then
-                                    treestateX = "1"
+                                    xExpanded = "1"
                                 Else
-                                    treestateX = "0"
+                                    xExpanded = "0"
                                 End If
-                                treestate.WriteLine(vbTab & vbTab & "<expanded>" & treestateX & "</expanded>")
+                                treestate.WriteLine(vbTab & vbTab & "<expanded>" & xExpanded & "</expanded>")
                                 treestate.WriteLine(vbTab & "</series>")
 
                                 ' Only two levels below a category are recorded. Both levels are
@@ -99,16 +99,16 @@ Partial Public Class Form_TvDB
                                 ' their depth.
                                 If TreeView_TV.Nodes(cat).Nodes(serie).Nodes.Count > 0 Then
 
-                                    For serie2 = 0 To TreeView_TV.Nodes(cat).Nodes(serie).Nodes.Count - 1
+                                    For season = 0 To TreeView_TV.Nodes(cat).Nodes(serie).Nodes.Count - 1
 
                                         treestate.WriteLine(vbTab & "<series>")
-                                        treestate.WriteLine(vbTab & vbTab & "<id>" & TreeView_TV.Nodes(cat).Nodes(serie).Nodes(serie2).Tag & "</id>")
-                                        If TreeView_TV.Nodes(cat).Nodes(serie).Nodes(serie2).IsExpanded = True Then
-                                            treestateX = "1"
+                                        treestate.WriteLine(vbTab & vbTab & "<id>" & TreeView_TV.Nodes(cat).Nodes(serie).Nodes(season).Tag & "</id>")
+                                        If TreeView_TV.Nodes(cat).Nodes(serie).Nodes(season).IsExpanded = True Then
+                                            xExpanded = "1"
                                         Else
-                                            treestateX = "0"
+                                            xExpanded = "0"
                                         End If
-                                        treestate.WriteLine(vbTab & vbTab & "<expanded>" & treestateX & "</expanded>")
+                                        treestate.WriteLine(vbTab & vbTab & "<expanded>" & xExpanded & "</expanded>")
                                         treestate.WriteLine(vbTab & "</series>")
 
                                     Next
