@@ -157,7 +157,6 @@ Public Class Form_Config
     End Sub
 
     Private Sub FRM_Config_Save()
-        Dim PRV_Series_Language As String = TVDB_Language
         If CFG_CB_Language.SelectedIndex > -1 Then
             TVDB_Language = Strings.Left(CFG_CB_Language.Items(CFG_CB_Language.SelectedIndex), 2)
         End If
@@ -281,12 +280,8 @@ Public Class Form_Config
         Button_VerifyProxy.Enabled = False
         Application.DoEvents()
         Dim my_Test As String = "http://www.google.com"
-        Dim PRV_BACK_CHECK As Boolean = False
-        Dim PRV_BACK_STARTUP As Boolean = False
-        Dim MyString As Boolean = False
-        Dim my_Update As Boolean = False
         ' WEB_Get returning Nothing is treated as a failed test.
-        If WEB_Get(my_Test, PRV_BACK_CHECK, PRV_BACK_STARTUP, MyString, my_Update, False, False, "") Is Nothing Then
+        If WEB_Get(my_Test, False, False, False, False, False, False, "") Is Nothing Then
             MessageBox.Show("Proxy test failed!", PRG_Name, MessageBoxButtons.OK, MessageBoxIcon.Error)
         Else
             MessageBox.Show("Proxy test successful!", PRG_Name, MessageBoxButtons.OK, MessageBoxIcon.Information)

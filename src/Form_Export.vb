@@ -23,10 +23,9 @@ Public Class Form_Export
 
     Private Sub Button_Export_Click(sender As System.Object, e As System.EventArgs) Handles Button_Export.Click
         Dim myFileWriter As System.IO.StreamWriter = Nothing
-        Dim mySeriesName, myFileToExport, myFileFormat As String
+        Dim myCategoryName, myFileToExport, myFileFormat As String
         Dim I, K As Integer
-        Dim myCategory, myText, myCustomTitle As String
-        Dim c_Space As String
+        Dim myLastCategory, myText, mySeriesText As String
 
         Try
 
@@ -55,10 +54,8 @@ Public Class Form_Export
             myFileToExport = TB_File.Text
             myFileFormat = ""
 
-            c_Space = Space(4)
-
-            mySeriesName = ""
-            myCategory = ""
+            myCategoryName = ""
+            myLastCategory = ""
 
             ' Append is False, so an existing file is truncated. The overwrite prompt above is the
             ' only guard. This StreamWriter constructor writes UTF-8, which matches the XML
@@ -90,21 +87,21 @@ Public Class Form_Export
             Button_Export.Text = "Exporting..."
 
             For I = 0 To (Form_Main.TreeView_TV.Nodes.Count - 1)
-                mySeriesName = Form_Main.TreeView_TV.Nodes(I).Text
+                myCategoryName = Form_Main.TreeView_TV.Nodes(I).Text
 
                 ' The top-level node text is the category. A banner is written only when it
                 ' differs from the previous node's text, so two adjacent nodes with the same text
                 ' share one banner.
-                If myFileFormat = "txt" And myCategory <> mySeriesName Then
-                    myCategory = mySeriesName
+                If myFileFormat = "txt" And myLastCategory <> myCategoryName Then
+                    myLastCategory = myCategoryName
                     myText = StrDup(80, "=") & vbCrLf
-                    If mySeriesName.Length < 78 Then
+                    If myCategoryName.Length < 78 Then
                         ' Centres the title on the 80-column rule. For a 20-character name this
                         ' adds (80 - 20) / 2 = 30 spaces. Names of 78 or more characters get no
                         ' padding.
-                        myText &= Space(CInt((80 - mySeriesName.Length) / 2))
+                        myText &= Space(CInt((80 - myCategoryName.Length) / 2))
                     End If
-                    myText &= mySeriesName & vbCrLf & StrDup(80, "=") & vbCrLf
+                    myText &= myCategoryName & vbCrLf & StrDup(80, "=") & vbCrLf
                     myFileWriter.WriteLine(myText)
 
                 End If
@@ -113,17 +110,17 @@ Public Class Form_Export
                     ' Child node Tags hold the series ID whose XML file is read. "?" is the
                     ' failure sentinel from export_Series; it stops the export and leaves the rows
                     ' written so far in the file.
-                    myCustomTitle = export_Series(CStr(Form_Main.TreeView_TV.Nodes(I).Nodes(K).Tag), mySeriesName, myFileFormat)
-                    If myCustomTitle = "?" Then
+                    mySeriesText = export_Series(CStr(Form_Main.TreeView_TV.Nodes(I).Nodes(K).Tag), myCategoryName, myFileFormat)
+                    If mySeriesText = "?" Then
                         Exit For
                     End If
 
-                    myFileWriter.Write(myCustomTitle)
+                    myFileWriter.Write(mySeriesText)
 
                 Next K
                 ' Exit For above only leaves the inner loop, so the sentinel is checked again here
                 ' to stop the outer loop.
-                If myCustomTitle = "?" Then
+                If mySeriesText = "?" Then
                     Exit For
                 End If
 
@@ -137,7 +134,7 @@ Public Class Form_Export
             End If
 
             ' After the failure sentinel the user has already been told of the error.
-            If myCustomTitle <> "?" Then MessageBox.Show("Database exported!", PRG_Name, MessageBoxButtons.OK, MessageBoxIcon.Information)
+            If mySeriesText <> "?" Then MessageBox.Show("Database exported!", PRG_Name, MessageBoxButtons.OK, MessageBoxIcon.Information)
 
         Catch ex As Exception
             Update_LOG("ERROR [Button_Export_Click] [" & ex.Message & "]", True, "", False)
@@ -161,7 +158,7 @@ Public Class Form_Export
     End Sub
 
     Private Function export_Series(my_ID As String, my_Category As String, my_Format As String) As String
-        Dim myOutput, myOutput_csv As String
+        Dim myOutput As String
         Dim myIndex As Integer
         Dim mySeriesName, mySeasonNumber As String
         Dim myOverview As String
@@ -170,7 +167,6 @@ Public Class Form_Export
 
         Try
             myOutput = ""
-            myOutput_csv = ""
             myOverview = ""
             c_Space = Space(4)
             mySeriesName = ""

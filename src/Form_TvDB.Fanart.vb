@@ -220,10 +220,8 @@ Partial Public Class Form_TvDB
             my_PictureBox.Visible = True
             ' Downloads only when the cached jpg is missing. Later calls load straight from disk.
             If Not File.Exists(TVDB_PATH_Images_Youtube & my_YoutubeID & ".jpg") Then
-                Dim WEB_FILE As String
                 ' The video ID is substituted into the URL template at its placeholder.
-                WEB_FILE = TVDB_YoutubeVideo.Replace("<youtubeid>", my_YoutubeID)
-                Dim BYTE_FILE() As Byte = WEB_Download(WEB_FILE, "", False, Nothing, False, True)
+                Dim BYTE_FILE() As Byte = WEB_Download(TVDB_YoutubeVideo.Replace("<youtubeid>", my_YoutubeID), "", False, Nothing, False, True)
                 If BYTE_FILE IsNot Nothing Then
                     Dim DWL_File As New BinaryWriter(File.Create(TVDB_PATH_Images_Youtube & my_YoutubeID & ".jpg"))
                     DWL_File.Write(BYTE_FILE)

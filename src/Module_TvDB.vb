@@ -286,11 +286,11 @@ Module Module_TvDB
             ' an exception is logged.
             If File.Exists(my_ImageFile) Then
                 Dim my_IMG As New Bitmap(Read_Image(my_ImageFile, True))
-                Dim my_IMG2 As New Bitmap(my_Width, my_Height)
-                Dim my_GFX As Graphics = Graphics.FromImage(CType(my_IMG2, Image))
+                Dim my_Thumb As New Bitmap(my_Width, my_Height)
+                Dim my_GFX As Graphics = Graphics.FromImage(my_Thumb)
                 '   jpeg Codecs
-                Dim myJgpEncoder As System.Drawing.Imaging.ImageCodecInfo
-                myJgpEncoder = GetEncoder(System.Drawing.Imaging.ImageFormat.Jpeg)
+                Dim myJpgEncoder As System.Drawing.Imaging.ImageCodecInfo
+                myJpgEncoder = GetEncoder(System.Drawing.Imaging.ImageFormat.Jpeg)
                 '   jpeg Parameters for encoder
                 Dim myEncoderParameters As New System.Drawing.Imaging.EncoderParameters(1)
                 '   origin area coordinates
@@ -320,11 +320,11 @@ Module Module_TvDB
                 ' The thumbnail is written next to the source with a "tmb_" prefix, and the source
                 ' file is left untouched.
                 Using my_Stream As New FileStream(Path.GetDirectoryName(my_ImageFile) + "\tmb_" & Path.GetFileName(my_ImageFile), FileMode.Create)
-                    my_IMG2.Save(my_Stream, myJgpEncoder, myEncoderParameters)
+                    my_Thumb.Save(my_Stream, myJpgEncoder, myEncoderParameters)
                 End Using
                 '   release resources
                 my_IMG.Dispose()
-                my_IMG2.Dispose()
+                my_Thumb.Dispose()
             End If
             Return True
         Catch ex As Exception
@@ -340,7 +340,7 @@ Module Module_TvDB
             If my_ImageFile = "" Then Return True
             If File.Exists(my_ImageFile) Then
                 Dim my_FormImg As New Form
-                Dim my_imgVideo As New PictureBox
+                Dim my_PictureBox As New PictureBox
                 my_FormImg.Visible = False                                                  ' hide the form at start
                 my_FormImg.ShowInTaskbar = False
                 my_FormImg.FormBorderStyle = Windows.Forms.FormBorderStyle.FixedToolWindow
@@ -354,7 +354,7 @@ Module Module_TvDB
                 End If
                 my_FormImg.StartPosition = FormStartPosition.Manual
                 Application.DoEvents()
-                With my_imgVideo
+                With my_PictureBox
                     .SizeMode = PictureBoxSizeMode.AutoSize
                     .Location = New Point(0, 0)
                     .Cursor = Cursors.Hand
@@ -417,7 +417,7 @@ Module Module_TvDB
                     End If
                     Application.DoEvents()
                     my_FormImg.Location = New Point(my_window_X, my_window_Y)
-                    my_FormImg.Controls.Add(my_imgVideo)
+                    my_FormImg.Controls.Add(my_PictureBox)
                     ' The window is not modal, so the function returns while the image is still
                     ' shown. The handlers below close it.
                     my_FormImg.Visible = True
