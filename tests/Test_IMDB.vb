@@ -91,7 +91,7 @@ Public Class Test_IMDB
         UI(Sub() AddHandler my_Main.Label_IMDB_Images.TextChanged, my_Stop)
         Dim my_From As Long = Log_Size("standin.log")
         Select_Series(my_Main, "70001")
-        Assert.True(Wait_For(Function() Wait_Started(my_From) And Not my_Main.Button_IMDB_Stop.Visible))
+        Assert.True(Wait_For(Function() MediaIndex_Asked(my_From) And Not my_Main.Button_IMDB_Stop.Visible))
         UI(Sub() RemoveHandler my_Main.Label_IMDB_Images.TextChanged, my_Stop)
         Dim my_Log As String = Wait_Log("standin.log", my_From, "mediaindex", 300)
         Assert.Contains("GET http://www.imdb.com/title/tt7000101/mediaindex -> 200", my_Log)
@@ -150,7 +150,7 @@ Public Class Test_IMDB
     End Sub
 
     '   the stand-in has answered the first media index page
-    Private Function Wait_Started(ByVal my_From As Long) As Boolean
+    Private Function MediaIndex_Asked(ByVal my_From As Long) As Boolean
         Return Read_Log("standin.log", my_From).Contains("mediaindex")
     End Function
 

@@ -25,7 +25,7 @@ Public Class Test_Options
 
     <Fact>
     Public Sub Options_Show_The_Language_List_And_Every_Stored_Setting()
-        Dim my_Log = StandIn_Log().Length
+        Dim my_Mark = StandIn_Log().Length
         Dim my_Main = Fresh_Start("clipboardEpisodesMask=<%series>_<%season>x<%episode>" & vbLf & "clipboardEpisodesMaskSeparator=_" & vbLf &
                                   "backupDB=N" & vbLf & "backupDBweek=Y" & vbLf & "maxBackups=100" & vbLf & "showDBsize=N" & vbLf &
                                   "randomFanart=N" & vbLf & "autoUpdateSeries=N" & vbLf)
@@ -34,7 +34,7 @@ Public Class Test_Options
         Assert.True(UI(Function() my_Config.Visible))
 
         ' the languages thetvdb (the stand-in) lists, sorted; the current one selected
-        Assert.Contains("/languages.xml", StandIn_Log().Substring(my_Log))
+        Assert.Contains("/languages.xml", StandIn_Log().Substring(my_Mark))
         Assert.Equal({"de - Deutsch", "en - English", "it - Italiano"}, Languages(my_Config))
         Assert.Equal("en - English", UI(Function() CStr(my_Config.CFG_CB_Language.SelectedItem)))
         Assert.True(UI(Function() my_Config.CFG_CB_Language.Enabled And my_Config.Label_Languages.ForeColor <> Color.Red))
@@ -103,10 +103,10 @@ Public Class Test_Options
         Assert.Equal("Free TvDB v0.9.0", UI(Function() my_Main.Text))
         Assert.True(UI(Function() {my_Main.PB_RND_IMG_1, my_Main.PB_RND_IMG_2, my_Main.PB_RND_IMG_3, my_Main.PB_RND_IMG_4}.All(Function(p) Not p.Visible And p.Image Is Nothing)))
         Assert.False(UI(Function() my_Main.Timer_Fanart.Enabled))
-        Dim my_Log = StandIn_Log().Length
+        Dim my_Mark = StandIn_Log().Length
         UI(Sub() my_Main.TB_SearchSeries.Text = "desert")
         Raise(my_Main.Button_GetData, "Click")
-        Assert.Contains("GetSeries.php?seriesname=desert&language=de ", StandIn_Log().Substring(my_Log))
+        Assert.Contains("GetSeries.php?seriesname=desert&language=de ", StandIn_Log().Substring(my_Mark))
         Assert.Contains("de", UI(Function() my_Main.ListView_SearchSeries.Items.Cast(Of ListViewItem).Select(Function(i) CStr(i.SubItems(1).Tag)).ToList))
 
         ' opened again: the saved values, the user and password readable; emptied they are removed
@@ -182,10 +182,10 @@ Public Class Test_Options
         Assert.False(Proxy_Fields_Locked(my_Config))
 
         ' the proxy test goes through the proxy in the fields (saved first)
-        Dim my_Log = StandIn_Log().Length
+        Dim my_Mark = StandIn_Log().Length
         Raise(my_Config.Button_VerifyProxy, "Click")
         Assert.Equal({"Proxy test successful!"}, MsgBox_Texts)
-        Assert.Contains("GET http://www.google.com/ ", StandIn_Log().Substring(my_Log))
+        Assert.Contains("GET http://www.google.com/ ", StandIn_Log().Substring(my_Mark))
         UI(Sub() my_Config.CFG_TB_Proxy_Port.Text = "1")
         Raise(my_Config.Button_VerifyProxy, "Click")
         Assert.Equal("Proxy test failed!", MsgBox_Texts.Last)
@@ -213,10 +213,10 @@ Public Class Test_Options
         Assert.Equal(3, Languages(my_Config).Length)
 
         ' checking for updates now: the stand-in's newest version is this one
-        my_Log = StandIn_Log().Length
+        my_Mark = StandIn_Log().Length
         MsgBox_Texts.Clear()
         Raise(my_Config.Button_CFG_CK_Updates, "Click")
-        Assert.Contains("/data/version.txt", StandIn_Log().Substring(my_Log))
+        Assert.Contains("/data/version.txt", StandIn_Log().Substring(my_Mark))
         Assert.Equal({"You are using the latest version of Free TvDB (v0.9.0)."}, MsgBox_Texts)
         Assert.True(UI(Function() my_Config.Button_CFG_CK_Updates.Enabled And my_Config.Button_CFG_CK_Updates.Text = "Check now"))
         ' an older installed version is told of the newer one

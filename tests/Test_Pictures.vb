@@ -235,12 +235,12 @@ Public Class Test_Pictures
         Raise(my_Main.PB_Fanart_1, "Click", MouseButtons.Right)
         Assert.Same(my_Main.PB_Fanart_1, UI(Function() my_Main.DAT_ImageMenu_Picture))
         Assert.True(UI(Function() my_Main.TSM_Set_Wallpaper.Available And my_Main.TSM_Set_Wallpaper_Crop.Available And my_Main.TSS_CMS_Images.Available))
-        Dim my_Log As Integer = Program_Log.Length
+        Dim my_Mark As Integer = Program_Log.Length
 
         ' fitted: the whole 4:3 picture on the screen, black bars above and below
         Raise(my_Main.TSM_Set_Wallpaper, "Click")
         Assert.Contains("Cannot set this image as wallpaper. Verify the log.", MsgBox_Texts)
-        Assert.Contains("ERROR [Set_Wallpaper(" & Tag_Of(my_Main.PB_Fanart_1) & ")]", Program_Log.Substring(my_Log))
+        Assert.Contains("ERROR [Set_Wallpaper(" & Tag_Of(my_Main.PB_Fanart_1) & ")]", Program_Log.Substring(my_Mark))
         Using my_Image As New Bitmap(New MemoryStream(File.ReadAllBytes(my_Bmp)))
             Assert.Equal(my_Screen.Size, my_Image.Size)
             Assert.Equal(Color.Black.ToArgb, my_Image.GetPixel(my_Screen.Width \ 2, 2).ToArgb)

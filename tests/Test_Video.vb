@@ -223,12 +223,12 @@ Public Class Test_Video
         Assert.True(UI(Function() my_Boxes.All(Function(p) p.Visible And p.Image IsNot Nothing)))
 
         ' a list too short for the six boxes hides them; the full list, its thumbnails saved, shows them again
-        Dim my_List As FieldInfo = GetType(Form_Main).GetField("PRB_DB_BloopersGallery", BindingFlags.NonPublic Or BindingFlags.Instance)
-        Dim my_Full As ArrayList = my_List.GetValue(my_Main)
-        UI(Sub() my_List.SetValue(my_Main, my_Full.GetRange(0, 2)))
+        Dim my_GalleryField As FieldInfo = GetType(Form_Main).GetField("PRB_DB_BloopersGallery", BindingFlags.NonPublic Or BindingFlags.Instance)
+        Dim my_Full As ArrayList = my_GalleryField.GetValue(my_Main)
+        UI(Sub() my_GalleryField.SetValue(my_Main, my_Full.GetRange(0, 2)))
         Raise(my_Main.PB_Rotate_Bloopers, "Click")
         Assert.True(UI(Function() my_Boxes.All(Function(p) Not p.Visible)))
-        UI(Sub() my_List.SetValue(my_Main, my_Full))
+        UI(Sub() my_GalleryField.SetValue(my_Main, my_Full))
         Raise(my_Main.PB_Rotate_Bloopers, "Click")
         Assert.True(UI(Function() my_Boxes.All(Function(p) p.Visible And p.Image IsNot Nothing)))
     End Sub

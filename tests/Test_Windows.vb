@@ -33,10 +33,10 @@ Public Class Test_Windows
 
     <Fact>
     Public Sub Donate_Window_Shows_The_Donation_State()
-        Dim my_Log = StandIn_Log().Length
+        Dim my_Mark = StandIn_Log().Length
         Dim my_Main = Fresh_Start()
         ' the start asked the donation server, which answers "not donated"
-        Assert.Contains("GET http://www.tvstats.example/donate.aspx?id=", StandIn_Log().Substring(my_Log))
+        Assert.Contains("GET http://www.tvstats.example/donate.aspx?id=", StandIn_Log().Substring(my_Mark))
         Raise(my_Main.Label_Donate, "Click")
         Dim my_Donate = UI(Function() Free_TvDB.My.MyProject.Forms.m_Form_Donate)
         Assert.True(UI(Function() my_Donate.Visible))
@@ -75,7 +75,7 @@ Public Class Test_Windows
         UI(Sub() my_Main.Close())
 
         ' nothing in the program opens it: only this test does
-        Dim my_Log = StandIn_Log().Length
+        Dim my_Mark = StandIn_Log().Length
         Dim my_TvDB As Form_TvDB = Nothing
         MsgBox_Texts.Clear()
         UI(Sub()
@@ -98,7 +98,7 @@ Public Class Test_Windows
             Assert.Equal("Free TvDB v0.9.0", UI(Function() my_TvDB.Label_PRG_Title.Text))
             Assert.Contains("TV Series", UI(Function() my_TvDB.CB_Category.Items.Cast(Of Object).Select(Function(i) CStr(i)).ToList))
             ' its Load checked for updates through the same modules
-            Assert.Contains("GET http://www.tvcatalog-host.example/data/version.txt ", StandIn_Log().Substring(my_Log))
+            Assert.Contains("GET http://www.tvcatalog-host.example/data/version.txt ", StandIn_Log().Substring(my_Mark))
             Assert.False(PRG_Loading)
             Assert.Equal("en", TVDB_Language)
             Assert.Empty(MsgBox_Texts)
@@ -121,12 +121,12 @@ Public Class Test_Windows
             ' a bloopers list once too short hides the boxes; the full one, its thumbnails saved, shows them again
             UI(Sub() my_TvDB.TabControl_Tv.SelectedTab = my_TvDB.TabPage_Bloopers)
             Dim my_Boxes() As PictureBox = UI(Function() {my_TvDB.PB_Bloopers_1, my_TvDB.PB_Bloopers_2, my_TvDB.PB_Bloopers_3, my_TvDB.PB_Bloopers_4, my_TvDB.PB_Bloopers_5, my_TvDB.PB_Bloopers_6})
-            Dim my_List As Reflection.FieldInfo = GetType(Form_TvDB).GetField("PRB_DB_BloopersGallery", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-            Dim my_Full As ArrayList = my_List.GetValue(my_TvDB)
-            UI(Sub() my_List.SetValue(my_TvDB, my_Full.GetRange(0, 2)))
+            Dim my_GalleryField As Reflection.FieldInfo = GetType(Form_TvDB).GetField("PRB_DB_BloopersGallery", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+            Dim my_Full As ArrayList = my_GalleryField.GetValue(my_TvDB)
+            UI(Sub() my_GalleryField.SetValue(my_TvDB, my_Full.GetRange(0, 2)))
             UI(Sub() my_TvDB.Rotate_Video_Bloopers())
             Assert.True(UI(Function() my_Boxes.All(Function(p) Not p.Visible)))
-            UI(Sub() my_List.SetValue(my_TvDB, my_Full))
+            UI(Sub() my_GalleryField.SetValue(my_TvDB, my_Full))
             UI(Sub() my_TvDB.Rotate_Video_Bloopers())
             Assert.True(UI(Function() my_Boxes.All(Function(p) p.Visible And p.Image IsNot Nothing)))
         Finally
