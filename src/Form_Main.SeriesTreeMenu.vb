@@ -219,7 +219,6 @@ Partial Public Class Form_Main
 
             Dim my_Index As Integer
             Dim my_ClipboardData As String = ""
-            Dim my_Encoded As Boolean = True
 
             Dim my_dbEpisode As Class_XMLDB
             Dim my_EpisodeName As String = ""

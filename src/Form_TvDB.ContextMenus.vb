@@ -60,7 +60,6 @@ Partial Public Class Form_TvDB
         Dim my_EpisodeMask_EpisodeNumberLength As Integer = 2
         Dim my_SeriesName As String = ""
         Dim my_MaskSeparator As String
-        Dim my_Quit As Boolean = True
         'update cursor
         Cursor = Cursors.WaitCursor
         'load config

@@ -240,7 +240,7 @@ Partial Public Class Form_TvDB
     Public Sub Refresh_Location()
         Try
             'Initializes vars
-            Dim my_Counter, my_i As Integer
+            Dim my_i As Integer
             Dim my_ht As New Hashtable
             Dim my_Item As String = ""
 
@@ -275,7 +275,6 @@ Partial Public Class Form_TvDB
                         my_Item = Read_DSItem(PRV_DB_Series.RS_Data(my_i).Item("location"))
                         ' Empty locations and locations already listed are skipped.
                         If my_Item <> "" And Not my_ht.ContainsKey(my_Item) Then
-                            my_Counter += 1
                             my_ht.Add(my_Item, my_Item)
                             CB_Series_Location.Items.Add(my_Item)
                         End If

@@ -93,7 +93,6 @@ Partial Public Class Form_TvDB
                 If PRV_DB_Series.RS_Data(my_CurrentRecord).Item("id") <> "[INTERNAL_USE]" And (my_AddSeriesID = "" Or my_AddSeriesID = PRV_DB_Series.RS_Data(my_CurrentRecord).Item("id")) Then
                     Dim my_CategoryIndex As Integer = -1
                     Dim my_SeriesIndex As Integer = -1
-                    Dim my_SeasonIndex As Integer = -1
 
                     my_Series = PRV_DB_Series.RS_Data(my_CurrentRecord).Item("id")
                     my_CurrentSeason = PRV_DB_Series.RS_Data(my_CurrentRecord).Item("season")
